@@ -1,0 +1,90 @@
+Partial Module TYCReplace
+
+    Public Function GetPY_Word(ByVal strHZ As String) As String
+        On Error Resume Next
+        Dim sHex As String
+        ' Asc uses the system ANSI code page, so a Chinese character gives its two-byte code, e.g.
+        ' 45217 becomes "B0A1". Only the first character of strHZ is looked at.
+        sHex = Hex(Asc(strHZ))
+        ' These ranges compare strings by text, not by number. They work because every Hex result
+        ' here has four uppercase digits. Shared ends such as "B0C4" go to the earlier case,
+        ' because Select Case takes the first match.
+        Select Case sHex
+            Case "B0A1" To "B0C4"
+                GetPY_Word = "a"
+                Exit Function
+            Case "B0C4" To "B2C0"
+                GetPY_Word = "b"
+                Exit Function
+            Case "B2C0" To "B4ED"
+                GetPY_Word = "c"
+                Exit Function
+            Case "B4ED" To "B6E9"
+                GetPY_Word = "d"
+                Exit Function
+            Case "B6E9" To "B7A1"
+                GetPY_Word = "e"
+                Exit Function
+            Case "B7A8" To "B8C0"
+                GetPY_Word = "f"
+                Exit Function
+            Case "B8C0" To "B9FD"
+                GetPY_Word = "g"
+                Exit Function
+            Case "B9FD" To "BBF6"
+                GetPY_Word = "h"
+                Exit Function
+            Case "BBF6" To "BFA5"
+                GetPY_Word = "j"
+                Exit Function
+            Case "BFA5" To "C0AB"
+                GetPY_Word = "k"
+                Exit Function
+            Case "C0AB" To "C2E7"
+                GetPY_Word = "l"
+                Exit Function
+            Case "C2E7" To "C4C2"
+                GetPY_Word = "m"
+                Exit Function
+            Case "C4C2" To "C5B5"
+                GetPY_Word = "n"
+                Exit Function
+            Case "C5B5" To "C5BD"
+                GetPY_Word = "o"
+                Exit Function
+            Case "C5BD" To "C6D9"
+                GetPY_Word = "p"
+                Exit Function
+            Case "C6D9" To "C8BA"
+                GetPY_Word = "q"
+                Exit Function
+            Case "C8BA" To "C8F5"
+                GetPY_Word = "r"
+                Exit Function
+            Case "C8F5" To "CBF9"
+                GetPY_Word = "s"
+                Exit Function
+            Case "CBF9" To "CDD9"
+                GetPY_Word = "t"
+                Exit Function
+            Case "CDD9" To "CEF3"
+                GetPY_Word = "w"
+                Exit Function
+            Case "CEF3" To "D188"
+                GetPY_Word = "x"
+                Exit Function
+            Case "D188" To "D4D0"
+                GetPY_Word = "y"
+                Exit Function
+            Case "D4D0" To "D7F9"
+                GetPY_Word = "z"
+                Exit Function
+            ' Short codes from ASCII text, like "41", sort below "B0A1" and land here.
+            Case Else
+                GetPY_Word = strHZ
+                Exit Function
+        End Select
+    End Function
+
+
+End Module
