@@ -56,10 +56,10 @@ Module InsertKeyWord
             Case 2
                 Keyorgin = KeyNum '插入次数
         End Select
-        oIndexTimer = Timer
+        oIndexTimer = Microsoft.VisualBasic.DateAndTime.Timer
         ' The loop stops after 10 seconds even if fewer than Keyorgin keywords were placed; with
         ' Sleep(30) per try that is at most about 333 random picks.
-        Do While Timer - oIndexTimer <= 10
+        Do While Microsoft.VisualBasic.DateAndTime.Timer - oIndexTimer <= 10
             Application.DoEvents()
             Randomize()
             RNDIndex = Int((Contentlen + 1) * Rnd)
@@ -116,13 +116,13 @@ Module InsertKeyWord
         Application.DoEvents()
         Dim Myre As Regex
         Dim comMatch As Match
-        oIndexTimer = Timer
+        oIndexTimer = Microsoft.VisualBasic.DateAndTime.Timer
         If comResults.Count = 0 Then
             ContentSEO_Dot = ""
             Exit Function
         End If
         For Each comMatch In comResults
-            If Timer - oIndexTimer > 20 Then Exit For
+            If Microsoft.VisualBasic.DateAndTime.Timer - oIndexTimer > 20 Then Exit For
             ' Each tag is swapped for a numbered placeholder so the tag text stays untouched while
             ' keywords are added; IndexArr keeps the original text under the same number.
             Strin = Replace(Strin, comMatch.Value, "<$$00000$$" & Format(i, "0000000000"))
@@ -157,7 +157,7 @@ Module InsertKeyWord
         If Keyorgin = 0 Then GoTo 1003
         For i = 0 To Keyorgin - 1
             Application.DoEvents()
-            If Timer - oIndexTimer > 20 Then Exit For
+            If Microsoft.VisualBasic.DateAndTime.Timer - oIndexTimer > 20 Then Exit For
             ' The keyword goes in front of the last character of the stored tag, which is its
             ' closing bracket.
             IndexArr(KeyNumArr(i)) = Left(IndexArr(KeyNumArr(i)), IndexArr(KeyNumArr(i)).Length - 1) & GetKeyWord(KeyWords, KeyWordBefore, KeyWordBack, IfDealWithEncode, DealWithEncodeIndex) & Right(IndexArr(KeyNumArr(i)), 1)
@@ -167,7 +167,7 @@ Module InsertKeyWord
         Next
 1003:
         Application.DoEvents()
-        oIndexTimer = Timer
+        oIndexTimer = Microsoft.VisualBasic.DateAndTime.Timer
         ' Placeholders are restored only after every insertion, using the same ten-digit
         ' numbering.
         For j = 0 To comResults.Count - 1

@@ -20,15 +20,15 @@ Module LLRelete
             ReDim strResult(0 To Num - 1)
             strChoice = ""
             i = 0
-            TimeStart = Timer
+            TimeStart = Microsoft.VisualBasic.DateAndTime.Timer
             Do While i <= Num - 1
                 ' Overall limit of about 6 seconds. Slots not filled by then stay Nothing.
-                If Timer - TimeStart > 6 Then Exit Do
+                If Microsoft.VisualBasic.DateAndTime.Timer - TimeStart > 6 Then Exit Do
                 FoundBlackList = True
                 BlackLists = Split(BlackList, "|")
                 Dim TStart As Integer
-                TStart = Timer
-                Do While Timer - TStart <= 2
+                TStart = Microsoft.VisualBasic.DateAndTime.Timer
+                Do While Microsoft.VisualBasic.DateAndTime.Timer - TStart <= 2
                     Randomize()
                     rndNum = CInt(Int(Rnd() * PublicData.LLAddUrl.Items.Count))
                     ' Links already taken are found by substring search in the "||"-joined
@@ -103,10 +103,10 @@ Module LLRelete
         Next
 
         Dim ExtraLinesSign As Integer
-        Ss = Timer
+        Ss = Microsoft.VisualBasic.DateAndTime.Timer
         ' Stops once every link is placed, or after 10 seconds. Text with few eligible characters
         ' gets fewer links.
-        Do While Timer - Ss <= 10
+        Do While Microsoft.VisualBasic.DateAndTime.Timer - Ss <= 10
             Application.DoEvents()
             Randomize()
             RndNum = Int((LongIn + 1) * Rnd())

@@ -35,7 +35,7 @@ Public Class LianLunEngine
                 For i = 1 To LLUrl.Count
                     If LLStop Then Exit Sub
                     Dim CharSet As String = GetCharSetAuto(LLUrl(i))
-                    Url = WebGetHttp(LLUrl(i), CharSet, , True, "", Nothing, "")
+                    Url = WebGetHttp(LLUrl(i), CharSet, "GET", True, "", Nothing, "")
                     ' A rule is "start〖关键〗end": part 0 marks where a link begins and part 1 where
                     ' it ends.
                     NewUrlArr = GetHrefByRules(Split(LLHerfRules(i), "〖关键〗")(0), Split(LLHerfRules(i), "〖关键〗")(1), Url, LLUrl(i), True)
@@ -165,7 +165,7 @@ ThreadAliveFinish:
             If PublicedPos > LLToTal_Url.Items.Count Then Exit Sub
 
             Dim CharSet As String = GetCharSetAuto(LLToTal_Url.Items(k - 1))
-            Dim Surl As String = WebGetHttp(LLToTal_Url.Items(k - 1), CharSet, , True, "", Nothing, "")
+            Dim Surl As String = WebGetHttp(LLToTal_Url.Items(k - 1), CharSet, "GET", True, "", Nothing, "")
             Dim start, over As Integer, ReceiveName As String = ""
             Dim NowUrl As String
 

@@ -146,14 +146,14 @@ Public Class MultiTdTask
                     Do
                         ' Timer is seconds since midnight. The wait length is TaskPlanRndMinute_T
                         ' * 60 seconds, so 15 minutes means 900 seconds.
-                        Dim timeri As Integer = Timer
+                        Dim timeri As Integer = Microsoft.VisualBasic.DateAndTime.Timer
 
                         Do
                             If TdStopFor(TaskIndexC) Then
                                 Exit Do
                             End If
 
-                            If Timer - timeri > 60 * TaskPlanRndMinute_T Then
+                            If Microsoft.VisualBasic.DateAndTime.Timer - timeri > 60 * TaskPlanRndMinute_T Then
                                 Exit Do
                             End If
                             Application.DoEvents()

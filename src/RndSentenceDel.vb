@@ -33,12 +33,12 @@ Module RndSentenceDel
 
         I_I = 0
         Application.DoEvents()
-        Dim asr As Integer = Timer
+        Dim asr As Integer = Microsoft.VisualBasic.DateAndTime.Timer
         If Matches.Count = 0 Then GetDelRndSentence = "" : Exit Function
         For Each Matchi In Matches
             ' Sleep(50) per sentence caps this loop at roughly 400 sentences in 20 seconds.
             ' Sentences not reached stay in the text as they are.
-            If Timer - asr > 20 Then Exit For
+            If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
             ' Replace swaps every copy of this sentence, so a repeated sentence keeps the first
             ' index and later copies leave no marker of their own.
             Strin = Replace(Strin, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn))
@@ -57,7 +57,7 @@ Module RndSentenceDel
         If RND_NUM <> 0 Then
             For I_I = 0 To RND_NUM - 1
                 Application.DoEvents()
-                If Timer - asr > 20 Then Exit For
+                If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
                 If IsRegister = False Then
                     str = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789"
                     Randomize()
@@ -77,7 +77,7 @@ Module RndSentenceDel
             Next
         End If
         Application.DoEvents()
-        asr = Timer
+        asr = Microsoft.VisualBasic.DateAndTime.Timer
         ' Each marker is put back with its entry, whether that is the original sentence, filler or
         ' empty.
         For I_N = 0 To Matches.Count - 1

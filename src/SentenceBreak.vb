@@ -32,9 +32,9 @@ Module SentenceBreak
 
         I_I = 0
         Application.DoEvents()
-        Dim asr As Integer = Timer
+        Dim asr As Integer = Microsoft.VisualBasic.DateAndTime.Timer
         For Each Matchi In Matches
-            If Timer - asr > 20 Then Exit For
+            If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
             ' A repeated sentence is swapped everywhere on its first match, so later copies keep
             ' the first index.
             str = Replace(str, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn))
@@ -50,10 +50,10 @@ Module SentenceBreak
 
         Dim RND_NUMWords As Integer
         Application.DoEvents()
-        asr = Timer
+        asr = Microsoft.VisualBasic.DateAndTime.Timer
         For I_N = 0 To Matches.Count - 1
             Application.DoEvents()
-            If Timer - asr > 20 Then Exit For
+            If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
             If IsRegister = False Then
                 Dim _str As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789"
                 Randomize()

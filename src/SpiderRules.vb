@@ -51,9 +51,9 @@ Partial Class SpiderRules
             .View = System.Windows.Forms.View.Details '设置视图
             ' Widths are fixed from the list width at load time, e.g. 600 px gives 180, 198 and
             ' 198.
-            .Columns.Add("名称", Me.ListView2.Size.Width * 0.3)
-            .Columns.Add("入口地址", Me.ListView2.Size.Width * 0.33)
-            .Columns.Add("抓取选项", Me.ListView2.Size.Width * 0.33)
+            .Columns.Add("名称", CInt(Me.ListView2.Size.Width * 0.3))
+            .Columns.Add("入口地址", CInt(Me.ListView2.Size.Width * 0.33))
+            .Columns.Add("抓取选项", CInt(Me.ListView2.Size.Width * 0.33))
             ' Columns from here on have width 0, so they hold rule fields without showing them;
             ' adding or reordering columns shifts every SubItems index after it.
             .Columns.Add("URL", 0)

@@ -1092,32 +1092,8 @@ Partial Module TYCReplace
     Public Word_4_O_Y As Collection
     Public Word_4_O_Z As Collection
     Public Word_4_O_0 As Collection
-    Public Word_4_P_B As Collection
-    Public Word_4_P_C As Collection
-    Public Word_4_P_D As Collection
-    Public Word_4_P_E As Collection
-    Public Word_4_P_F As Collection
-    Public Word_4_P_G As Collection
-    Public Word_4_P_H As Collection
-    Public Word_4_P_I As Collection
-    Public Word_4_P_J As Collection
-    Public Word_4_P_K As Collection
-    Public Word_4_P_L As Collection
-    Public Word_4_P_M As Collection
-    Public Word_4_P_N As Collection
-    Public Word_4_P_O As Collection
-    Public Word_4_P_P As Collection
-    Public Word_4_P_Q As Collection
-    Public Word_4_P_R As Collection
-    Public Word_4_P_S As Collection
-    Public Word_4_P_T As Collection
     Public Word_4_P_U As Collection
     Public Word_4_P_V As Collection
-    Public Word_4_P_W As Collection
-    Public Word_4_P_X As Collection
-    Public Word_4_P_Y As Collection
-    Public Word_4_P_Z As Collection
-    Public Word_4_P_0 As Collection
     Public Word_4_Q_A As Collection
     Public Word_4_Q_B As Collection
     Public Word_4_Q_C As Collection

@@ -142,7 +142,7 @@ Module WebGetModule
         WebGet.Referr = Referr
         WebGetThread = New Thread(AddressOf WebGet.ClassWebGetHttp)
         WebGetThread.Start()
-        Second = Timer
+        Second = Microsoft.VisualBasic.DateAndTime.Timer
         ' An empty page body never ends this loop early, so it waits the full timeout and returns
         ' "".
         Do Until WebGet.GetTextBack <> ""
@@ -150,7 +150,7 @@ Module WebGetModule
             ' Timer counts seconds and Second drops the fraction. For example, start at 100.7
             ' gives Second = 100, so the wait ends after Timer passes 118, about 17.3 to 18
             ' seconds.
-            If Timer - Second > 18 Then
+            If Microsoft.VisualBasic.DateAndTime.Timer - Second > 18 Then
                 Exit Do
             End If
             Application.DoEvents()

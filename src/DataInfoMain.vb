@@ -1,0 +1,4 @@
+Public Class DataInfoMain
+    Inherits System.Windows.Forms.Form
+
+End Class

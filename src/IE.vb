@@ -1,0 +1,4 @@
+Public Class IE
+    Inherits System.Windows.Forms.Form
+
+End Class

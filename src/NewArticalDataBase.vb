@@ -1,0 +1,4 @@
+Public Class NewArticalDataBase
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,71 @@
+Imports System.Threading
+
+''' <summary>
+''' The program's globals, and managed versions of the Windows calls it declared (no Windows DLL
+''' is loaded here).
+''' </summary>
+Public Module PublicData
+    Public SoftName As String = "商务营销王"
+    Public Ver As String = "1.0"
+    Public IsRegister As Boolean = False
+    Public SoftClass As Integer = 0
+    Public UserAgent As String = ""
+    Public CharSet As New Collection
+    Public Suid As Double
+    Public GGuid_Cn As String = ""
+    Public GGuid_En As String = ""
+
+    ' System\Total.xml
+    Public InvalidDays As Integer = 0
+    Public KeyWordSplitTime As Integer = 0
+    Public KeyWordSpitStr As String = ""
+
+    ' Tasks and their stop flags, one slot a listed task.
+    Public TdTask(0) As Thread
+    Public TdStopFor(0) As Boolean
+    Public StopFor As Boolean = False
+
+    ' Link wheel settings (System\LianLun.xml) and engine.
+    Public LLUrl As New Collection
+    Public LLHerfRules As New Collection
+    Public LLTitleRules As New Collection
+    Public LLUrlFormat As New Collection
+    Public LLDays As New Collection
+    Public LLBlackList As New Collection
+    Public LLAddUrl As New ListBox
+    Public LLStop As Boolean = False
+    Public TdLLEngineMain As Thread
+
+    ' Keyword collection.
+    Public HotKeyWordHref() As String
+    Public SplitFlag As String = ""
+
+    ' URL list tab: list position to row id.
+    Public DataIds As New Collection
+
+    ' Link wheel licence and its database.
+    Public LevelFile As String = ""
+    Public LevelNum1 As String = ""
+    Public LevelNum2 As String = ""
+    Public LevelNum3 As String = ""
+    Public write As String = ""
+    Public yonghu As String = ""
+    Public cnusr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Public database As String = ""
+    Public DataBaseName As String = ""
+
+    Public Const WM_KEYDOWN As Integer = &H100
+    Public Const WM_KEYUP As Integer = &H101
+
+    Public Sub Sleep(ByVal dwMilliseconds As Integer)
+        Thread.Sleep(dwMilliseconds)
+    End Sub
+
+    Public Function ShellExecute(ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+        Return 0
+    End Function
+
+    Public Function SendMessage(ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+        Return 0
+    End Function
+End Module

@@ -1,0 +1,4 @@
+Public Class TestCollect
+    Inherits System.Windows.Forms.Form
+
+End Class
