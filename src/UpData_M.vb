@@ -1,0 +1,4 @@
+Module UpData_M
+    Public Sub MakeUpDateExe()
+    End Sub
+End Module
