@@ -4,7 +4,7 @@ Imports ADODB
 ''' Holds the replacement tables for CheckWords_2_K, one Collection per key that GetPY_Word can
 ''' return for a word's second character, plus Word_2_K_0 for any other key.
 ''' </summary>
-Module TYCReplace
+Partial Module TYCReplace
     ''' <summary>
     ''' These tables must be filled before CheckWords_2_K runs. Each entry is read as a string
     ''' holding the word, a separator and the replacement.

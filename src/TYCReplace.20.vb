@@ -6,7 +6,7 @@ Imports VB = Microsoft.VisualBasic
 ''' Two-character phrase tables, split into buckets by the pinyin initial of the phrase's second
 ''' character, so a lookup scans only one bucket.
 ''' </summary>
-Module TYCReplace
+Partial Module TYCReplace
 
 ''' <summary>
 ''' Catch-all bucket for any initial that has no lettered bucket below, including U and V.

@@ -3,7 +3,7 @@
 ''' Each list must be assigned before CheckWords_2_Y runs, because reading Count on an unassigned
 ''' list throws NullReferenceException.
 ''' </summary>
-Module TYCReplace
+Partial Module TYCReplace
 #Region "未文件化的词汇"
     ''' <summary>
     ''' Each item is one string holding a source word and its replacement. The lookup splits it and
