@@ -14,12 +14,16 @@ Public Module Commen
         Return ""
     End Function
 
+    ''' <summary>A moment within the last day, as seconds since 1970.</summary>
     Public Function GetRndTime() As String
-        Return ""
+        Randomize()
+        Dim t As Date = Date.UtcNow.AddSeconds(-Int(Rnd() * 86400))
+        Return CStr(CLng((t - New Date(1970, 1, 1)).TotalSeconds))
     End Function
 
+    ''' <summary>The browser name the program's requests give.</summary>
     Public Function GetUserAgent() As String
-        Return ""
+        Return "Mozilla/4.0 (compatible; MSIE 7.0; Windows NT 5.1)"
     End Function
 
     Public Function ToBase64(ByVal s As String) As String
