@@ -62,26 +62,17 @@ Namespace ADODB
         End Function
 
         Public Function Execute(ByVal CommandText As String) As Recordset
-            If Regex.IsMatch(CommandText, "^\s*select\b", RegexOptions.IgnoreCase) Then
-                Dim rs As New Recordset
-                rs.Open(CommandText, Me)
-                Return rs
-            End If
-            Using cmd As New SqliteCommand(JetSql.Translate(CommandText), Db)
-                cmd.ExecuteNonQuery()
-            End Using
+            SyncLock Me
+                Using cmd As New SqliteCommand(JetSql.Translate(CommandText), Db)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End SyncLock
             Return Nothing
         End Function
 
         Public Sub Close()
             If Db IsNot Nothing Then Db.Close() : Db.Dispose() : Db = Nothing
         End Sub
-
-        Public ReadOnly Property State As Integer
-            Get
-                Return If(Db Is Nothing, 0, 1)
-            End Get
-        End Property
     End Class
 
     Public Class ConnectionClass
@@ -104,10 +95,6 @@ Namespace ADODB
                 Owner.SetValue(Name, v)
             End Set
         End Property
-
-        Public Overrides Function ToString() As String
-            Return Convert.ToString(Value)
-        End Function
     End Class
 
     Public Class Fields
@@ -117,13 +104,7 @@ Namespace ADODB
         End Sub
         Default Public ReadOnly Property Item(ByVal Index As Object) As Field
             Get
-                If TypeOf Index Is String Then Return New Field(Owner, Owner.ColumnName(CStr(Index)))
-                Return New Field(Owner, Owner.Table.Columns(CInt(Index)).ColumnName)
-            End Get
-        End Property
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Owner.Table.Columns.Count
+                Return New Field(Owner, Owner.ColumnName(CStr(Index)))
             End Get
         End Property
     End Class
@@ -147,23 +128,27 @@ Namespace ADODB
                 TableName = m.Groups(2).Value.Trim("["c, "]"c)
                 sql = "SELECT _rowid_ AS " & RowIdColumn & ", " & m.Groups(1).Value & " FROM [" & TableName & "]" & m.Groups(3).Value
             End If
-            Table = New DataTable()
-            Using cmd As New SqliteCommand(sql, Conn.Db)
-                Using r As SqliteDataReader = cmd.ExecuteReader()
-                    For i As Integer = 0 To r.FieldCount - 1
-                        Dim n As String = r.GetName(i)
-                        If Not Table.Columns.Contains(n) Then Table.Columns.Add(n, GetType(Object))
-                    Next
-                    While r.Read()
-                        Dim row As DataRow = Table.NewRow()
+            ' Threads may share one connection and one recordset, so the table is filled aside.
+            Dim t As New DataTable()
+            SyncLock Conn
+                Using cmd As New SqliteCommand(sql, Conn.Db)
+                    Using r As SqliteDataReader = cmd.ExecuteReader()
                         For i As Integer = 0 To r.FieldCount - 1
-                            row(r.GetName(i)) = ReadValue(r, i)
+                            Dim n As String = r.GetName(i)
+                            If Not t.Columns.Contains(n) Then t.Columns.Add(n, GetType(Object))
                         Next
-                        Table.Rows.Add(row)
-                    End While
+                        While r.Read()
+                            Dim row As DataRow = t.NewRow()
+                            For i As Integer = 0 To r.FieldCount - 1
+                                row(r.GetName(i)) = ReadValue(r, i)
+                            Next
+                            t.Rows.Add(row)
+                        End While
+                    End Using
                 End Using
-            End Using
-            Pos = 0
+            End SyncLock
+            Pos = 0 : NewRow = Nothing : Dirty.Clear()
+            Table = t
         End Sub
 
         Private Shared Function ReadValue(ByVal r As SqliteDataReader, ByVal i As Integer) As Object
@@ -242,6 +227,12 @@ Namespace ADODB
 
         Public Sub Update()
             If TableName Is Nothing Then Throw New InvalidOperationException("this recordset cannot be updated")
+            SyncLock Conn
+                UpdateLocked()
+            End SyncLock
+        End Sub
+
+        Private Sub UpdateLocked()
             If NewRow IsNot Nothing Then
                 Dim cols As New List(Of String)
                 For Each k As String In NewRow.Keys
@@ -297,10 +288,12 @@ Namespace ADODB
 
         Public Sub Delete()
             If TableName Is Nothing OrElse EOF Then Throw New InvalidOperationException("no current record to delete")
-            Using cmd As New SqliteCommand("DELETE FROM [" & TableName & "] WHERE _rowid_ = @rid", Conn.Db)
-                cmd.Parameters.AddWithValue("@rid", Table.Rows(Pos)(RowIdColumn))
-                cmd.ExecuteNonQuery()
-            End Using
+            SyncLock Conn
+                Using cmd As New SqliteCommand("DELETE FROM [" & TableName & "] WHERE _rowid_ = @rid", Conn.Db)
+                    cmd.Parameters.AddWithValue("@rid", Table.Rows(Pos)(RowIdColumn))
+                    cmd.ExecuteNonQuery()
+                End Using
+            End SyncLock
             Dirty.Clear()
         End Sub
 
@@ -317,9 +310,10 @@ Namespace ADODB
     Friend Module JetSql
         Public Function Translate(ByVal sql As String) As String
             sql = Regex.Replace(sql, "(\w+|\[[^\]]+\])\s+AUTOINCREMENT\b", "$1 INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase)
-            sql = Regex.Replace(sql, "\b(MEMO|LONGTEXT)\b", "TEXT", RegexOptions.IgnoreCase)
+            sql = Regex.Replace(sql, "\bMEMO\b", "TEXT", RegexOptions.IgnoreCase)
+            ' A Jet Yes/No column is never Null: a new row without a value holds False.
+            sql = Regex.Replace(sql, "\bYesNo\b", "YesNo DEFAULT 0", RegexOptions.IgnoreCase)
             sql = Regex.Replace(sql, "\brnd\s*\(([^()]|\((?<d>)|\)(?<-d>))*(?(d)(?!))\)", "random()", RegexOptions.IgnoreCase)
-            sql = Regex.Replace(sql, "#(\d{4}-\d{1,2}-\d{1,2}[^#]*)#", "'$1'")
             Return sql
         End Function
     End Module

@@ -1,0 +1,109 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports ADODB
+
+''' <summary>
+''' The task database through the program's own code: written from Resource1.ModelData and
+''' opened as MultiTdTask opens it, then used by Basic.IsExist and by CollectContent's table
+''' checks and collector.
+''' </summary>
+Public Class DatabaseTests
+    Private Shared ReadOnly Prog As [Assembly] = GetType(MainForm).Assembly
+
+    ' The program's modules are Friend, so they are called by name.
+    Private Shared Function Run(ByVal moduleName As String, ByVal method As String, ByVal ParamArray args() As Object) As Object
+        Try
+            Return Prog.GetType("商务营销王." & moduleName).GetMethod(method).Invoke(Nothing, args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Private Shared Function NewTaskDb(ByVal task As String) As Connection
+        Directory.CreateDirectory(Path.Combine(My.Application.Info.DirectoryPath, "Data", task))
+        Dim template As Byte() = Prog.GetType("商务营销王.My.Resources.Resource1").GetProperty("ModelData", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        File.WriteAllBytes(Path.Combine(My.Application.Info.DirectoryPath, "Data", task, "Data.mdb"), template)
+        Dim cc As New Connection
+        cc.CursorLocation = 3
+        cc.Open("Data Source=" & My.Application.Info.DirectoryPath & "\Data\" & task & "\Data.mdb" & ";provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Jet OLEDB:Database Password=" & DBPassword)
+        Return cc
+    End Function
+
+    <Fact>
+    Public Sub IsExistFindsStoredPagesAndDropsExpiredOnes()
+        Dim cc As Connection = NewTaskDb("dbtest_history")
+        Try
+            ' Made here only while the template lacks the table (see the db notes).
+            Try
+                cc.Execute("CREATE TABLE Historyinfo (ID AUTOINCREMENT, urlname Memo, CDate DateTime)")
+            Catch
+            End Try
+            Dim rs As New Recordset
+            rs.Open("Historyinfo", cc, 3, 3)
+            rs.AddNew() : rs.Fields("urlname").Value = "http://127.0.0.1/it's.html" : rs.Fields("CDate").Value = Now : rs.Update()
+            rs.AddNew() : rs.Fields("urlname").Value = "http://127.0.0.1/old.html" : rs.Fields("CDate").Value = Now.AddDays(-10) : rs.Update()
+            rs.Close()
+            PublicData.InvalidDays = 0
+            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/it's.html", cc))
+            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
+            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/new.html", cc))
+            PublicData.InvalidDays = 5
+            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/it's.html", cc))
+            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
+            PublicData.InvalidDays = 0
+            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
+        Finally
+            PublicData.InvalidDays = 0
+            cc.Close()
+            Directory.Delete(Path.Combine(My.Application.Info.DirectoryPath, "Data", "dbtest_history"), True)
+        End Try
+    End Sub
+
+    ' What MultiTdTask.StartTask does before it collects, under its On Error Resume Next.
+    Private Shared Sub CheckTables(ByVal cc As Connection, ByVal field As String)
+        On Error Resume Next
+        Run("CollectContent", "CheckTableName", cc)
+        Run("CollectContent", "CheckFieldsName", cc, field)
+    End Sub
+
+    <Fact>
+    Public Sub CollectedRowOutlivesSecondTableCheckAndReadsBackUnpublished()
+        Dim port As New TcpListener(IPAddress.Loopback, 0)
+        port.Start()
+        Dim url As String = "http://127.0.0.1:" & CType(port.LocalEndpoint, IPEndPoint).Port & "/"
+        port.Stop()
+        Dim server As New HttpListener
+        server.Prefixes.Add(url)
+        server.Start()
+        Dim serve As New Threading.Thread(Sub()
+                                              Dim ctx As HttpListenerContext = server.GetContext()
+                                              Dim page As Byte() = Text.Encoding.UTF8.GetBytes("<html><h1>采集标题</h1></html>")
+                                              ctx.Response.OutputStream.Write(page, 0, page.Length)
+                                              ctx.Response.Close()
+                                          End Sub)
+        serve.IsBackground = True
+        serve.Start()
+        Dim tag As String = "标题@=@<h1>@=@</h1>@=@False@=@@=@@=@False@=@@=@@=@False@=@@,@"
+        Dim cc As Connection = NewTaskDb("dbtest_collect")
+        Try
+            CheckTables(cc, "标题")
+            Dim rs As New Recordset
+            rs.Open("select * from CollectTable_Data_5_10 where 1=2", cc, 3, 3)
+            Run("CollectContent", "CollSaveData", url & "a.html", New String() {tag}, "", "", "", "", "", "", 0, rs, False, "种子", New Collection, "主词", False, 0)
+            rs.Close()
+            CheckTables(cc, "标题")
+            ' The publisher's query shape (MultiTdTask), on this table's Yes/No column.
+            rs.Open("Select * from [CollectTable_Data_5_10] where [IsPhoto]= False order by rnd(3*iif(IsPhoto,1,1)-" & Rnd() & ")", cc, 3, 3)
+            Assert.Equal(1, rs.RecordCount)
+            Assert.Equal("采集标题", rs.Fields("标题").Value)
+            Assert.Equal(url & "a.html", rs.Fields("CollectUrl").Value)
+            Assert.Equal(Today, CDate(rs.Fields("CollectDate").Value).Date)
+            rs.Close()
+        Finally
+            cc.Close()
+            server.Close()
+            Directory.Delete(Path.Combine(My.Application.Info.DirectoryPath, "Data", "dbtest_collect"), True)
+        End Try
+    End Sub
+End Class
