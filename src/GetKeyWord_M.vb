@@ -267,7 +267,7 @@ Module GetKeyWord_M
         Dim PosStructTMP(150) As Integer
         Dim PostTitleTMP(150) As Integer
         Dim HtmStr As String
-        HtmStr = WebGetModule.WebGetHttp(UrlIn, "http://www.baidu.com", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp(UrlIn, "gb2312", "Firefox", True, "", Nothing, "http://www.baidu.com")
         Dim TitleCount As Integer
         POS1 = 0
         ReDim PosStructTMP(150)
@@ -339,7 +339,7 @@ Module GetKeyWord_M
         Dim HtmStr As String = ""
         ' The keyword is URL-encoded as GB2312 bytes, so each Chinese character becomes two %XX
         ' pairs.
-        HtmStr = WebGetModule.WebGetHttp("http://www.baidu.com/s?wd=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "http://www.baidu.com", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://www.baidu.com/s?wd=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "gb2312", "Firefox", True, "", Nothing, "http://www.baidu.com")
         Dim SuccessCount As Integer
         Pos1 = 0
         SuccessCount = 0
@@ -407,7 +407,7 @@ Module GetKeyWord_M
         Dim TmpHref(20) As Integer
         Dim TmpHrefEnd(20) As Integer
         Dim HtmStr As String = ""
-        HtmStr = WebGetModule.WebGetHttp("http://www.baidu.com/s?wd=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")) & "&rsp=1", "http://www.baidu.com", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://www.baidu.com/s?wd=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")) & "&rsp=1", "gb2312", "Firefox", True, "", Nothing, "http://www.baidu.com")
         ' If the expected page text is missing, the function returns Nothing before any parsing.
         If InStr(HtmStr, "意下载后筛选更多资源。<p>") = 0 Then
             Exit Function
@@ -477,7 +477,7 @@ Module GetKeyWord_M
         Dim HtmStr As String = ""
         ' Unlike the GB2312 engines, this query is encoded as UTF-8, so each Chinese character
         ' becomes three %XX pairs. The lr parameter restricts results to one language.
-        HtmStr = WebGetModule.WebGetHttp("http://gg.501.co/search?q=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("utf-8")) & "&lr=lang%5Fzh-CN", "http://gg.501.co/", "Firefox", False, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://gg.501.co/search?q=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("utf-8")) & "&lr=lang%5Fzh-CN", "utf-8", "Firefox", False, "", Nothing, "http://gg.501.co/")
         ' Entities are decoded before matching, so markers written with plain '&' still match and
         ' the words come back with '&' rather than "&amp;".
         HtmStr = HtmStr.Replace("&amp;", "&")
@@ -546,7 +546,7 @@ Module GetKeyWord_M
         Dim HtmStr As String = ""
         ' The English variant asks for results in English instead of Chinese, and uses the same
         ' UTF-8 encoding.
-        HtmStr = WebGetModule.WebGetHttp("http://gg.501.co/search?q=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("utf-8")) & "&lr=lang%5Fen", "http://gg.501.co/", "Firefox", False, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://gg.501.co/search?q=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("utf-8")) & "&lr=lang%5Fen", "utf-8", "Firefox", False, "", Nothing, "http://gg.501.co/")
         HtmStr = HtmStr.Replace("&amp;", "&")
         ' Parses only when the page contains this English text; otherwise it returns Nothing.
         If InStr(HtmStr, "Try Google Search") = 0 Then
@@ -617,7 +617,7 @@ Module GetKeyWord_M
         Dim PosStructTMP(150) As Integer
         Dim PostTitleTMP(150) As Integer
         Dim HtmStr As String
-        HtmStr = WebGetModule.WebGetHttp(UrlIn, "http://www.sogou.com/", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp(UrlIn, "gb2312", "Firefox", True, "", Nothing, "http://www.sogou.com/")
         Dim TitleCount As Integer
         Dim i_pos As Integer
         POS1 = 0
@@ -680,7 +680,7 @@ Module GetKeyWord_M
         Dim TmpHrefEnd(20) As Integer
         Dim HtmStr As String = ""
         ' GB2312 encoding again, as in GetBaiDuRe.
-        HtmStr = WebGetModule.WebGetHttp("http://www.sogou.com/web?query=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "http://www.sogou.com/", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://www.sogou.com/web?query=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "gb2312", "Firefox", True, "", Nothing, "http://www.sogou.com/")
         ' Without the recommendation text the function returns Nothing.
         If InStr(HtmStr, "搜索引擎推荐相同搜索词语") = 0 Then
             Exit Function
@@ -746,7 +746,7 @@ Module GetKeyWord_M
         Dim TmpHref(20) As Integer
         Dim TmpHrefEnd(20) As Integer
         Dim HtmStr As String = ""
-        HtmStr = WebGetModule.WebGetHttp("http://www.youdao.com/search?q=" & KeyWordIn & "&ue=utf8", "http://www.youdao.com/", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://www.youdao.com/search?q=" & KeyWordIn & "&ue=utf8", "utf-8", "Firefox", True, "", Nothing, "http://www.youdao.com/")
         If InStr(HtmStr, "相关搜索") = 0 Then
             Exit Function
         End If
@@ -812,7 +812,7 @@ Module GetKeyWord_M
         Dim TmpHrefEnd(20) As Integer
         Dim HtmStr As String = ""
         ' GB2312 encoding, as in GetBaiDuRe.
-        HtmStr = WebGetModule.WebGetHttp("http://www.soso.com/q?w=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "http://www.soso.com/", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://www.soso.com/q?w=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")), "gb2312", "Firefox", True, "", Nothing, "http://www.soso.com/")
         If InStr(HtmStr, "相关搜索") = 0 Then
             Exit Function
         End If
@@ -881,7 +881,7 @@ Module GetKeyWord_M
         Dim TmpHrefEnd(20) As Integer
         Dim HtmStr As String = ""
         ' The keyword is URL-encoded as GB2312.
-        HtmStr = WebGetModule.WebGetHttp("http://search.cn.yahoo.com/search?p=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")) & "&ei=UTF-8", "http://cn.yahoo.com/", "Firefox", True, "", Nothing, "")
+        HtmStr = WebGetModule.WebGetHttp("http://search.cn.yahoo.com/search?p=" & System.Web.HttpUtility.UrlEncode(KeyWordIn, System.Text.Encoding.GetEncoding("gb2312")) & "&ei=UTF-8", "utf-8", "Firefox", True, "", Nothing, "http://cn.yahoo.com/")
         If InStr(HtmStr, "搜索引擎推荐相同搜索词语") = 0 Then
             Exit Function
         End If

@@ -213,7 +213,7 @@ Public Class KeyWordCollect
     End Sub
     Private Sub KeyWordCollect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The order of these two entries sets the depth passed to GetLongKeyWord, which is the
-        ' index plus 1.
+        ' index: 0 expands two levels deep, 1 three.
         ComboBox1.Items.Add("1词延伸")
         ComboBox1.Items.Add("2词延伸")
         ComboBox1.SelectedIndex = 0
@@ -276,19 +276,19 @@ Public Class KeyWordCollect
         If CheckBox1.Checked = True Then
             If RadioButton7.Checked = True Then
                 ' The engine codes passed to GetLongKeyWord follow the radio order RadioButton7,
-                ' 8, 9, 1, 2, 3 as 0 to 5. The depth is SelectedIndex + 1, so the first ComboBox1
-                ' entry gives 1 and the second gives 2.
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 0, ComboBox1.SelectedIndex + 1)
+                ' 8, 9, 1, 2, 3 as 0 to 5. The depth is SelectedIndex, the 0 or 1 that
+                ' GetLongKeyWord takes.
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 0, ComboBox1.SelectedIndex)
             ElseIf RadioButton8.Checked = True Then
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 1, ComboBox1.SelectedIndex + 1)
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 1, ComboBox1.SelectedIndex)
             ElseIf RadioButton9.Checked = True Then
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 2, ComboBox1.SelectedIndex + 1)
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 2, ComboBox1.SelectedIndex)
             ElseIf RadioButton1.Checked = True Then
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 3, ComboBox1.SelectedIndex + 1)
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 3, ComboBox1.SelectedIndex)
             ElseIf RadioButton2.Checked = True Then
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 4, ComboBox1.SelectedIndex + 1)
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 4, ComboBox1.SelectedIndex)
             ElseIf RadioButton3.Checked = True Then
-                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 5, ComboBox1.SelectedIndex + 1)
+                TmpArr = GetKeyWord_M.GetLongKeyWord(TextBox9.Text, 5, ComboBox1.SelectedIndex)
             End If
             ' A Nothing result adds no lines. Each returned term goes on its own line, which
             ' leaves a trailing line break after the last one.
