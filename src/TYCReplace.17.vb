@@ -41,7 +41,7 @@ Partial Module TYCReplace
 
         ' The list is chosen only by the pinyin key of the second character. An entry filed under
         ' a different key is never found, even if its left side equals StrIn.
-        Select Case GetPY_Word(Mid(StrIn, 2, 1))
+        Select Case LCase(GetPY_Word(Mid(StrIn, 2, 1)))
             Case "a"
                 For i = 1 To Word_2_N_A.Count
                     ' The whole text before the first "->" must equal StrIn; a partial or prefix
@@ -242,8 +242,8 @@ Partial Module TYCReplace
                         Exit For
                     End If
                 Next
-            ' Cases compare exact lowercase strings. An uppercase letter, an empty key or a
-            ' non-letter result also searches Word_2_N_0.
+            ' Cases compare the initial in lowercase. An empty key or a non-letter result also
+            ' searches Word_2_N_0.
             Case Else
                 For R = 1 To Word_2_N_0.Count
                     If Split(Word_2_N_0.Item(R), "->")(0) = StrIn Then

@@ -17,9 +17,8 @@ Partial Module TYCReplace
         ' Only the second character picks the table. An entry filed under any other table is never
         ' found. When StrIn has fewer than two characters, Mid returns an empty string, and the
         ' table then depends on what GetPY_Word returns for it.
-        Letter = GetPY_Word(Mid(StrIn, 2, 1))
-        ' The Letter tests are case-sensitive, so only lowercase initials reach the lettered
-        ' tables.
+        Letter = LCase(GetPY_Word(Mid(StrIn, 2, 1)))
+        ' The Letter tests compare the initial in lowercase.
         If Letter = "a" Then
             ' Collection items are numbered from 1, so each loop runs 1 to Count. An empty table
             ' skips the loop and leaves the result False.
@@ -223,8 +222,8 @@ Partial Module TYCReplace
                 End If
             Next
         Else
-            ' There is no table for "u" or "v". Those letters, uppercase letters and any other
-            ' value of Letter all fall through to Word_2_0_0.
+            ' There is no table for "u" or "v". Those letters and any other value of Letter all
+            ' fall through to Word_2_0_0.
             For i0 = 1 To Word_2_0_0.Count
                 If Split(Word_2_0_0.Item(i0), "=")(0) = StrIn Then
                     CheckWords_2_0 = True

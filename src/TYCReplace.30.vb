@@ -20,7 +20,7 @@ Partial Module TYCReplace
         ' one its key selects is never found.
         Strh = GetPY_Word(Mid(StrIn, 4, 1))
 
-        If Strh = "92913" Then
+        If Strh = "A" Then
             For i = 1 To Word_4_B_A.Count
                 ' The phrase field must equal the whole input, and a partial match does not count.
                 ' Collection indexes start at 1 and run to Count, hence the loop bounds.
@@ -37,7 +37,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "93365" Then
+        ElseIf Strh = "B" Then
             For j = 1 To Word_4_B_B.Count
                 If Split(Word_4_B_B.Item(j), "|")(0) = StrIn Then
                     Z1 = True
@@ -46,7 +46,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "22823" Then
+        ElseIf Strh = "C" Then
             For K = 1 To Word_4_B_C.Count
                 If Split(Word_4_B_C.Item(K), "|")(0) = StrIn Then
                     Z1 = True
@@ -55,7 +55,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "26041" Then
+        ElseIf Strh = "D" Then
             For N = 1 To Word_4_B_D.Count
                 If Split(Word_4_B_D.Item(N), "|")(0) = StrIn Then
                     Z1 = True
@@ -64,7 +64,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "26085" Then
+        ElseIf Strh = "E" Then
             For m = 1 To Word_4_B_E.Count
                 If Split(Word_4_B_E.Item(m), "|")(0) = StrIn Then
                     Z1 = True
@@ -73,7 +73,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "23567" Then
+        ElseIf Strh = "F" Then
             For l = 1 To Word_4_B_F.Count
                 If Split(Word_4_B_F.Item(l), "|")(0) = StrIn Then
                     Z1 = True
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "20160" Then
+        ElseIf Strh = "G" Then
             For t = 1 To Word_4_B_G.Count
                 If Split(Word_4_B_G.Item(t), "|")(0) = StrIn Then
                     Z1 = True
@@ -91,7 +91,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "20040" Then
+        ElseIf Strh = "H" Then
             For a = 1 To Word_4_B_H.Count
                 If Split(Word_4_B_H.Item(a), "|")(0) = StrIn Then
                     Z1 = True
@@ -100,7 +100,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "23376" Then
+        ElseIf Strh = "I" Then
             For b = 1 To Word_4_B_I.Count
                 If Split(Word_4_B_I.Item(b), "|")(0) = StrIn Then
                     Z1 = True
@@ -109,7 +109,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "19978" Then
+        ElseIf Strh = "J" Then
             For C = 1 To Word_4_B_J.Count
                 If Split(Word_4_B_J.Item(C), "|")(0) = StrIn Then
                     Z1 = True
@@ -118,7 +118,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "19979" Then
+        ElseIf Strh = "K" Then
             For D = 1 To Word_4_B_K.Count
                 If Split(Word_4_B_K.Item(D), "|")(0) = StrIn Then
                     Z1 = True
@@ -127,7 +127,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "19981" Then
+        ElseIf Strh = "L" Then
             For E = 1 To Word_4_B_L.Count
                 If Split(Word_4_B_L.Item(E), "|")(0) = StrIn Then
                     Z1 = True
@@ -136,7 +136,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "89039" Then
+        ElseIf Strh = "M" Then
             For FF = 1 To Word_4_B_M.Count
                 If Split(Word_4_B_M.Item(FF), "|")(0) = StrIn Then
                     Z1 = True
@@ -145,7 +145,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "78877" Then
+        ElseIf Strh = "N" Then
             For G = 1 To Word_4_B_N.Count
                 If Split(Word_4_B_N.Item(G), "|")(0) = StrIn Then
                     Z1 = True
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "20154" Then
+        ElseIf Strh = "O" Then
             For H = 1 To Word_4_B_O.Count
                 If Split(Word_4_B_O.Item(H), "|")(0) = StrIn Then
                     Z1 = True
@@ -163,7 +163,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "23567" Then
+        ElseIf Strh = "P" Then
             For ii = 1 To Word_4_B_P.Count
                 If Split(Word_4_B_P.Item(ii), "|")(0) = StrIn Then
                     Z1 = True
@@ -172,7 +172,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "21069" Then
+        ElseIf Strh = "Q" Then
             For j1 = 1 To Word_4_B_Q.Count
                 If Split(Word_4_B_Q.Item(j1), "|")(0) = StrIn Then
                     Z1 = True
@@ -181,7 +181,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "21518" Then
+        ElseIf Strh = "R" Then
             For K1 = 1 To Word_4_B_R.Count
                 If Split(Word_4_B_R.Item(K1), "|")(0) = StrIn Then
                     Z1 = True
@@ -190,7 +190,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "24038" Then
+        ElseIf Strh = "S" Then
             For L1 = 1 To Word_4_B_S.Count
                 If Split(Word_4_B_S.Item(L1), "|")(0) = StrIn Then
                     Z1 = True
@@ -199,7 +199,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "21491" Then
+        ElseIf Strh = "T" Then
             For M1 = 1 To Word_4_B_T.Count
                 If Split(Word_4_B_T.Item(M1), "|")(0) = StrIn Then
                     Z1 = True
@@ -208,7 +208,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "19975" Then
+        ElseIf Strh = "W" Then
             For N1 = 1 To Word_4_B_W.Count
                 If Split(Word_4_B_W.Item(N1), "|")(0) = StrIn Then
                     Z1 = True
@@ -217,7 +217,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "21315" Then
+        ElseIf Strh = "X" Then
             For O1 = 1 To Word_4_B_X.Count
                 If Split(Word_4_B_X.Item(O1), "|")(0) = StrIn Then
                     Z1 = True
@@ -226,7 +226,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "30334" Then
+        ElseIf Strh = "Y" Then
             For P1 = 1 To Word_4_B_Y.Count
                 If Split(Word_4_B_Y.Item(P1), "|")(0) = StrIn Then
                     Z1 = True
@@ -235,7 +235,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "20803" Then
+        ElseIf Strh = "Z" Then
             For Q1 = 1 To Word_4_B_Z.Count
                 If Split(Word_4_B_Z.Item(Q1), "|")(0) = StrIn Then
                     Z1 = True

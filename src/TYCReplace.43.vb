@@ -9,7 +9,7 @@ Partial Module TYCReplace
         Dim a As Boolean = False
         Dim i As Integer, PYref As String
         '读取拼音第一个字母
-        PYref = GetPY_Word(Mid(StrIn, 4, 1))
+        PYref = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
         ' Cases are lowercase letters, and any other value from GetPY_Word falls to Case Else. Mid
         ' yields an empty string when StrIn has fewer than four characters.
         Select Case PYref

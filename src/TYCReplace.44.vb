@@ -17,7 +17,7 @@ Partial Module TYCReplace
         ' of its fourth character or it is never found. If StrIn has fewer than four characters,
         ' Mid returns an empty string, and that goes to the Else branch unless GetPY_Word maps it
         ' to a letter.
-        PY = GetPY_Word(Mid(StrIn, 4, 1))
+        PY = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
         If PY = "a" Then
             Dim h As Integer
             ' VB Collection indexes start at 1, hence 1 To Count. An empty list runs no iterations

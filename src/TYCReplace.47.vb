@@ -33,7 +33,7 @@ Partial Module TYCReplace
         Flag = False
         ' Only the fourth character picks the list, so an entry stored under a different key is
         ' never found. Mid returns an empty string when StrIn has fewer than four characters.
-        Select Case GetPY_Word(Mid(StrIn, 4, 1))
+        Select Case LCase(GetPY_Word(Mid(StrIn, 4, 1)))
             Case "a"
                 ' Collection indexes start at 1. An empty list skips the loop and leaves Flag
                 ' False.
