@@ -1,4 +1,3 @@
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 Partial Module TYCReplace
     Public CHR_COMMA As String = ","
     Public CHECK_CSV_DOUHAO As String = ","
