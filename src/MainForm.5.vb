@@ -104,7 +104,7 @@ Partial Public Class MainForm
             Me.Text = SoftName & " V" & PublicData.Ver & "_"
         End If
         db.CursorLocation = 3
-        db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\SendEmail\" & ComboBox1.Text & "")
+        db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\Tasks\" & ComboBox1.Text & ".dll")
         For i = 0 To checknum - 1
             Application.DoEvents()
             dbr.Open("select * from SendEmail where id=" & CStr(CInt(PublicData.DataIds(checkid(i) + 1))), db, 3, 3)

@@ -61,8 +61,18 @@ Public Module PublicData
         Thread.Sleep(dwMilliseconds)
     End Sub
 
+    ''' <summary>
+    ''' Hands lpFile to the desktop's opener (xdg-open). Answers as ShellExecute does: above 32 when
+    ''' started, 2 (file not found) when there is nothing to open or no opener.
+    ''' </summary>
     Public Function ShellExecute(ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
-        Return 0
+        If lpFile = "" Then Return 2
+        Try
+            Process.Start(New ProcessStartInfo("xdg-open", """" & lpFile & """") With {.UseShellExecute = False})
+            Return 33
+        Catch
+            Return 2
+        End Try
     End Function
 
     Public Function SendMessage(ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer

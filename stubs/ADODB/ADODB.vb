@@ -118,12 +118,13 @@ Namespace ADODB
         Default Public ReadOnly Property Item(ByVal Index As Object) As Field
             Get
                 If TypeOf Index Is String Then Return New Field(Owner, Owner.ColumnName(CStr(Index)))
-                Return New Field(Owner, Owner.Table.Columns(CInt(Index)).ColumnName)
+                ' The row id column the stand-in adds (first) is not one of the query's fields.
+                Return New Field(Owner, Owner.Table.Columns(CInt(Index) + Owner.Table.Columns.Count - Count).ColumnName)
             End Get
         End Property
         Public ReadOnly Property Count As Integer
             Get
-                Return Owner.Table.Columns.Count
+                Return Owner.Table.Columns.Count - If(Owner.Table.Columns.Contains(Recordset.RowIdColumn), 1, 0)
             End Get
         End Property
     End Class
@@ -135,7 +136,7 @@ Namespace ADODB
         Private Pos As Integer
         Private NewRow As Dictionary(Of String, Object)
         Private Dirty As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        Private Const RowIdColumn As String = "__adodb_rowid"
+        Friend Const RowIdColumn As String = "__adodb_rowid"
 
         Public Sub Open(ByVal Source As Object, ByVal ActiveConnection As Object, Optional ByVal CursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly, Optional ByVal LockType As LockTypeEnum = LockTypeEnum.adLockReadOnly, Optional ByVal Options As Integer = -1)
             Conn = ActiveConnection
