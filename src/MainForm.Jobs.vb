@@ -24,7 +24,7 @@ Partial Public Class MainForm
         ListView2.View = View.Details
         ListView2.FullRowSelect = True
         For i = 0 To dbr.Fields.Count - 1
-            ListView2.Columns.Add(dbr.Fields(i).Name, If(i = 0, 60, 150))
+            ListView2.Columns.Add(dbr.Fields(i).Name, If(i = 0, 60, 250))
         Next
         PublicData.DataIds = New Collection
         For n = 1 To (page - 1) * PageSize
