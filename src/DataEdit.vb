@@ -24,7 +24,7 @@ Public Class DataEdit
         Button4_Click(sender, e)
 
         Con.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        Con.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & DataBaseName & ";Persist Security Info=False")
+        Con.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\database\" & DataBaseName & ";Persist Security Info=False")
         ' Cursor type 3 is adOpenStatic and lock type 3 is adLockOptimistic, which allows Update.
         Rs.Open("select * from tb2 where ID = " & Edit_Id, Con, 3, 3)
 

@@ -34,6 +34,8 @@ Module LLRelete
                     ' Links already taken are found by substring search in the "||"-joined
                     ' choices, so a link contained in an earlier pick also counts as taken.
                     If InStr(strChoice, PublicData.LLAddUrl.Items(rndNum)) = 0 Then
+                        ' Each unused pick is judged afresh against the blacklist.
+                        FoundBlackList = True
                         ' A blacklist made only of separators accepts the first unused pick.
                         If BlackList.Replace("|", "") = "" Then Exit Do
                         Dim j As Integer

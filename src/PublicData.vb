@@ -44,15 +44,20 @@ Public Module PublicData
     Public DataIds As New Collection
 
     ' Link wheel licence and its database.
-    Public LevelFile As String = ""
+    ' LevelFile is the link wheel's key file beside the program; LevelNum1-3 are fillers stripped
+    ' from its text. write and yonghu are the licence host's answers to a=canshu (trial over) and
+    ' a=yonghu (full user).
+    Public LevelFile As String = "\System\Level.key"
     Public LevelNum1 As String = ""
     Public LevelNum2 As String = ""
     Public LevelNum3 As String = ""
-    Public write As String = ""
-    Public yonghu As String = ""
+    Public write As String = "canshu"
+    Public yonghu As String = "yonghu"
+    ' cnusr & program folder & database opens the link wheel database (highpower).
     Public cnusr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
-    Public database As String = ""
-    Public DataBaseName As String = ""
+    Public database As String = "\database\LianLun.mdb"
+    ' The link wheel database's file name under database\ (关键词列表, highpower, tb2).
+    Public DataBaseName As String = "LianLun.mdb"
 
     Public Const WM_KEYDOWN As Integer = &H100
     Public Const WM_KEYUP As Integer = &H101
@@ -65,7 +70,15 @@ Public Module PublicData
         Return 0
     End Function
 
+    ''' <summary>
+    ''' Delivers a key message to the control whose handle is hwnd: releasing the space key
+    ''' (WM_KEYUP, 32) on a button clicks it, as Windows does. The click runs on the control's thread.
+    ''' </summary>
     Public Function SendMessage(ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+        Dim c As Control = Control.FromHandle(New IntPtr(hwnd))
+        If c Is Nothing OrElse wMsg <> WM_KEYUP OrElse wParam <> 32 OrElse Not TypeOf c Is ButtonBase Then Return 0
+        Dim click As MethodInvoker = Sub() GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
+        If c.InvokeRequired Then c.Invoke(click) Else click()
         Return 0
     End Function
 End Module

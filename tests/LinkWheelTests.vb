@@ -1,0 +1,130 @@
+Imports System.Net
+Imports System.Threading
+
+Public Class LinkWheelTests
+    Private Shared ReadOnly AppDir As String = My.Application.Info.DirectoryPath
+
+    ' Saves rows through LianLunSet's own save button, reads them back through ReadSet, and
+    ' reloads the list with Button7.
+    <Fact>
+    Public Sub SettingsSaveAndReadBack()
+        Dim f As New LianLunSet
+        Try
+            f.Show()
+            f.ListView1.Items.Clear()
+            f.ListView1.Items.Add(New ListViewItem(New String() {"http://127.0.0.1:1/a.txt#a", "href=""|""", "<title>|</title>", "{自身地址}", "30", "ad-bad"}))
+            f.ListView1.Items.Add(New ListViewItem(New String() {"http://127.0.0.1:1/b.txt#b", "<li>|</li>", "<h1>|</h1>", "<a href=""{自身地址}"">{标题内容}</a>", "7", ""}))
+            f.Button6.PerformClick()
+            ReadLianLunSet()
+            Assert.Equal(2, PublicData.LLUrl.Count)
+            Assert.Equal("http://127.0.0.1:1/b.txt#b", PublicData.LLUrl(2))
+            Assert.Equal("href=""〖关键〗""", PublicData.LLHerfRules(1))
+            Assert.Equal("<h1>〖关键〗</h1>", PublicData.LLTitleRules(2))
+            Assert.Equal("<a href=""{自身地址}"">{标题内容}</a>", PublicData.LLUrlFormat(2))
+            Assert.Equal("7", PublicData.LLDays(2))
+            Assert.Equal("ad-bad", PublicData.LLBlackList(1))
+            f.ListView1.Items.Clear()
+            f.Button7.PerformClick()
+            Assert.Equal(2, f.ListView1.Items.Count)
+            Assert.Equal("<li>|</li>", f.ListView1.Items(1).SubItems(1).Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' The engine fetches two listing pages, keeps the links its rule finds minus the blacklist,
+    ' and its workers add each page's title to 关键词列表; LLStop ends it.
+    <Fact>
+    Public Sub EngineAddsLinksMinusBlacklist()
+        Dim port As Integer = 18000 + New Random().Next(1000)
+        Dim listener As New HttpListener
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        Dim server As New Thread(Sub() Serve(listener))
+        server.IsBackground = True
+        server.Start()
+        Dim fmt As String = "<a href=""{自身地址}"">{标题内容}</a>"
+        File.WriteAllText(Path.Combine(AppDir, "System", "LianLun.xml"), "<LianLun><LLSetStr>" & Global.System.Security.SecurityElement.Escape(
+            "http://127.0.0.1:" & port & "/list1.txt#a[|]href=""〖关键〗""[|]<title>〖关键〗</title>[|]" & fmt & "[|]30[|]ad-[||]" &
+            "http://127.0.0.1:" & port & "/list2.txt#b[|]href=""〖关键〗""[|]<title>〖关键〗</title>[|]" & fmt & "[|]30[|] ") & "</LLSetStr></LianLun>")
+        Dim con As New ADODB.Connection
+        con.Open("Data Source=" & Path.Combine(AppDir, "database", DataBaseName))
+        con.Execute("DELETE FROM 关键词列表")
+        Dim engine As New LianLunEngine
+        PublicData.LLStop = False
+        Dim td As New Thread(AddressOf engine.TdLLMain)
+        td.Start()
+        Dim rows As New List(Of String)
+        Dim deadline As Date = Now.AddSeconds(60)
+        While rows.Count < 3 And Now < deadline
+            Thread.Sleep(500)
+            rows.Clear()
+            Dim rs As ADODB.Recordset = con.Execute("select * from 关键词列表")
+            While Not rs.EOF
+                rows.Add(rs.Fields("来路关键词").Value & "|" & rs.Fields("删除天数").Value)
+                rs.MoveNext()
+            End While
+        End While
+        PublicData.LLStop = True
+        td.Join(10000)
+        listener.Stop()
+        con.Close()
+        rows.Sort()
+        Assert.Equal(New String() {
+            "<a href=""http://127.0.0.1:" & port & "/p1/"">Page p1</a>|30",
+            "<a href=""http://127.0.0.1:" & port & "/p2/"">Page p2</a>|30",
+            "<a href=""http://127.0.0.1:" & port & "/q1/"">Page q1</a>|30"}, rows.ToArray())
+        Assert.False(td.IsAlive)
+    End Sub
+
+    ' list1 links p1, p2 and a blacklisted ad1; list2 links q1 and p1 again. Every other path is
+    ' a page titled after its name.
+    Private Shared Sub Serve(ByVal listener As HttpListener)
+        Try
+            While listener.IsListening
+                Dim ctx As HttpListenerContext = listener.GetContext()
+                Dim p As String = ctx.Request.Url.AbsolutePath.Trim("/"c)
+                Dim body As String
+                If p = "list1.txt" Then
+                    body = "<a href=""p1"">1</a><a href=""ad1"">ad</a><a href=""p2"">2</a>"
+                ElseIf p = "list2.txt" Then
+                    body = "<a href=""q1"">1</a><a href=""p1"">again</a>"
+                Else
+                    body = "<html><title>Page " & p & "</title></html>"
+                End If
+                Dim b() As Byte = Text.Encoding.UTF8.GetBytes(body)
+                ctx.Response.ContentType = "text/html; charset=utf-8"
+                ctx.Response.OutputStream.Write(b, 0, b.Length)
+                ctx.Response.Close()
+            End While
+        Catch
+        End Try
+    End Sub
+
+    ' RefeshLLUrl takes LLUrlTable's links (a timed one only within its days), GetLLUrlByNum picks
+    ' distinct ones minus the blacklist, and LLContentDeal_M places them in the text.
+    <Fact>
+    Public Sub LinksFromTableIntoContent()
+        Dim con As New ADODB.Connection
+        con.Open("Data Source=" & Path.Combine(AppDir, "database", "ProductsDb.mdb"))
+        con.Execute("DELETE FROM LLUrlTable")
+        For Each w As String In {"<a href=""http://one/"">1</a>", "<a href=""http://two/"">2</a>", "<a href=""http://bad/"">3</a>"}
+            con.Execute("INSERT INTO LLUrlTable (Web, Rnd, LastTiming) VALUES ('" & w & "', 0, 0)")
+        Next
+        con.Execute("INSERT INTO LLUrlTable (Web, Rnd, LastTiming, DeadTimeLimit) VALUES ('<a href=""http://near/"">4</a>', 0, 30, '" & Now.AddDays(10).ToString("yyyy-MM-dd HH:mm:ss") & "')")
+        con.Execute("INSERT INTO LLUrlTable (Web, Rnd, LastTiming, DeadTimeLimit) VALUES ('<a href=""http://far/"">5</a>', 0, 30, '" & Now.AddDays(100).ToString("yyyy-MM-dd HH:mm:ss") & "')")
+        con.Close()
+        LLRelete.RefeshLLUrl()
+        Assert.Equal(4, PublicData.LLAddUrl.Items.Count)
+        Dim picked() As String = LLRelete.GetLLUrlByNum(3, "bad|")
+        Array.Sort(picked)
+        Assert.Equal(New String() {"<a href=""http://near/"">4</a>", "<a href=""http://one/"">1</a>", "<a href=""http://two/"">2</a>"}, picked)
+        Dim src As String = "第一段，第二段。§第三段！"
+        Dim result As String = LLRelete.LLContentDeal_M(src, "kw", 2, 2, "bad|near")
+        Assert.Equal(2, (result.Length - result.Replace("</td></tr>", "").Length) \ "</td></tr>".Length)
+        Assert.Contains("http://one/", result)
+        Assert.Contains("http://two/", result)
+        Assert.DoesNotContain("§", result)
+        Assert.Equal(src.Replace("§", ""), Text.RegularExpressions.Regex.Replace(result, "</td><td.*?</td></tr><tr><td[^>]*>", ""))
+    End Sub
+End Class
