@@ -1,5 +1,4 @@
 ' The tests (assembly Tests) call the program's modules, which are Friend.
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 
 ''' <summary>Link wheel database names and the record DataEdit edits.</summary>
 Public Module LianLunData
