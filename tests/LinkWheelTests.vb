@@ -59,7 +59,8 @@ Public Class LinkWheelTests
         While rows.Count < 3 And Now < deadline
             Thread.Sleep(500)
             rows.Clear()
-            Dim rs As ADODB.Recordset = con.Execute("select * from 关键词列表")
+            Dim rs As New ADODB.Recordset
+            rs.Open("select * from 关键词列表", con)
             While Not rs.EOF
                 rows.Add(rs.Fields("来路关键词").Value & "|" & rs.Fields("删除天数").Value)
                 rs.MoveNext()
