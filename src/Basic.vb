@@ -105,10 +105,10 @@ B:      regexObj = Nothing
         Dim Ens As String = "http://|ed2k://|.html|.htm|.shtm|.php|.shtml|.asp|.aspx|.jsp|" & UCase("lorbeRio.com")
         Dim CheckCode() As String = Split(Ens, "|")
         Dim Count As Integer
-        CheckTrueUrl = True
+        CheckTrueUrl = False
         For Count = 0 To UBound(CheckCode)
             If InStr(LCase(UrlIn), CheckCode(Count)) <> 0 Then
-                CheckTrueUrl = False
+                CheckTrueUrl = True
                 Exit Function
             End If
         Next Count

@@ -38,7 +38,7 @@ Module CollectContent
         For j = 0 To UBound(PagingContentAr)
             For i = 0 To RowNum
                 '分解处理，并以一定规则连接
-                TagsLimitAr = Split(ContentTagsArC(i), "@=@")
+                TagsLimitAr = Split(ContentTagsArC(i), "[|]")
                 TagsNameAr(i) = TagsLimitAr(0)
                 ' TotalStr is passed by reference, so a rule with its delete flag (field 9) set
                 ' cuts its matched block out of PagingContentAr(j). Every later rule on the same
@@ -193,7 +193,7 @@ Module CollectContent
         For j = 0 To UBound(PagingContentAr)
             For i = 0 To RowNum
                 '分解处理，并以一定规则连接
-                TagsLimitAr = Split(ContentTagsArC(i), "@=@")
+                TagsLimitAr = Split(ContentTagsArC(i), "[|]")
                 TagsNameAr(i) = TagsLimitAr(0)
                 TagsDataAr(i) = GetTagsContent(TagsLimitAr(1), TagsLimitAr(2), PagingContentAr(j), CollectUrl, True, TagsLimitAr(3), TagsLimitAr(4), TagsLimitAr(5), TagsLimitAr(9), TagsLimitAr(10))
                 '处理内容
@@ -286,6 +286,8 @@ Module CollectContent
         End If
         '分析页面链接
         GetPagingContent = GetHrefByRules(LinkStartC, LinkEndC, PagingStr, BasicUrl, False)
+        ' A page without paging links is a single page.
+        If GetPagingContent Is Nothing Then Return New String() {StrIn}
 
         '逐一采集分页内容
         If GetPagingContent Is Nothing = False Then
@@ -558,11 +560,11 @@ Module CollectContent
         Try
             ' ALTER fails both when the table is missing and when ExtractContent already exists.
             ' Either way CREATE TABLE runs, and an exception from it is not caught here.
-            Adb.Execute("ALTER Table CollectTable_Data_5_10 ADD COLUMN ExtractContent MEMO")
+            Adb.Execute("ALTER Table PubData ADD COLUMN ExtractContent MEMO")
         Catch ex As Exception
             ' These are the fixed columns CollSaveData writes; rule columns are added by
             ' CheckFieldsName.
-            Adb.Execute("CREATE TABLE CollectTable_Data_5_10 (ID AUTOINCREMENT,DataClass Integer,CollectUrl Memo,CollectDate DateTime,Content Memo,InfoOutHref Memo,ClassIDUrl Memo,InfoTitle Memo,IsRead YesNo,TimeOut Integer,IsAuditing YesNo,Passport Memo,GroupName Memo,ListCharSetIndex Integer,NewsSource Memo,NewsContent Memo,IsImport YesNo,ImportHref Memo,IsPhoto YesNo,TimeOutRule Memo,CollectSeed Memo,RelateKeyWord Memo,CollectKeyWord Memo,ExtractContent Memo)")
+            Adb.Execute("CREATE TABLE PubData (ID AUTOINCREMENT,DataClass Integer,CollectUrl Memo,CollectDate DateTime,Content Memo,InfoOutHref Memo,ClassIDUrl Memo,InfoTitle Memo,IsRead YesNo,TimeOut Integer,IsAuditing YesNo,Passport Memo,GroupName Memo,ListCharSetIndex Integer,NewsSource Memo,NewsContent Memo,IsImport YesNo,ImportHref Memo,IsPhoto YesNo,TimeOutRule Memo,CollectSeed Memo,RelateKeyWord Memo,CollectKeyWord Memo,ExtractContent Memo)")
         End Try
     End Sub
     '检查添加字段
@@ -571,7 +573,7 @@ Module CollectContent
         Try
             ' "]" is stripped so the name cannot close the bracketed identifier early. Every
             ' failure, including an existing column, is ignored, and new columns are always MEMO.
-            Adb.Execute("ALTER Table CollectTable_Data_5_10 ADD COLUMN [" & Replace(FiledsName, "]", "") & "] MEMO")
+            Adb.Execute("ALTER Table PubData ADD COLUMN [" & Replace(FiledsName, "]", "") & "] MEMO")
         Catch ex As Exception
 
         End Try

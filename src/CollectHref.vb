@@ -38,7 +38,7 @@ Module CollectHref
         Application.DoEvents()
 
         PageCharSetC = GetSiteCharset(ListCharSetIndexC)
-        If PageCharSetC = "自动" Then PageCharSetC = GetCharSetAuto(PageUrlInC)
+        If PageCharSetC = "All" Then PageCharSetC = GetCharSetAuto(PageUrlInC)
 
         ' HttpTypeC values other than 1 or 2 leave the source empty, so no links are found.
         If HttpTypeC = 1 Then
@@ -80,11 +80,12 @@ Module CollectHref
             TotalListUrls = New Collection
             ListAfterMustUrls = New Collection
 
-            TempSVUrlArr = GetHrefByRules("<TABLE", "</TABLE>", PageSourceC, PageUrlTemp, False)
+            ' Each link is the href of an anchor, cut from the upper-cased source.
+            TempSVUrlArr = GetHrefByRules("<A +HREF=""", """", PageSourceC, PageUrlTemp, False)
 
             If MustContentStrC <> "" Then
                 For i = 0 To UBound(TempSVUrlArr)
-                    ' Table links are cut from upper-cased source, so the required words are
+                    ' Links are cut from upper-cased source, so the required words are
                     ' upper-cased to match.
                     If MustContent(TempSVUrlArr(i), UCase(MustContentStrC)) = True Then
                         TotalListUrls.Add(TempSVUrlArr(i))

@@ -30,16 +30,57 @@ Public Module Commen
         Return Encoding.UTF8.GetString(Convert.FromBase64String(If(s, "")))
     End Function
 
+    ''' <summary>
+    ''' Turns a cookie string as a browser shows it ("a=1; b=2") into cookies for the host of url.
+    ''' A pair that is not name=value, or a url that is not absolute, is left out.
+    ''' </summary>
     Public Function CookieStrToContainer(ByVal cookieStr As String, ByVal url As String) As CookieContainer
-        Return New CookieContainer
+        On Error Resume Next
+        Dim Container As New CookieContainer
+        Dim Site As Uri = Nothing
+        Uri.TryCreate(url, UriKind.Absolute, Site)
+        If Site Is Nothing Or cookieStr = "" Then Return Container
+        For Each Pair As String In Split(cookieStr, ";")
+            If InStr(Pair, "=") > 1 Then
+                Container.Add(New Cookie(Trim(Split(Pair, "=")(0)), Trim(Mid(Pair, InStr(Pair, "=") + 1)), "/", Site.Host))
+            End If
+        Next
+        Return Container
     End Function
 
+    ''' <summary>
+    ''' Fetches url and answers its character set: the charset of the Content-Type header, else
+    ''' the one a meta tag names, else utf-8 (also when the page cannot be fetched).
+    ''' </summary>
     Public Function GetCharSetAuto(ByVal url As String) As String
+        On Error Resume Next
+        Dim Found As String = ""
+        Dim Request As HttpWebRequest = WebRequest.Create(url)
+        Request.Timeout = 15000
+        Request.UserAgent = PublicData.UserAgent
+        Dim Response As HttpWebResponse = Request.GetResponse()
+        If InStr(LCase(Response.ContentType), "charset") <> 0 Then Found = Response.CharacterSet
+        If Found = "" Then
+            Dim Buffer As New IO.MemoryStream
+            Response.GetResponseStream().CopyTo(Buffer)
+            Dim Head As String = Encoding.GetEncoding("iso-8859-1").GetString(Buffer.ToArray())
+            Found = RegularExpressions.Regex.Match(Head, "<meta[^>]+charset\s*=\s*[""']?([\w-]+)", RegularExpressions.RegexOptions.IgnoreCase).Groups(1).Value
+        End If
+        Response.Close()
+        ' Only a name this runtime can decode is answered.
+        If Found <> "" AndAlso Encoding.GetEncoding(Found) IsNot Nothing Then Return Found
         Return "utf-8"
     End Function
 
+    ''' <summary>
+    ''' The character set at a position of the charset list PublicData.CharSet (read from
+    ''' 自律对话字符集.txt; position 0 is its first line, as the combo filled from CharSet.txt counts).
+    ''' The first entry is "All", on which the callers detect the charset with GetCharSetAuto.
+    ''' Out of range gives "".
+    ''' </summary>
     Public Function GetSiteCharset(ByVal index As Integer) As String
-        Return "utf-8"
+        If index < 0 Or index >= PublicData.CharSet.Count Then Return ""
+        Return PublicData.CharSet(index + 1)
     End Function
 
     ''' <summary>Writes a line to the operation log from any thread.</summary>

@@ -150,7 +150,7 @@ Module GetTotalUrl
         If LCase(Left(PrimitiveUrl, 7)) = "http://" Then
             Href = Replace(PrimitiveUrl, "http://", "$1")
         ElseIf Left(PrimitiveUrl, 1) = "/" Then
-            Href = GetWebSiteArray(0) & PrimitiveUrl
+            Href = GetWebSiteArray(0) & "//" & GetWebSiteArray(2) & PrimitiveUrl
         ElseIf Left(PrimitiveUrl, 2) = "./" Then
             PrimitiveUrl = Right(PrimitiveUrl, Len(PrimitiveUrl) - 2)
             If Right(ConsultUrl, 1) = "/" Then
@@ -221,6 +221,8 @@ Module GetTotalUrl
             Href = Replace(Href, ":/", "://")
         End If
         Href = Replace(Href, "http//", "http://")
+        ' "$1" above stands for the "http://" the address begins with.
+        Href = Replace(Href, "$1", "http://")
         HrefDeal = Href
     End Function
 

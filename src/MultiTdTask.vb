@@ -348,10 +348,10 @@ Public Class MultiTdTask
                         End If
 
                         ' The charset is detected once, on the first related keyword. After that,
-                        ' SiteCharSet is no longer "auto" and the detected value is reused. The
+                        ' SiteCharSet is no longer "All" and the detected value is reused. The
                         ' probe URL fills the keyword slot with a fixed string, because only the
                         ' page's charset is needed.
-                        If SiteCharSet = "auto" Then
+                        If SiteCharSet = "All" Then
                             Dim TempUrl As String
                             TempUrl = SpiderURL_T.Replace("[!seedkey]", 1 * AllUrlNum_T).Replace("[!relatekey]", "36254xyzabc8154")
                             SiteCharSet = GetCharSetAuto(TempUrl)
@@ -455,13 +455,12 @@ Public Class MultiTdTask
 
             If ContentTagsAr_T IsNot Nothing Then
                 For Urlid_1 = 0 To UBound(ContentTagsAr_T)
-                    ' Split with no delimiter splits on spaces. The first word of each content tag
-                    ' is used as the field name.
-                    CheckFieldsName(cc, Split(ContentTagsAr_T(Urlid_1))(0))
+                    ' The first "[|]" column of each content tag is its name, used as the field name.
+                    CheckFieldsName(cc, Split(ContentTagsAr_T(Urlid_1), "[|]")(0))
                 Next
             End If
-            ' TablePre & "Data" is a different table from PubData, which the backlog count and the
-            ' publish phase read. The recordset is opened static (3) with optimistic locking (3).
+            ' TablePre & "Data" is PubData, which the backlog count and the publish phase read. The
+            ' recordset is opened static (3) with optimistic locking (3).
             rs.Open("Select *  from " & TablePre & "Data", cc, 3, 3)
 
 

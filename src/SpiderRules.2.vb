@@ -74,21 +74,21 @@ Partial Public Class SpiderRules
         AddTags.TextBox5.Text = ListView2.Items(jt).SubItems(5).Text
         AddTags.CheckBox2.Checked = ListView2.Items(jt).SubItems(6).Text
         If ListView2.Items(jt).SubItems(7).Text <> "" Then
-            tmp = Split(ListView2.Items(jt).SubItems(7).Text, "|||")
+            tmp = Split(ListView2.Items(jt).SubItems(7).Text, "@@@")
             For i = 0 To UBound(tmp)
                 AddTags.ListBox1.Items.Add(tmp(i))
             Next
         End If
         If ListView2.Items(jt).SubItems(8).Text <> "" Then
-            tmp1 = Split(ListView2.Items(jt).SubItems(8).Text, ";;;")
+            tmp1 = Split(ListView2.Items(jt).SubItems(8).Text, "@@@")
             For i = 0 To UBound(tmp1)
                 AddTags.ListBox2.Items.Add(tmp1(i))
 
             Next
         End If
         AddTags.CheckBox3.Checked = ListView2.Items(jt).SubItems(9).Text
-        AddTags.TextBox6.Text = Split(ListView2.Items(jt).SubItems(10).Text, "@@@")(0)
-        AddTags.TextBox7.Text = Split(ListView2.Items(jt).SubItems(10).Text, "@@@")(1)
+        AddTags.TextBox6.Text = Split(ListView2.Items(jt).SubItems(10).Text, "@,@")(0)
+        AddTags.TextBox7.Text = Split(ListView2.Items(jt).SubItems(10).Text, "@,@")(1)
 
         [AddTags].Text = "xxx"
         AddTags.ShowInTaskbar = 0
@@ -291,8 +291,8 @@ Partial Public Class SpiderRules
             End If
         End If
 
-        If Button6.Text = "添加模块" Then
-            If Dir(My.Application.Info.DirectoryPath & "\Temp\Moudle\" + TextBox1.Text + ".ini", vbNormal) <> "" Then
+        If Button6.Text <> "修改" Then
+            If Dir(My.Application.Info.DirectoryPath & "\SpiderRules\" + TextBox1.Text + ".xml", vbNormal) <> "" Then
 
                 Dim WLL As Integer
                 WLL = MsgBox("已经存在同名的模块，是否要覆盖原来模块？", vbQuestion + vbYesNo)
@@ -317,7 +317,7 @@ Partial Public Class SpiderRules
             End If
 
 
-        ElseIf Button6.Text = "修改模块" Then
+        ElseIf Button6.Text = "修改" Then
 
             SaveMoudle()
 

@@ -18,86 +18,87 @@ Partial Public Class SpiderRules
         ' Saving under a name that already exists overwrites that rule file, because the file is
         ' named after TextBox1.
         On Error Resume Next
-        Dim xmldoc As New XmlTextWriter(My.Application.Info.DirectoryPath & "\爬虫\" & TextBox1.Text & ".Xml", Nothing)
+        IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\SpiderRules")
+        Dim xmldoc As New XmlTextWriter(My.Application.Info.DirectoryPath & "\SpiderRules\" & TextBox1.Text & ".xml", Nothing)
         xmldoc.WriteStartDocument()
         xmldoc.Formatting = Formatting.Indented
-        xmldoc.WriteStartElement("Root")
+        xmldoc.WriteStartElement("SpiderRuleSet")
         xmldoc.WriteComment("规则目录")
-        xmldoc.WriteElementString("TbName", TextBox1.Text)
+        xmldoc.WriteElementString("SpiderRuleName", TextBox1.Text)
         xmldoc.WriteComment("查找来源")
-        xmldoc.WriteElementString("SearUrl", TextBox2.Text)
+        xmldoc.WriteElementString("ListUrl", TextBox2.Text)
         xmldoc.WriteComment("开始页码")
-        xmldoc.WriteElementString("StartNum", TextBox3.Text)
+        xmldoc.WriteElementString("StartPN", TextBox3.Text)
         xmldoc.WriteComment("结束页码")
-        xmldoc.WriteElementString("EndNum", TextBox4.Text)
+        xmldoc.WriteElementString("EndPN", TextBox4.Text)
         xmldoc.WriteComment("页面增量")
-        xmldoc.WriteElementString("PageInc", TextBox5.Text)
+        xmldoc.WriteElementString("PNSpace", TextBox5.Text)
         xmldoc.WriteComment("页面编码")
         ' This stores the index of the encoding, not its text, so reloading the rule depends on
         ' ComboBox1 keeping the same item order.
-        xmldoc.WriteElementString("CodeText", ComboBox1.SelectedIndex)
+        xmldoc.WriteElementString("ListCharSetIndex", ComboBox1.SelectedIndex)
         xmldoc.WriteComment("自动编码")
         ' The Boolean is written as the text "True" or "False".
-        xmldoc.WriteElementString("AutoCode", CheckBox4.Checked)
+        xmldoc.WriteElementString("DoHrefDirect", CheckBox4.Checked)
         xmldoc.WriteComment("采集模式")
-        ' If neither radio button is checked, no CaijiMode element is written at all.
+        ' 1 is block mode and 2 link markers, as the readers take them. If neither radio button is
+        ' checked, no HrefComeType element is written at all.
         If RadioButton2.Checked Then
-            xmldoc.WriteElementString("CaijiMode", "block")
+            xmldoc.WriteElementString("HrefComeType", "1")
         ElseIf RadioButton1.Checked Then
-            xmldoc.WriteElementString("CaijiMode", "href")
+            xmldoc.WriteElementString("HrefComeType", "2")
         End If
         xmldoc.WriteComment("开始标记")
-        xmldoc.WriteElementString("StartMarks", TextBox8.Text)
+        xmldoc.WriteElementString("MustContentStr", TextBox8.Text)
         xmldoc.WriteComment("结束标记")
-        xmldoc.WriteElementString("EndMarks", TextBox9.Text)
+        xmldoc.WriteElementString("MustNotContentStr", TextBox9.Text)
         xmldoc.WriteComment("开始标记")
-        xmldoc.WriteElementString("StartHref", TextBox10.Text)
+        xmldoc.WriteElementString("ListUrlStratStr", TextBox10.Text)
         xmldoc.WriteComment("结束标记")
-        xmldoc.WriteElementString("EndHref", TextBox11.Text)
+        xmldoc.WriteElementString("ListUrlEndStr", TextBox11.Text)
         xmldoc.WriteComment("开始标记")
-        xmldoc.WriteElementString("StartCon", TextBox6.Text)
+        xmldoc.WriteElementString("PageRangeStrat", TextBox6.Text)
         xmldoc.WriteComment("结束标记")
-        xmldoc.WriteElementString("EndCon", TextBox7.Text)
+        xmldoc.WriteElementString("PageRangeEnd", TextBox7.Text)
         xmldoc.WriteComment("请求类型")
-        ' As with CaijiMode, RequestType is left out when neither RadioButton3 nor RadioButton4 is
-        ' checked.
+        ' 1 is Get and 2 Post. As with HrefComeType, HttpType is left out when neither RadioButton3
+        ' nor RadioButton4 is checked.
         If RadioButton3.Checked Then
-            xmldoc.WriteElementString("RequestType", "Get")
+            xmldoc.WriteElementString("HttpType", "1")
         ElseIf RadioButton4.Checked Then
-            xmldoc.WriteElementString("RequestType", "Post")
+            xmldoc.WriteElementString("HttpType", "2")
         End If
         xmldoc.WriteComment("Post项")
-        xmldoc.WriteElementString("PostStr", TextBox13.Text)
+        xmldoc.WriteElementString("HttpPostData", TextBox13.Text)
         xmldoc.WriteComment("Cookie")
-        xmldoc.WriteElementString("Cookie", TextBox12.Text)
+        xmldoc.WriteElementString("HttpCookie", TextBox12.Text)
         xmldoc.WriteComment("Cookie")
-        xmldoc.WriteElementString("Oper", CheckBox5.Checked)
+        xmldoc.WriteElementString("DealExist", CheckBox5.Checked)
         xmldoc.WriteComment("Href替代")
         Dim TempStr As String = ""
         If ListView2.Items.Count > 0 Then
             For i As Integer = 0 To ListView2.Items.Count - 1
-                ' Each row writes eleven fields, each ending in "|", with no separate row marker.
-                ' A reader has to split the text into groups of eleven, and every row must have at
-                ' least eleven subitems.
-                TempStr &= ListView2.Items(i).SubItems(0).Text & "|" & ListView2.Items(i).SubItems(1).Text & "|" & ListView2.Items(i).SubItems(2).Text & "|" & ListView2.Items(i).SubItems(3).Text & "|" & ListView2.Items(i).SubItems(4).Text & "|" & ListView2.Items(i).SubItems(5).Text & "|" & ListView2.Items(i).SubItems(6).Text & "|" & ListView2.Items(i).SubItems(7).Text & "|" & ListView2.Items(i).SubItems(8).Text & "|" & ListView2.Items(i).SubItems(9).Text & "|" & ListView2.Items(i).SubItems(10).Text & "|"
+                ' Each row writes its eleven fields separated by "[|]" and ends in "[||]", the row
+                ' separator; every row must have at least eleven subitems.
+                TempStr &= ListView2.Items(i).SubItems(0).Text & "[|]" & ListView2.Items(i).SubItems(1).Text & "[|]" & ListView2.Items(i).SubItems(2).Text & "[|]" & ListView2.Items(i).SubItems(3).Text & "[|]" & ListView2.Items(i).SubItems(4).Text & "[|]" & ListView2.Items(i).SubItems(5).Text & "[|]" & ListView2.Items(i).SubItems(6).Text & "[|]" & ListView2.Items(i).SubItems(7).Text & "[|]" & ListView2.Items(i).SubItems(8).Text & "[|]" & ListView2.Items(i).SubItems(9).Text & "[|]" & ListView2.Items(i).SubItems(10).Text & "[||]"
             Next
-            If TempStr.EndsWith("|") Then
-                TempStr = LSet(TempStr, TempStr.Length - 3)
+            If TempStr.EndsWith("[||]") Then
+                TempStr = LSet(TempStr, TempStr.Length - 4)
             End If
         End If
-        xmldoc.WriteElementString("HrefRegex", TempStr)
+        xmldoc.WriteElementString("ContentTagsAr", TempStr)
         xmldoc.WriteComment("域名")
-        xmldoc.WriteElementString("Netloc", TextBox14.Text)
+        xmldoc.WriteElementString("PagingStart", TextBox14.Text)
         xmldoc.WriteComment("解析")
-        xmldoc.WriteElementString("NetIP", TextBox15.Text)
+        xmldoc.WriteElementString("PagingEnd", TextBox15.Text)
         xmldoc.WriteComment("服务器")
-        xmldoc.WriteElementString("Server", TextBox16.Text)
+        xmldoc.WriteElementString("LinkStart", TextBox16.Text)
         xmldoc.WriteComment("语言")
-        xmldoc.WriteElementString("SoftPower", TextBox18.Text)
+        xmldoc.WriteElementString("LinkEnd", TextBox18.Text)
         xmldoc.WriteComment("IIs启用")
-        xmldoc.WriteElementString("IisEnable", CheckBox1.Checked)
+        xmldoc.WriteElementString("DisSeedUrl", CheckBox1.Checked)
         xmldoc.WriteComment("MacAddress")
-        xmldoc.WriteElementString("MacAddress", TextBox17.Text)
+        xmldoc.WriteElementString("PagingConnect", TextBox17.Text)
         xmldoc.WriteElementString("Ver", ToBase64(Ver))
         xmldoc.Close()
     End Sub
@@ -185,8 +186,8 @@ Partial Public Class SpiderRules
         Dim ii As Integer
         If CheckBox4.Checked = False Then
             ' Only one page is fetched here, with the page token set to start page × increment.
-            ' For example, start 2 and increment 10 fetch "%[page]" = 20.
-            Dim Sear As String = TextBox2.Text.Replace("%[page]", CInt(TextBox3.Text) * CLng(TextBox5.Text))
+            ' For example, start 2 and increment 10 fetch "[!page]" = 20.
+            Dim Sear As String = TextBox2.Text.Replace("[!page]", CInt(TextBox3.Text) * CLng(TextBox5.Text))
             Dim OneChar As String = ComboBox1.Text
             ' The "自动识别" choice is turned into a real charset for Sear before the request.
             If OneChar = "自动识别" Then
@@ -241,7 +242,7 @@ Partial Public Class SpiderRules
                 GetBody = GetBody.Replace(Chr(32), "")
                 Dim ItemArr As New Collection
                 Dim ResultArr As New Collection
-                Dim GetAllSite() As String = CollectHref.GetHrefByRules("<a ", "</a>", GetBody, Sear, False)
+                Dim GetAllSite() As String = CollectHref.GetHrefByRules("<a+href=""", """", GetBody, Sear, False)
                 '第一次筛选
                 If TextBox8.Text <> "" Then
                     ' The first filter keeps only links that pass MustContent with TextBox8. An
@@ -316,7 +317,7 @@ Partial Public Class SpiderRules
             ' to end is listed, each with page × increment. A start greater than the end lists
             ' nothing.
             For ii = CInt(TextBox3.Text) To CInt(TextBox4.Text)
-                Combox.Items.Add(TextBox2.Text.Replace("%[page]", ii * CLng(TextBox5.Text)))
+                Combox.Items.Add(TextBox2.Text.Replace("[!page]", ii * CLng(TextBox5.Text)))
             Next
         End If
     End Sub

@@ -92,6 +92,8 @@ Partial Public Class SpiderRules
 
         WebBrowser1.Document.OpenNew(True)
         WebBrowser1.Document.Write(JsMethod)
+        ' Mono's WebBrowser has no document; the browser form shows the text instead.
+        If WebBrowser1.Document Is Nothing Then IE.TextBox2.Text = JsMethod : IE.Show()
 
         Button11.Enabled = True
     End Sub

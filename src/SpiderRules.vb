@@ -37,10 +37,10 @@ Partial Class SpiderRules
     Friend WithEvents 页码PageNumToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 关键字KeyWordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
-    Private Sub Rules_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Rules_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Me.Dispose()
     End Sub
-    Private Sub Rules_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Rules_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Any failure below, such as a missing CharSet.txt or a bad saved index, is skipped
         ' silently and the remaining steps still run.
         On Error Resume Next
@@ -101,12 +101,12 @@ Partial Class SpiderRules
 
     Private Sub 页码PageNumToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 页码PageNumToolStripMenuItem.Click
         ' The placeholder goes in at the caret and nothing is replaced, e.g. "a.com/list_" with
-        ' the caret at the end becomes "a.com/list_%page%".
-        Me.TextBox2.Text = Me.TextBox2.Text.Insert(Me.TextBox2.SelectionStart, "%page%")
+        ' the caret at the end becomes "a.com/list_[!page]".
+        Me.TextBox2.Text = Me.TextBox2.Text.Insert(Me.TextBox2.SelectionStart, "[!page]")
     End Sub
 
     Private Sub 关键字KeyWordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 关键字KeyWordToolStripMenuItem.Click
-        Me.TextBox2.Text = Me.TextBox2.Text.Insert(Me.TextBox2.SelectionStart, "%keyword%")
+        Me.TextBox2.Text = Me.TextBox2.Text.Insert(Me.TextBox2.SelectionStart, "[!relatekey]")
     End Sub
 
     Private Sub CheckBox4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckedChanged

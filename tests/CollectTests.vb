@@ -1,0 +1,248 @@
+Imports System.Linq
+Imports System.Net
+Imports System.Reflection
+
+''' <summary>Collection rules and collecting, against a small site served on 127.0.0.1.</summary>
+Public Class CollectTests
+    Private Shared ReadOnly Root As String = My.Application.Info.DirectoryPath
+
+    ''' <summary>
+    ''' Two list pages, three articles (the first one in two pages), a link the must-not text
+    ''' "AD_" rejects and navigation links the must text "ART/" rejects. Paths are answered
+    ''' whatever their case, as an IIS site does: block-mode links come out upper-cased.
+    ''' </summary>
+    Private Class Site
+        Implements IDisposable
+        Public ReadOnly Port As Integer
+        Private ReadOnly Listener As New HttpListener
+        Private ReadOnly Pages As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+
+        Public Sub New()
+            Dim Probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+            Probe.Start() : Port = CType(Probe.LocalEndpoint, IPEndPoint).Port : Probe.Stop()
+            Dim Text As String = "这是一段用来凑足长度的正文文字，采集器只收录正文超过一百个字符的文章，所以每一页都要写得足够长才行。"
+            Pages("/list_1.htm") = "<html><body><a href=""list_2.htm"">下一页</a><ul>" &
+                "<li><a href=""art/a1.htm"">一</a></li><li><a href=""art/a2.htm"">二</a></li>" &
+                "<li><a href=""art/ad_promo.htm"">推广</a></li></ul></body></html>"
+            Pages("/list_2.htm") = "<html><body><ul><li><a href=""/art/a3.htm"">三</a></li>" &
+                "<li><a href=""http://127.0.0.1:" & Port & "/art/a2.htm"">二</a></li></ul></body></html>"
+            Pages("/art/a1.htm") = Article("文章一", "第一页" & Text & Text, "<a href=""./a1_2.htm"">2</a>")
+            Pages("/art/a1_2.htm") = Article("文章一", "第二页" & Text & Text, "")
+            Pages("/art/a2.htm") = Article("文章二", "文章二" & Text & Text, "")
+            Pages("/art/a3.htm") = "<html><body><h1>文章三</h1><div id=""content"">文章三" & Text & Text & "</div></body></html>"
+            Pages("/art/ad_promo.htm") = Article("广告", "广告" & Text & Text, "")
+            Listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
+            Listener.Start()
+            Listener.BeginGetContext(AddressOf Answer, Nothing)
+        End Sub
+
+        Private Shared Function Article(ByVal Title As String, ByVal Body As String, ByVal Paging As String) As String
+            Return "<html><head><meta charset=""utf-8""></head><body><h1>" & Title & "</h1><div id=""content"">" & Body &
+                "</div><div class=""pages"">" & Paging & "</div></body></html>"
+        End Function
+
+        Private Sub Answer(ByVal Result As IAsyncResult)
+            Try
+                Dim c As HttpListenerContext = Listener.EndGetContext(Result)
+                Listener.BeginGetContext(AddressOf Answer, Nothing)
+                Dim Page As String = Nothing
+                Pages.TryGetValue(c.Request.Url.AbsolutePath, Page)
+                c.Response.StatusCode = If(Page Is Nothing, 404, 200)
+                c.Response.ContentType = "text/html; charset=utf-8"
+                Dim Body() As Byte = Text.Encoding.UTF8.GetBytes(If(Page, "not found"))
+                c.Response.OutputStream.Write(Body, 0, Body.Length)
+                c.Response.Close()
+            Catch
+            End Try
+        End Sub
+
+        Public Function Url(ByVal Path As String) As String
+            Return "http://127.0.0.1:" & Port & Path
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Listener.Close()
+        End Sub
+    End Class
+
+    ''' <summary>Runs body while message boxes are answered (their texts are gathered) and onTick runs.</summary>
+    Private Shared Function Answering(ByVal body As Action, Optional ByVal onTick As Action = Nothing) As List(Of String)
+        Dim Texts As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.GetType.Name.Contains("MessageBox") Then
+                                       Texts.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                       f.Close()
+                                   End If
+                               Next
+                               If onTick IsNot Nothing Then onTick()
+                           End Sub
+        t.Start()
+        Try
+            body()
+        Finally
+            t.Stop() : t.Dispose()
+        End Try
+        Return Texts
+    End Function
+
+    ''' <summary>The program's default instance of a form (My.Forms), the one its own code uses.</summary>
+    Private Shared Function Shown(Of T As Form)() As T
+        Dim Forms As Object = GetType(SpiderRules).Assembly.GetType("商务营销王.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(Forms.GetType.GetProperty(GetType(T).Name).GetValue(Forms), T)
+    End Function
+
+    Private Shared Sub LoadCharSets()
+        If PublicData.CharSet.Count = 0 Then
+            For Each Line As String In Text.Encoding.UTF8.GetString(My.Resources.Resource1.LianLun).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                PublicData.CharSet.Add(Line)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>Fills the rule editor: block mode, must "ART/", must not "AD_", tags Title and Content, paging.</summary>
+    Private Shared Sub FillRule(ByVal f As SpiderRules, ByVal Name As String, ByVal s As Site)
+        f.TextBox1.Text = Name
+        f.TextBox2.Text = s.Url("/list_[!page].htm")
+        f.TextBox3.Text = "1" : f.TextBox4.Text = "2" : f.TextBox5.Text = "1"
+        f.ComboBox1.SelectedIndex = 2
+        f.RadioButton2.Checked = True
+        f.TextBox8.Text = "ART/" : f.TextBox9.Text = "AD_"
+        f.TextBox14.Text = "<div class=""pages"">" : f.TextBox15.Text = "</div>"
+        f.TextBox16.Text = "href=""" : f.TextBox18.Text = """" : f.TextBox17.Text = "<br>"
+        For Each Tag As String() In {New String() {"Title", "<h1>", "</h1>"}, New String() {"Content", "<div id=""content"">", "</div>"}}
+            Dim t As New AddTags
+            t.Show()
+            t.TextBox1.Text = Tag(0) : t.TextBox2.Text = Tag(1) : t.TextBox3.Text = Tag(2)
+            t.Button1.PerformClick()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RuleIsSavedReadBackAndEditedAgain()
+        Dim Name As String = "规则" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Using s As New Site
+            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            f.Show()
+            FillRule(f, Name, s)
+            Assert.Equal(2, f.ListView2.Items.Count)
+            ' An empty name is refused and nothing is written.
+            f.TextBox1.Text = ""
+            Assert.Contains("软件名称不能为空！", Answering(Sub() f.Button6.PerformClick()))
+            Assert.False(File.Exists(Path.Combine(Root, "SpiderRules", Name & ".xml")))
+            f.TextBox1.Text = Name
+            Assert.Contains("已经保存到根目录！", Answering(Sub() f.Button6.PerformClick()))
+        End Using
+
+        Dim ListUrl As String = "", Must As String = "", MustNot As String = "", a As String = "", b As String = "", c As String = "", d As String = ""
+        Dim Post As String = "", Cookie As String = "", PS As String = "", PE As String = "", LS As String = "", LE As String = "", Dis As String = "", Conn As String = ""
+        Dim StartPN, EndPN, Space, CharIdx, HrefType, HttpType As Integer, Direct, Exist As Boolean
+        Dim Tags() As String = Nothing
+        ReadSet.ReadSpiderRulesSet(Name, ListUrl, StartPN, EndPN, Space, CharIdx, Direct, HrefType, Must, MustNot, a, b, c, d, HttpType, Post, Cookie, Exist, Tags, PS, PE, LS, LE, Dis, Conn)
+        Assert.EndsWith("/list_[!page].htm", ListUrl)
+        Assert.Equal({1, 2, 1, 2, 1, 1}, {StartPN, EndPN, Space, CharIdx, HrefType, HttpType})
+        Assert.Equal({"ART/", "AD_", "<br>", "False"}, {Must, MustNot, Conn, Dis})
+        Assert.Equal(2, Tags.Length)
+        Assert.Equal({"Content", "<div id=""content"">", "</div>", "False"}, Split(Tags(1), "[|]").Take(4).ToArray())
+        Assert.Equal("@,@", Split(Tags(1), "[|]")(10))
+
+        ' Editing (TaskForm's rule list) shows the rule again in the editor.
+        Dim Tf As TaskForm = Shown(Of TaskForm)()
+        Tf.ComboBox1.Items.Add(Name)
+        Dim Seen As String = ""
+        Answering(Sub() ReadSet.EditSpiderRules_ReadSet(Tf.ComboBox1.Items.Count - 1),
+                  Sub()
+                      Dim e As SpiderRules = Application.OpenForms.OfType(Of SpiderRules).FirstOrDefault()
+                      If e IsNot Nothing AndAlso e.Visible AndAlso Seen = "" Then
+                          Seen = e.TextBox1.Text & "|" & e.ComboBox1.Text & "|" & e.RadioButton2.Checked & "|" & e.ListView2.Items.Count & "|" & e.ListView2.Items(0).SubItems(2).Text
+                          e.Close()
+                      End If
+                  End Sub)
+        Assert.Equal(Name & "|utf-8|True|2|</h1>", Seen)
+        File.Delete(Path.Combine(Root, "SpiderRules", Name & ".xml"))
+    End Sub
+
+    <Fact>
+    Public Sub TestButtonsListLinksAndShowContent()
+        LoadCharSets()
+        Using s As New Site
+            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            f.Show()
+            FillRule(f, "测试按钮", s)
+            f.TabControl1.SelectedIndex = 1
+            Assert.Contains("采集完毕！", Answering(Sub() f.Button3.PerformClick()))
+            Dim Links As String() = f.ComboBox2.Items.Cast(Of String).ToArray()
+            Assert.Equal({s.Url("/ART/A1.HTM"), s.Url("/ART/A2.HTM")}, Links)
+            f.ComboBox2.SelectedIndex = 0
+            f.Button11.PerformClick()
+            Dim Browser As IE = Shown(Of IE)()
+            Assert.Contains("Title文章一<br>文章一<br>", Browser.TextBox2.Text)
+            Assert.Matches("Content第一页.*<br>第二页.*<br>", Browser.TextBox2.Text)
+            Browser.Close()
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContentBetweenMarkersJoinsItsPages()
+        LoadCharSets()
+        Using s As New Site
+            Dim Tags() As String = {"Title[|]<h1>[|]</h1>[|]False[|][|][|]False[|][|][|]False[|]@,@",
+                                    "Content[|]<div id=""content"">[|]</div>[|]False[|][|][|]False[|]一页@@@二页[|][|]False[|]@,@"}
+            Dim Names() As String = Nothing, Data() As String = Nothing
+            CollectContent.CollSaveData_Ar(s.Url("/art/a1.htm"), Tags, "<div class=""pages"">", "</div>", "href=""", """", "<br>", "", 2, Nothing, False, Names, Data)
+            Assert.Equal({"Title", "Content"}, Names)
+            Assert.Equal("文章一<br>文章一<br>", Data(0))
+            Assert.Matches("^第这是.*<br>第这是.*<br>$", Data(1))
+            ' An article with no paging link is one page.
+            CollectContent.CollSaveData_Ar(s.Url("/art/a3.htm"), Tags, "<div class=""pages"">", "</div>", "href=""", """", "<br>", "", 2, Nothing, False, Names, Data)
+            Assert.Equal("文章三<br>", Data(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TaskCollectsArticlesIntoItsDatabase()
+        LoadCharSets()
+        Dim Task As String = "采集任务" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Using s As New Site
+            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            f.Show()
+            FillRule(f, Task & "规则", s)
+            Answering(Sub() f.Button6.PerformClick())
+            ' A task as ReadTaskSet_AR reads it: collect only, one collector thread, no seed keywords.
+            Dim Names() As String = Split("DoCollect,DoDataInfo,SpiderName,SeedKeyWord,KeyWordType,KeyWordDepth,TitleDealType,NumOfKeyWord,PosOfKeyWord,AddCustomWords1,CustomWords1,FixWords,AddCustomWords2,CustomWords2,BrokenSentence,ReplaceWords,DelRndSentence,RndTranslate,RndArticle,NumOfSeedArticle,NumOfNewArticle,TitleInContent,TitleInContentType,TitleInContentDensity,TitleInContentNum,SeedKeyInContent,SeedKeyInContentType,SeedKeyInContentDensity,SeedKeyInContentNum,ReKeyInContent,ReKeyInContentType,ReKeyInContentDensity,ReKeyInContentNum,InsertType,FontChange,DataInfoName,SiteRootFloder,ClassId,Cookie,SiteCharsetIndex,UBB,PublicType,RndTimeStart,RndTimeEnd,RndPublicOrder,PublicRangeIndex,RndNumOfPulic,LimitNumOfPulic,MaxNumOfPublic,TdOfSpider,SpiderTime,LimitMinOfAr,MinNumOfAr,TdOfDataInfo,DataInfoTime,KeyWordBefore,KeyWordBack,DealWithEncode,DealWithEncodeIndex,DoTaskPlan,TaskPlanType,TaskPlanFixHour,TaskPlanFixMinute,TaskPlanRndMinute,TaskNotes,Param65,Param66,Param67,Param68,Param69,Param70,Param71,Param72", ",")
+            Dim Values() As String = Enumerable.Repeat("0", 73).ToArray()
+            Values(0) = "1" : Values(2) = Task & "规则" : Values(3) = "" : Values(49) = "1"
+            Directory.CreateDirectory(Path.Combine(Root, "Tasks"))
+            Using w As New Xml.XmlTextWriter(Path.Combine(Root, "Tasks", Task & ".xml"), Text.Encoding.UTF8)
+                w.WriteStartElement("TaskSet")
+                For i As Integer = 0 To 72
+                    w.WriteElementString(Names(i), Values(i))
+                Next
+                w.WriteEndElement()
+            End Using
+            Dim t As New MultiTdTask With {.TaskName = Task, .TaskIndexC = 0, .ObjList = New ListBox}
+            t.TdTaskMain()
+        End Using
+
+        Dim cn As New ADODB.Connection
+        cn.Open("Data Source=" & Path.Combine(Root, "Data", Task, "Data.mdb"))
+        Dim rs As New ADODB.Recordset
+        rs.Open("Select * from [PubData] where [pState]= False order by PubData.RelateKeyLen desc", cn, 3, 3)
+        Dim Rows As New List(Of String)
+        Do While Not rs.EOF
+            Rows.Add(rs.Fields(DBTabConte_Url).Value & "|" & rs.Fields("Title").Value & "|" & Left(rs.Fields("Content").Value, 3))
+            rs.MoveNext()
+        Loop
+        cn.Close()
+        File.Delete(Path.Combine(Root, "SpiderRules", Task & "规则.xml"))
+        File.Delete(Path.Combine(Root, "Tasks", Task & ".xml"))
+        Directory.Delete(Path.Combine(Root, "Data", Task), True)
+        Rows.Sort()
+        Assert.Equal(3, Rows.Count)
+        Assert.Matches("/ART/A1\.HTM\|文章一<br>文章一<br>\|第一页", Rows(0))
+        Assert.Matches("/ART/A2\.HTM\|文章二<br>\|文章二", Rows(1))
+        Assert.Matches("/ART/A3\.HTM\|文章三<br>\|文章三", Rows(2))
+    End Sub
+End Class
