@@ -306,6 +306,7 @@ Module CollectContent
                     ' run in the middle of this loop.
                     System.Windows.Forms.Application.DoEvents()
                     WebCharSet1 = GetSiteCharset(ListCharSetIndexC)
+                    If WebCharSet1 = "All" Then WebCharSet1 = GetCharSetAuto(BasicUrl)
                     MyCookieContainer = CookieStrToContainer(HttpCookieC, NewStrAr(i))
                     NewStrAr(i) = WebGetHttp(NewStrAr(i), WebCharSet1, "GET", True, "", MyCookieContainer, "")
                 Next i
@@ -317,11 +318,13 @@ Module CollectContent
                 ' slot later, so two links give three pages.
                 ReDim NewStrAr(UBound(GetPagingContent) + 1)
                 WebCharSet1 = GetSiteCharset(ListCharSetIndexC)
+                If WebCharSet1 = "All" Then WebCharSet1 = GetCharSetAuto(BasicUrl)
                 MyCookieContainer = CookieStrToContainer(HttpCookieC, GetPagingContent.GetValue(i))
                 NewStrAr(0) = WebGetHttp(BasicUrl, WebCharSet1, "GET", True, "", MyCookieContainer, "")
                 For i = 1 To UBound(GetPagingContent) + 1
                     System.Windows.Forms.Application.DoEvents()
                     WebCharSet1 = GetSiteCharset(ListCharSetIndexC)
+                    If WebCharSet1 = "All" Then WebCharSet1 = GetCharSetAuto(BasicUrl)
                     MyCookieContainer = CookieStrToContainer(HttpCookieC, GetPagingContent.GetValue(i - 1))
                     NewStrAr(i) = WebGetHttp(GetPagingContent.GetValue(i - 1), WebCharSet1, "GET", True, "", MyCookieContainer, "")
                 Next i

@@ -209,6 +209,7 @@ Public Class CollectTests
             Dim f As SpiderRules = Shown(Of SpiderRules)()
             f.Show()
             FillRule(f, Task & "规则", s)
+            f.ComboBox1.SelectedIndex = 0 ' 自动识别: every page's charset is detected
             Answering(Sub() f.Button6.PerformClick())
             ' A task as ReadTaskSet_AR reads it: collect only, one collector thread, no seed keywords.
             Dim Names() As String = Split("DoCollect,DoDataInfo,SpiderName,SeedKeyWord,KeyWordType,KeyWordDepth,TitleDealType,NumOfKeyWord,PosOfKeyWord,AddCustomWords1,CustomWords1,FixWords,AddCustomWords2,CustomWords2,BrokenSentence,ReplaceWords,DelRndSentence,RndTranslate,RndArticle,NumOfSeedArticle,NumOfNewArticle,TitleInContent,TitleInContentType,TitleInContentDensity,TitleInContentNum,SeedKeyInContent,SeedKeyInContentType,SeedKeyInContentDensity,SeedKeyInContentNum,ReKeyInContent,ReKeyInContentType,ReKeyInContentDensity,ReKeyInContentNum,InsertType,FontChange,DataInfoName,SiteRootFloder,ClassId,Cookie,SiteCharsetIndex,UBB,PublicType,RndTimeStart,RndTimeEnd,RndPublicOrder,PublicRangeIndex,RndNumOfPulic,LimitNumOfPulic,MaxNumOfPublic,TdOfSpider,SpiderTime,LimitMinOfAr,MinNumOfAr,TdOfDataInfo,DataInfoTime,KeyWordBefore,KeyWordBack,DealWithEncode,DealWithEncodeIndex,DoTaskPlan,TaskPlanType,TaskPlanFixHour,TaskPlanFixMinute,TaskPlanRndMinute,TaskNotes,Param65,Param66,Param67,Param68,Param69,Param70,Param71,Param72", ",")
