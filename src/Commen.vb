@@ -6,12 +6,32 @@ Public Module Commen
     Public Sub ReadTask(ByVal index As Integer)
     End Sub
 
+    ''' <summary>The numbers 0 to n-1 as text, in random order (each once).</summary>
     Public Function GetRndNum(ByVal n As Integer) As String()
-        Return New String() {}
+        Dim r(n - 1) As String
+        Dim i, j As Integer
+        Dim t As String
+        For i = 0 To n - 1
+            r(i) = CStr(i)
+        Next
+        Randomize()
+        For i = n - 1 To 1 Step -1
+            j = Int(Rnd() * (i + 1))
+            t = r(i) : r(i) = r(j) : r(j) = t
+        Next
+        Return r
     End Function
 
+    ''' <summary>n random letters and digits.</summary>
     Public Function GetRndWords(ByVal n As Integer) As String
-        Return ""
+        Dim s As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789"
+        Dim r As String = ""
+        Dim i As Integer
+        Randomize()
+        For i = 1 To n
+            r = r & Mid(s, Int(Rnd() * Len(s)) + 1, 1)
+        Next
+        Return r
     End Function
 
     Public Function GetRndTime() As String
