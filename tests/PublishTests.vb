@@ -68,11 +68,22 @@ Public Class PublishTests
         t.Stop()
     End Function
 
-    ' The posted form's fields, decoded in the site's charset (charset list entry 0; "All" finds
-    ' the handler's utf-8).
+    ' The charset list as MainForm's load fills it; the tasks' site charset is its utf-8 entry.
+    Private Shared Function Utf8Index() As Integer
+        If PublicData.CharSet.Count = 0 Then
+            For Each Line As String In Text.Encoding.UTF8.GetString(My.Resources.Resource1.LianLun).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+                PublicData.CharSet.Add(Line)
+            Next
+        End If
+        For i As Integer = 1 To PublicData.CharSet.Count
+            If PublicData.CharSet(i) = "utf-8" Then Return i - 1
+        Next
+        Return 0
+    End Function
+
+    ' The posted form's fields, decoded in the site's charset.
     Private Shared Function Fields(ByVal body As String) As Dictionary(Of String, String)
-        Dim cs As String = Commen.GetSiteCharset(0)
-        Dim enc As Text.Encoding = Text.Encoding.GetEncoding(If(cs = "All", "utf-8", cs))
+        Dim enc As Text.Encoding = Text.Encoding.GetEncoding(Commen.GetSiteCharset(Utf8Index()))
         Dim d As New Dictionary(Of String, String)
         For Each pair As String In body.Split("&"c)
             Dim kv() As String = pair.Split("="c)
@@ -115,7 +126,7 @@ Public Class PublishTests
     Private Sub MakeTask(ByVal settings As Dictionary(Of String, String), ByVal rows As String()())
         Dim names() As String = Split("DoCollect DoDataInfo SpiderName SeedKeyWord KeyWordType KeyWordDepth TitleDealType NumOfKeyWord PosOfKeyWord AddCustomWords1 CustomWords1 FixWords AddCustomWords2 CustomWords2 BrokenSentence ReplaceWords DelRndSentence RndTranslate RndArticle NumOfSeedArticle NumOfNewArticle TitleInContent TitleInContentType TitleInContentDensity TitleInContentNum SeedKeyInContent SeedKeyInContentType SeedKeyInContentDensity SeedKeyInContentNum ReKeyInContent ReKeyInContentType ReKeyInContentDensity ReKeyInContentNum InsertType FontChange DataInfoName SiteRootFloder ClassId Cookie SiteCharsetIndex UBB PublicType RndTimeStart RndTimeEnd RndPublicOrder PublicRangeIndex RndNumOfPulic LimitNumOfPulic MaxNumOfPublic TdOfSpider SpiderTime LimitMinOfAr MinNumOfAr TdOfDataInfo DataInfoTime KeyWordBefore KeyWordBack DealWithEncode DealWithEncodeIndex DoTaskPlan TaskPlanType TaskPlanFixHour TaskPlanFixMinute TaskPlanRndMinute TaskNotes Param65 Param66 Param67 Param68 Param69 Param70 Param71 Param72")
         settings("DoCollect") = "False" : settings("DoDataInfo") = "True" : settings("DataInfoName") = ModuleName
-        settings("PublicRangeIndex") = "1" : settings("TdOfDataInfo") = "2"
+        settings("PublicRangeIndex") = "1" : settings("TdOfDataInfo") = "2" : settings("SiteCharsetIndex") = CStr(Utf8Index())
         Directory.CreateDirectory(Path.Combine(AppDir, "Tasks"))
         Dim x As New Xml.XmlTextWriter(Path.Combine(AppDir, "Tasks", TaskName & ".xml"), Text.Encoding.UTF8)
         x.WriteStartElement("TaskSet")
