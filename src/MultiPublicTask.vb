@@ -39,9 +39,9 @@ Public Class MultiPublicTask
     ''' its title and content made with the task's switches, then the module's PostData is posted
     ''' with these placeholders filled, each URL-encoded in the site's charset:
     ''' [!title] [!content] [!classid] [!time] (now in TimeFormatC) [!seedkey] [!relatekey]
-    ''' [!tagkey] and [!rnd] (a random one of the module's random values). A row is marked
-    ''' published only when the site answers: WebGetHttp gives "" for an error, an HTTP error
-    ''' status or no answer.
+    ''' [!tagkey] and [!rnd] (one of the module's random values, drawn for each post). A row is
+    ''' marked published only when the site answers: WebGetHttp gives "" for an error, an HTTP
+    ''' error status or no answer.
     ''' </summary>
     Public Sub PublicTdMain()
         On Error Resume Next
@@ -169,9 +169,7 @@ Public Class MultiPublicTask
             PostStr = PostStr.Replace("[!seedkey]", GetUrlEncode(SeedKey, Charset))
             PostStr = PostStr.Replace("[!relatekey]", GetUrlEncode(RelateKey, Charset))
             PostStr = PostStr.Replace("[!tagkey]", GetUrlEncode(TagKey, Charset))
-            Do While InStr(PostStr, "[!rnd]") <> 0 And PostRndArC IsNot Nothing
-                PostStr = Replace(PostStr, "[!rnd]", GetUrlEncode(PostRndArC(Int(Rnd() * (UBound(PostRndArC) + 1))), Charset), 1, 1)
-            Loop
+            If PostRndArC IsNot Nothing Then PostStr = PostStr.Replace("[!rnd]", GetUrlEncode(PostRndArC(Int(Rnd() * (UBound(PostRndArC) + 1))), Charset))
             Url = SiteRootFloderC & PostBackC
             Referer = ""
             If RefererBackC <> "" Then Referer = SiteRootFloderC & RefererBackC
