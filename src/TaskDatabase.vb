@@ -1,5 +1,3 @@
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
-
 ''' <summary>
 ''' Names of the task database's tables and columns that the collector writes and the publisher
 ''' reads. Data\&lt;task&gt;\Data.mdb is written from Resource1.ModelData; its table PubData holds one
