@@ -22,11 +22,11 @@ Public Class CopyTask
         Me.ComboBox1.Items.Clear()
         ' Dir returns only the file name, not the path. Each later Dir() call with no argument
         ' returns the next match, and "" when none are left.
-        Filename = Dir(My.Application.Info.DirectoryPath & "\Task_Project\*.ifotask")
+        Filename = Dir(My.Application.Info.DirectoryPath & "\Tasks\*.xml")
         Do Until Filename = ""
-            ' This strips the extension, so "Promo.ifotask" becomes "Promo". That text is later
+            ' This strips the extension, so "Promo.xml" becomes "Promo". That text is later
             ' passed as the task name.
-            ComboBox1.Items.Add(Replace(Filename, ".ifotask", ""))
+            ComboBox1.Items.Add(Replace(Filename, ".xml", ""))
             Filename = Dir()
         Loop
         ' When the folder has no task files, SelectedIndex stays -1, and copying is refused with a

@@ -88,7 +88,8 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' StopFor is set first so that loops checking it can leave before their threads are aborted.
+    ''' Each task's flag TdStopFor(i) is set first so that the task and its collector and publisher
+    ''' threads, which check it, leave; the task threads are then aborted.
     ''' Any error jumps to the next statement, so one failed Abort does not stop the loop.
     ''' </summary>
     Private Sub 停止全部任务ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 停止全部任务ToolStripMenuItem.Click
@@ -97,11 +98,13 @@ Partial Public Class MainForm
         StopFor = True
         For i = 0 To UBound(TdTask)
             Application.DoEvents()
+            TdStopFor(i) = True
             If Not TdTask(i) Is Nothing Then
                 TdTask(i).Abort()
             End If
             Application.DoEvents()
         Next
+        ListBox2Show(Now & " 已停止全部任务", ListBox1)
         ' Reloads the task list once all threads have been told to abort.
         ReadTask(0)
     End Sub

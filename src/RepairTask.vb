@@ -11,6 +11,7 @@ Public Class RepairTask
         File.Delete(Application.StartupPath & "\data\Task.db")
 
         Application.DoEvents()
+        Directory.CreateDirectory(Application.StartupPath & "\data")
         Dim file1() As Byte = My.Resources.Resource1.Task                       '资源文件写到缓存
         ' FileMode.Create overwrites the file even if the delete above was skipped.
         Dim fs As New FileStream(Application.StartupPath & "\data\Task.db", FileMode.Create) '新建文件
