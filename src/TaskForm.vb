@@ -232,7 +232,13 @@ Public Class TaskForm
     Private Sub Put(ByVal Parent As Control, ByVal C As Control, ByVal Caption As String, ByVal X As Integer, ByVal Y As Integer, ByVal W As Integer)
         If Caption IsNot Nothing Then C.Text = Caption
         C.Location = New Point(X, Y)
-        If W > 0 Then C.Width = W Else C.AutoSize = True
+        If W > 0 Then
+            C.Width = W
+        ElseIf TypeOf C Is Label Then
+            C.AutoSize = True
+        Else
+            C.Width = TextRenderer.MeasureText(C.Text, C.Font).Width + 24
+        End If
         Parent.Controls.Add(C)
     End Sub
 

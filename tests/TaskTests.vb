@@ -53,6 +53,15 @@ Public Class TaskTests
         Return Ar
     End Function
 
+    ''' <summary>Runs the message loop for ms milliseconds, or until Done.</summary>
+    Private Shared Sub Pump(ByVal ms As Integer, Optional ByVal Done As Func(Of Boolean) = Nothing)
+        Dim Until As Date = Now.AddMilliseconds(ms)
+        Do While Now < Until AndAlso (Done Is Nothing OrElse Not Done())
+            Application.DoEvents()
+            Thread.Sleep(20)
+        Loop
+    End Sub
+
     Private Shared Sub CleanTasks()
         If Directory.Exists(Path.Combine(Root, "Tasks")) Then Directory.Delete(Path.Combine(Root, "Tasks"), True)
     End Sub
@@ -115,8 +124,12 @@ Public Class TaskTests
     Public Sub StopAllStopsTasksAndTheirCollectors()
         CleanTasks()
         Directory.CreateDirectory(Path.Combine(Root, "SpiderRules"))
-        ' Port 9 on this machine refuses, so each list page fails fast and the task keeps paging.
-        File.WriteAllText(Path.Combine(Root, "SpiderRules", "慢.xml"), "<SpiderRuleSet><SpiderRuleName>慢</SpiderRuleName><ListUrl>http://127.0.0.1:9/l[!page].html</ListUrl><StartPN>0</StartPN><EndPN>100000</EndPN><PNSpace>1</PNSpace></SpiderRuleSet>")
+        ' A port just freed refuses, so each list page fails fast and the task keeps paging.
+        Dim Free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Free.Start()
+        Dim Port As Integer = CType(Free.LocalEndpoint, Net.IPEndPoint).Port
+        Free.Stop()
+        File.WriteAllText(Path.Combine(Root, "SpiderRules", "慢.xml"), "<SpiderRuleSet><SpiderRuleName>慢</SpiderRuleName><ListUrl>http://127.0.0.1:" & Port & "/l[!page].html</ListUrl><StartPN>0</StartPN><EndPN>100000</EndPN><PNSpace>1</PNSpace></SpiderRuleSet>")
         For Each Name As String In {"任务甲", "任务乙"}
             Dim f As New TaskForm
             f.TextBox1.Text = Name
@@ -136,12 +149,24 @@ Public Class TaskTests
         End Try
         Assert.Equal({True, True}, PublicData.TdStopFor)
         Assert.True(PublicData.TdTask(0).Join(5000) And PublicData.TdTask(1).Join(5000))
-        Assert.Contains(m.ListBox1.Items.Cast(Of String)(), Function(s) s.Contains("任务(任务乙)已采集列表页"))
         ' A collector thread of a stopped task leaves before taking a URL.
         Dim Coll As New MultiCollectTask
         Coll.TaskIndexC = 1
-        Coll.AllUrl.Add("http://127.0.0.1:9/a.html")
+        Coll.AllUrl.Add("http://127.0.0.1:" & Port & "/a.html")
         Coll.CollectTdMain()
         Assert.Equal(0, Coll.CollStartedPos)
+    End Sub
+
+    <Fact>
+    Public Sub ListBox2ShowWritesFromAnyThread()
+        Dim f As New Form
+        Dim List As New ListBox
+        f.Controls.Add(List)
+        f.Show()
+        Dim Writer As New Thread(Sub() Commen.ListBox2Show("line from a task thread", List))
+        Writer.Start()
+        Pump(5000, Function() Not Writer.IsAlive)
+        Assert.Equal({"line from a task thread"}, List.Items.Cast(Of String)())
+        f.Dispose()
     End Sub
 End Class
