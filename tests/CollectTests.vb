@@ -223,6 +223,7 @@ Public Class CollectTests
                 Next
                 w.WriteEndElement()
             End Using
+            PublicData.TdStopFor = New Boolean(0) {}
             Dim t As New MultiTdTask With {.TaskName = Task, .TaskIndexC = 0, .ObjList = New ListBox}
             t.TdTaskMain()
         End Using

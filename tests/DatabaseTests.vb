@@ -77,24 +77,37 @@ Public Class DatabaseTests
         server.Prefixes.Add(url)
         server.Start()
         Dim serve As New Threading.Thread(Sub()
-                                              Dim ctx As HttpListenerContext = server.GetContext()
-                                              Dim page As Byte() = Text.Encoding.UTF8.GetBytes("<html><h1>采集标题</h1></html>")
-                                              ctx.Response.OutputStream.Write(page, 0, page.Length)
-                                              ctx.Response.Close()
+                                              Try
+                                                  Dim ctx As HttpListenerContext = server.GetContext()
+                                                  Dim page As Byte() = Text.Encoding.UTF8.GetBytes("<html><h1>采集标题</h1></html>")
+                                                  ctx.Response.OutputStream.Write(page, 0, page.Length)
+                                                  ctx.Response.Close()
+                                              Catch ex As HttpListenerException
+                                              End Try
                                           End Sub)
         serve.IsBackground = True
         serve.Start()
-        Dim tag As String = "标题@=@<h1>@=@</h1>@=@False@=@@=@@=@False@=@@=@@=@False@=@@,@"
+        Dim tag As String = "标题[|]<h1>[|]</h1>[|]False[|][|][|]False[|][|][|]False[|]@,@"
         Dim cc As Connection = NewTaskDb("dbtest_collect")
         Try
             CheckTables(cc, "标题")
             Dim rs As New Recordset
-            rs.Open("select * from CollectTable_Data_5_10 where 1=2", cc, 3, 3)
-            Run("CollectContent", "CollSaveData", url & "a.html", New String() {tag}, "", "", "", "", "", "", 0, rs, False, "种子", New Collection, "主词", False, 0)
+            rs.Open("select * from PubData where 1=2", cc, 3, 3)
+            ' The charset list as MainForm_Load reads it; the page is utf-8.
+            If PublicData.CharSet.Count = 0 Then
+                For Each line As String In Text.Encoding.UTF8.GetString(My.Resources.Resource1.LianLun).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                    PublicData.CharSet.Add(line)
+                Next
+            End If
+            Dim utf8 As Integer = 0
+            While PublicData.CharSet(utf8 + 1) <> "utf-8"
+                utf8 += 1
+            End While
+            Run("CollectContent", "CollSaveData", url & "a.html", New String() {tag}, "", "", "", "", "", "", utf8, rs, False, "种子", New Collection, "主词", False, 0)
             rs.Close()
             CheckTables(cc, "标题")
-            ' The publisher's query shape (MultiTdTask), on this table's Yes/No column.
-            rs.Open("Select * from [CollectTable_Data_5_10] where [IsPhoto]= False order by rnd(3*iif(IsPhoto,1,1)-" & Rnd() & ")", cc, 3, 3)
+            ' The publisher's query (MultiTdTask).
+            rs.Open("Select * from [PubData] where [pState]= False order by rnd(3*iif(pstate,1,1)-" & Rnd() & ")", cc, 3, 3)
             Assert.Equal(1, rs.RecordCount)
             Assert.Equal("采集标题", rs.Fields("标题").Value)
             Assert.Equal(url & "a.html", rs.Fields("CollectUrl").Value)
