@@ -113,8 +113,8 @@ B:      regexObj = Nothing
             End If
         Next Count
     End Function
-    '返回true表示 合法url
-    '返回false 表示非法url，跳过
+    '返回false表示 合法url
+    '返回true 表示非法url，跳过
     '检测重复
     Public Function IsExist(PageUrl As String, Cdb As Connection) As Boolean
         On Error Resume Next
