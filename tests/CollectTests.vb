@@ -69,14 +69,21 @@ Public Class CollectTests
     Private Shared Function Answering(ByVal body As Action, Optional ByVal onTick As Action = Nothing) As List(Of String)
         Dim Texts As New List(Of String)
         Dim t As New Timer With {.Interval = 100}
+        Dim Deadline As Date = Now.AddSeconds(30)
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType.Name.Contains("MessageBox") Then
-                                       Texts.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
-                                       f.Close()
-                                   End If
-                               Next
-                               If onTick IsNot Nothing Then onTick()
+                               Try
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If f.GetType.Name.Contains("MessageBox") Then
+                                           Texts.Add(CStr(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                                           f.Close()
+                                       ElseIf f.Modal And Now > Deadline Then
+                                           f.DialogResult = DialogResult.Cancel
+                                       End If
+                                   Next
+                                   If onTick IsNot Nothing Then onTick()
+                               Catch ex As Exception
+                                   Texts.Add(ex.Message)
+                               End Try
                            End Sub
         t.Start()
         Try
@@ -154,9 +161,9 @@ Public Class CollectTests
         Answering(Sub() ReadSet.EditSpiderRules_ReadSet(Tf.ComboBox1.Items.Count - 1),
                   Sub()
                       Dim e As SpiderRules = Application.OpenForms.OfType(Of SpiderRules).FirstOrDefault()
-                      If e IsNot Nothing AndAlso e.Visible AndAlso Seen = "" Then
-                          Seen = e.TextBox1.Text & "|" & e.ComboBox1.Text & "|" & e.RadioButton2.Checked & "|" & e.ListView2.Items.Count & "|" & e.ListView2.Items(0).SubItems(2).Text
-                          e.Close()
+                      If e IsNot Nothing AndAlso e.Visible Then
+                          If Seen = "" And e.ListView2.Items.Count > 0 Then Seen = e.TextBox1.Text & "|" & e.ComboBox1.Text & "|" & e.RadioButton2.Checked & "|" & e.ListView2.Items.Count & "|" & e.ListView2.Items(0).SubItems(2).Text
+                          e.DialogResult = DialogResult.Cancel
                       End If
                   End Sub)
         Assert.Equal(Name & "|utf-8|True|2|</h1>", Seen)

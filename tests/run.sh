@@ -16,7 +16,7 @@ for _ in $(seq 100); do [ -s "$fd" ] && break; sleep 0.1; done
 export DISPLAY=":$(head -n1 "$fd")"
 cd tests/bin/Debug/net48
 status=0
-mono xunit.console.exe Tests.dll -noshadow -noappdomain -parallel none -xml results.xml "$@" || status=$?
+timeout 1200 mono xunit.console.exe Tests.dll -noshadow -noappdomain -parallel none -xml results.xml "$@" || status=$?
 # The closing line in the plain form: N passed, N failed.
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
