@@ -52,10 +52,7 @@ Public Class MultiPublicTask
         Dim Charset As String = GetSiteCharset(SiteCharsetIndexC)
         If Charset = "All" Then Charset = GetCharSetAuto(SiteRootFloderC & PostBackC)
 
-        ' The threads share ADb, so each reads and writes it in turn.
-        Monitor.Enter(ADb)
         Rs.Open("Select * from [PubData]", ADb, 3, 3)
-        Monitor.Exit(ADb)
 
         Do
             If TdStopFor(TaskIndexC) Then Exit Do
@@ -177,10 +174,8 @@ Public Class MultiPublicTask
             Back = WebGetModule.WebGetHttp(Url, Charset, "POST", True, PostStr, Cookies, Referer)
 
             If Back <> "" Then
-                Monitor.Enter(ADb)
                 Rs.Fields(DBTabConte_IsPublic).Value = True
                 Rs.Update()
-                Monitor.Exit(ADb)
                 ListBox2Show(Now & " 任务【" & TaskNameInside & "】发布成功:" & Title, ObjList)
             Else
                 ListBox2Show(Now & " 任务【" & TaskNameInside & "】发布失败:" & Title, ObjList)
