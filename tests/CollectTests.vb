@@ -94,12 +94,6 @@ Public Class CollectTests
         Return Texts
     End Function
 
-    ''' <summary>The program's default instance of a form (My.Forms), the one its own code uses.</summary>
-    Private Shared Function Shown(Of T As Form)() As T
-        Dim Forms As Object = GetType(SpiderRules).Assembly.GetType("商务营销王.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Return CType(Forms.GetType.GetProperty(GetType(T).Name).GetValue(Forms), T)
-    End Function
-
     Private Shared Sub LoadCharSets()
         If PublicData.CharSet.Count = 0 Then
             For Each Line As String In Text.Encoding.UTF8.GetString(My.Resources.Resource1.LianLun).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
@@ -130,7 +124,7 @@ Public Class CollectTests
     Public Sub RuleIsSavedReadBackAndEditedAgain()
         Dim Name As String = "规则" & Guid.NewGuid.ToString("N").Substring(0, 6)
         Using s As New Site
-            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            Dim f As SpiderRules = My.Forms.SpiderRules
             f.Show()
             FillRule(f, Name, s)
             Assert.Equal(2, f.ListView2.Items.Count)
@@ -155,7 +149,7 @@ Public Class CollectTests
         Assert.Equal("@,@", Split(Tags(1), "[|]")(10))
 
         ' Editing (TaskForm's rule list) shows the rule again in the editor.
-        Dim Tf As TaskForm = Shown(Of TaskForm)()
+        Dim Tf As TaskForm = My.Forms.TaskForm
         Tf.ComboBox1.Items.Add(Name)
         Dim Seen As String = ""
         Answering(Sub() ReadSet.EditSpiderRules_ReadSet(Tf.ComboBox1.Items.Count - 1),
@@ -174,7 +168,7 @@ Public Class CollectTests
     Public Sub TestButtonsListLinksAndShowContent()
         LoadCharSets()
         Using s As New Site
-            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            Dim f As SpiderRules = My.Forms.SpiderRules
             f.Show()
             FillRule(f, "测试按钮", s)
             f.TabControl1.SelectedIndex = 1
@@ -183,7 +177,7 @@ Public Class CollectTests
             Assert.Equal({s.Url("/ART/A1.HTM"), s.Url("/ART/A2.HTM")}, Links)
             f.ComboBox2.SelectedIndex = 0
             f.Button11.PerformClick()
-            Dim Browser As IE = Shown(Of IE)()
+            Dim Browser As IE = My.Forms.IE
             Assert.Contains("Title文章一<br>文章一<br>", Browser.TextBox2.Text)
             Assert.Matches("Content第一页.*<br>第二页.*<br>", Browser.TextBox2.Text)
             Browser.Close()
@@ -213,7 +207,7 @@ Public Class CollectTests
         LoadCharSets()
         Dim Task As String = "采集任务" & Guid.NewGuid.ToString("N").Substring(0, 6)
         Using s As New Site
-            Dim f As SpiderRules = Shown(Of SpiderRules)()
+            Dim f As SpiderRules = My.Forms.SpiderRules
             f.Show()
             FillRule(f, Task & "规则", s)
             f.ComboBox1.SelectedIndex = 0 ' 自动识别: every page's charset is detected

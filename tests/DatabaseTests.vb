@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports ADODB
 
 ''' <summary>
@@ -9,21 +8,9 @@ Imports ADODB
 ''' checks and collector.
 ''' </summary>
 Public Class DatabaseTests
-    Private Shared ReadOnly Prog As [Assembly] = GetType(MainForm).Assembly
-
-    ' The program's modules are Friend, so they are called by name.
-    Private Shared Function Run(ByVal moduleName As String, ByVal method As String, ByVal ParamArray args() As Object) As Object
-        Try
-            Return Prog.GetType("商务营销王." & moduleName).GetMethod(method).Invoke(Nothing, args)
-        Catch ex As TargetInvocationException
-            Throw ex.InnerException
-        End Try
-    End Function
-
     Private Shared Function NewTaskDb(ByVal task As String) As Connection
         Directory.CreateDirectory(Path.Combine(My.Application.Info.DirectoryPath, "Data", task))
-        Dim template As Byte() = Prog.GetType("商务营销王.My.Resources.Resource1").GetProperty("ModelData", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        File.WriteAllBytes(Path.Combine(My.Application.Info.DirectoryPath, "Data", task, "Data.mdb"), template)
+        File.WriteAllBytes(Path.Combine(My.Application.Info.DirectoryPath, "Data", task, "Data.mdb"), My.Resources.Resource1.ModelData)
         Dim cc As New Connection
         cc.CursorLocation = 3
         cc.Open("Data Source=" & My.Application.Info.DirectoryPath & "\Data\" & task & "\Data.mdb" & ";provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Jet OLEDB:Database Password=" & DBPassword)
@@ -34,25 +21,20 @@ Public Class DatabaseTests
     Public Sub IsExistFindsStoredPagesAndDropsExpiredOnes()
         Dim cc As Connection = NewTaskDb("dbtest_history")
         Try
-            ' Made here only while the template lacks the table (see the db notes).
-            Try
-                cc.Execute("CREATE TABLE Historyinfo (ID AUTOINCREMENT, urlname Memo, CDate DateTime)")
-            Catch
-            End Try
             Dim rs As New Recordset
             rs.Open("Historyinfo", cc, 3, 3)
             rs.AddNew() : rs.Fields("urlname").Value = "http://127.0.0.1/it's.html" : rs.Fields("CDate").Value = Now : rs.Update()
             rs.AddNew() : rs.Fields("urlname").Value = "http://127.0.0.1/old.html" : rs.Fields("CDate").Value = Now.AddDays(-10) : rs.Update()
             rs.Close()
             PublicData.InvalidDays = 0
-            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/it's.html", cc))
-            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
-            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/new.html", cc))
+            Assert.True(Basic.IsExist("http://127.0.0.1/it's.html", cc))
+            Assert.True(Basic.IsExist("http://127.0.0.1/old.html", cc))
+            Assert.False(Basic.IsExist("http://127.0.0.1/new.html", cc))
             PublicData.InvalidDays = 5
-            Assert.True(Run("Basic", "IsExist", "http://127.0.0.1/it's.html", cc))
-            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
+            Assert.True(Basic.IsExist("http://127.0.0.1/it's.html", cc))
+            Assert.False(Basic.IsExist("http://127.0.0.1/old.html", cc))
             PublicData.InvalidDays = 0
-            Assert.False(Run("Basic", "IsExist", "http://127.0.0.1/old.html", cc))
+            Assert.False(Basic.IsExist("http://127.0.0.1/old.html", cc))
         Finally
             PublicData.InvalidDays = 0
             cc.Close()
@@ -63,8 +45,8 @@ Public Class DatabaseTests
     ' What MultiTdTask.StartTask does before it collects, under its On Error Resume Next.
     Private Shared Sub CheckTables(ByVal cc As Connection, ByVal field As String)
         On Error Resume Next
-        Run("CollectContent", "CheckTableName", cc)
-        Run("CollectContent", "CheckFieldsName", cc, field)
+        CollectContent.CheckTableName(cc)
+        CollectContent.CheckFieldsName(cc, field)
     End Sub
 
     <Fact>
@@ -103,7 +85,7 @@ Public Class DatabaseTests
             While PublicData.CharSet(utf8 + 1) <> "utf-8"
                 utf8 += 1
             End While
-            Run("CollectContent", "CollSaveData", url & "a.html", New String() {tag}, "", "", "", "", "", "", utf8, rs, False, "种子", New Collection, "主词", False, 0)
+            CollectContent.CollSaveData(url & "a.html", New String() {tag}, "", "", "", "", "", "", utf8, rs, False, "种子", New Collection, "主词", False, 0)
             rs.Close()
             CheckTables(cc, "标题")
             ' The publisher's query (MultiTdTask).

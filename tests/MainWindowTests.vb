@@ -4,11 +4,6 @@ Imports System.Linq
 Public Class MainWindowTests
     Private Shared ReadOnly AppDir As String = Path.GetDirectoryName(GetType(MainForm).Assembly.Location)
 
-    ''' <summary>Calls a member of one of the program's modules (they are Friend).</summary>
-    Private Shared Function Run(modName As String, member As String) As Object
-        Return GetType(MainForm).Assembly.GetType("商务营销王." & modName).GetMethod(member).Invoke(Nothing, Nothing)
-    End Function
-
     Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
@@ -66,9 +61,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub ComputernameIsStable()
-        Dim a As String = Run("RegisteSub", "Computername")
+        Dim a As String = RegisteSub.Computername()
         Assert.Matches("^[0-9A-F]{32}$", a)
-        Assert.Equal(a, Run("RegisteSub", "Computername"))
+        Assert.Equal(a, RegisteSub.Computername())
     End Sub
 
     <Fact>
@@ -167,14 +162,14 @@ Public Class MainWindowTests
             Ctl(Of Button)(f, "Button1").PerformClick()
             Assert.False(f.Visible)
             PublicData.InvalidDays = 0 : PublicData.KeyWordSplitTime = 0 : PublicData.KeyWordSpitStr = ""
-            Run("ReadSet", "ReadTotalSet")
+            ReadSet.ReadTotalSet()
             Assert.Equal(7, PublicData.InvalidDays)
             Assert.Equal(3, PublicData.KeyWordSplitTime)
             Assert.Equal("|", PublicData.KeyWordSpitStr)
         Finally
             f.Dispose()
             File.WriteAllText(xml, before)
-            Run("ReadSet", "ReadTotalSet")
+            ReadSet.ReadTotalSet()
         End Try
     End Sub
 End Class
