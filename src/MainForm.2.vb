@@ -127,6 +127,7 @@ Partial Public Class MainForm
             End If
         Loop
         FileClose()
+        ReadTYDataBase()
         Suid = Math.Round(Rnd() * Date.UtcNow.Millisecond) * Int32.MaxValue
         Suid = Suid Mod 10000000000
         GGuid_Cn = "{" & DigestStrToHexStr(GetRndWords(4)).Substring(8, 16).ToLower + "-" _

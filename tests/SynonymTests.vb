@@ -1,6 +1,6 @@
-' The synonym library: pairs added through the manager (同义词库管理), the library reloaded from
-' the database, and a text rewritten through RePlaceWordsMain. The shipped database is empty and
-' is put back after each test.
+' The synonym library: pairs added through the manager (同义词库管理), the library loaded by the
+' program's start (MainForm's load), and a text rewritten through RePlaceWordsMain. The shipped
+' database is empty and is put back after each test.
 Public Class SynonymTests
     Private Shared ReadOnly DbFile As String = My.Application.Info.DirectoryPath & DataFileName.Replace("\", "/")
 
@@ -15,17 +15,24 @@ Public Class SynonymTests
                     f.Button1.PerformClick()
                 Next
                 Assert.Equal(pairs.Length \ 2, f.ListView1.Items.Count)
-                f.Button4.PerformClick()
             End Using
+            Start()
             test()
         Finally
             File.WriteAllBytes(DbFile, saved)
         End Try
     End Sub
 
+    Private Shared Sub Start()
+        Using f As New MainForm
+            f.Show()
+            Application.DoEvents()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TwoCharacterPairIsReplaced()
-        WithPairs(Sub() Assert.Equal("风景很漂亮。", RePlaceWordsMain("风景很美丽。")), "美丽", "漂亮")
+        WithPairs(Sub() Assert.Equal("风景很漂亮，我们全心全意地工作。", RePlaceWordsMain("风景很美丽，我们全心全意地工作。")), "美丽", "漂亮")
     End Sub
 
     <Fact>
@@ -39,11 +46,11 @@ Public Class SynonymTests
         WithPairs(Sub() Assert.Equal("美利与美好", RePlaceWordsMain("美利与美好")), "美丽", "漂亮")
     End Sub
 
-    ' Reloading an empty database drops the pairs loaded before and leaves the notice.
+    ' A start on the shipped, empty database drops the pairs loaded before and leaves the notice.
     <Fact>
     Public Sub EmptyDatabaseReplacesNothing()
         WithPairs(Sub() Assert.Equal("漂亮", RePlaceWordsMain("美丽")), "美丽", "漂亮")
-        ReadTYDataBase()
+        Start()
         Assert.Equal(NoRecordText, TYNewArtical(0))
         Assert.Equal("风景很美丽", RePlaceWordsMain("风景很美丽"))
     End Sub
