@@ -106,11 +106,13 @@ Module CollectContent
 
         '若限制最小长度
         If LimitMinOfAr_1 Then
-            ' This reads CollectUrl from the current record of Rs, not from the harvested text.
-            ' When it is too short, the function ends before AddNew and nothing is stored.
-            If Rs.Fields("CollectUrl").Value.ToString.Length < MinNumOfAr_1 Then
-                Exit Function
-            End If
+            ' The article just collected (the Content tag, its pages joined) is measured; when it
+            ' is too short, the function ends before AddNew and nothing is stored.
+            For i = 0 To RowNum
+                If TagsNameAr(i) = "Content" And Len(ContentArAr(0, i)) < MinNumOfAr_1 Then
+                    Exit Function
+                End If
+            Next
         End If
 
         ' Collection items are numbered from 1, so item i + 1 fills slot i. An empty collection
@@ -159,6 +161,14 @@ Module CollectContent
                 End If
             Next
             Rs.Update()
+            '记录采集历史，下次去重(IsExist)时查到
+            Dim HistoryRs As New Recordset
+            HistoryRs.Open("select * from Historyinfo where 1=2", Rs.ActiveConnection, 3, 3)
+            HistoryRs.AddNew()
+            HistoryRs.Fields("urlname").Value = CollectUrl
+            HistoryRs.Fields("CDate").Value = Now()
+            HistoryRs.Update()
+            HistoryRs.Close()
         End If
     End Function
 

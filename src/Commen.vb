@@ -131,8 +131,12 @@ Public Module Commen
     ''' <summary>Writes a line to the operation log from any thread.</summary>
     Public Sub ListBox2Show(ByVal text As String, ByVal list As ListBox)
         On Error Resume Next
-        If list.InvokeRequired Then
-            list.Invoke(New Action(Of String, ListBox)(AddressOf ListBox2Show), text, list)
+        ' The list answers InvokeRequired False before its handle exists (its tab not shown yet),
+        ' so the thread is judged by the list's form, which has one.
+        Dim owner As Control = list.FindForm()
+        If owner Is Nothing Then owner = list
+        If owner.InvokeRequired Then
+            owner.Invoke(New Action(Of String, ListBox)(AddressOf ListBox2Show), text, list)
             Exit Sub
         End If
         list.Items.Add(text)

@@ -518,9 +518,11 @@ Public Class MultiTdTask
 
             Dim T_Isalive As Boolean = False
 
-            ' After the Join calls, no thread is alive. The first pass finds T_Isalive False, logs
-            ' completion and leaves the loop.
+            ' A Join cut short (the task stopped while a collector still runs) leaves a thread
+            ' alive: each pass clears T_Isalive and checks again, until no collector is alive; then
+            ' it logs completion and leaves the loop.
             Do
+                T_Isalive = False
                 For Urlid_1 = 0 To UBound(AR)
                     If AR(Urlid_1).IsAlive Then
                         T_Isalive = True
@@ -714,6 +716,7 @@ Public Class MultiTdTask
 
             Dim T1_Isalive As Boolean = False
             Do
+                T1_Isalive = False
                 For UrlAr_2 = 0 To UBound(AR_Data)
                     If AR_Data(UrlAr_2).IsAlive Then
                         T1_Isalive = True

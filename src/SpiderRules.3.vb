@@ -245,10 +245,10 @@ Partial Public Class SpiderRules
                 Dim GetAllSite() As String = CollectHref.GetHrefByRules("<a+href=""", """", GetBody, Sear, False)
                 '第一次筛选
                 If TextBox8.Text <> "" Then
-                    ' The first filter keeps only links that pass MustContent with TextBox8. An
-                    ' empty TextBox8 keeps every link.
+                    ' The first filter keeps only links that pass MustContent with TextBox8, upper-cased
+                    ' as the links are (and as the task's CollectHref does). An empty TextBox8 keeps every link.
                     For ii = 0 To UBound(GetAllSite)
-                        If MustContent(GetAllSite(ii), TextBox8.Text) = True Then
+                        If MustContent(GetAllSite(ii), UCase(TextBox8.Text)) = True Then
                             ItemArr.Add(GetAllSite(ii))
                         End If
                     Next
@@ -261,7 +261,7 @@ Partial Public Class SpiderRules
                 If TextBox9.Text <> "" Then
                     ' Collection indexes run from 1 to Count, unlike the arrays around them.
                     For ii = 1 To ItemArr.Count
-                        If MustNotContent(ItemArr(ii), TextBox9.Text) = True Then
+                        If MustNotContent(ItemArr(ii), UCase(TextBox9.Text)) = True Then
                             ResultArr.Add(ItemArr(ii))
                         End If
                     Next

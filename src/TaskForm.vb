@@ -30,6 +30,9 @@ Public Class TaskForm
     Friend WithEvents CheckBox21 As New System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox22 As New System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox23 As New System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox24 As New System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox25 As New System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox26 As New System.Windows.Forms.CheckBox
     Friend WithEvents ComboBox1 As New System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox2 As New System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox3 As New System.Windows.Forms.ComboBox
@@ -57,6 +60,10 @@ Public Class TaskForm
     Friend WithEvents NumericUpDown19 As New System.Windows.Forms.NumericUpDown
     Friend WithEvents NumericUpDown20 As New System.Windows.Forms.NumericUpDown
     Friend WithEvents NumericUpDown21 As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown22 As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown23 As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown24 As New System.Windows.Forms.NumericUpDown
+    Friend WithEvents NumericUpDown25 As New System.Windows.Forms.NumericUpDown
     Friend WithEvents RadioButton1 As New System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton2 As New System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton3 As New System.Windows.Forms.RadioButton
@@ -91,6 +98,7 @@ Public Class TaskForm
     Friend WithEvents TextBox9 As New System.Windows.Forms.TextBox
     Friend WithEvents TextBox10 As New System.Windows.Forms.TextBox
     Friend WithEvents TextBox11 As New System.Windows.Forms.TextBox
+    Friend WithEvents TextBox12 As New System.Windows.Forms.TextBox
     Friend WithEvents Button1 As New System.Windows.Forms.Button
     Friend WithEvents Button2 As New System.Windows.Forms.Button
     Friend WithEvents Button3 As New System.Windows.Forms.Button
@@ -180,6 +188,12 @@ Public Class TaskForm
         Put(P4, CheckBox21, "限制发布数量", 150, 280, 0) : Put(P4, NumericUpDown13, Nothing, 270, 280, 70)
         Lbl(P4, "发布线程数", 10, 310) : Put(P4, NumericUpDown16, Nothing, 110, 310, 60)
         Lbl(P4, "发布间隔(秒)", 190, 310) : Put(P4, NumericUpDown17, Nothing, 290, 310, 60)
+        Put(P4, CheckBox24, "插入链轮链接", 10, 340, 0)
+        Lbl(P4, "链接数", 150, 340) : Put(P4, NumericUpDown22, Nothing, 200, 340, 60) : Lbl(P4, "至", 265, 340) : Put(P4, NumericUpDown23, Nothing, 290, 340, 60)
+        Lbl(P4, "链接黑名单", 10, 370) : Put(P4, TextBox12, Nothing, 110, 370, 400)
+        Lbl(P4, "文章前链接数", 10, 400) : Put(P4, NumericUpDown24, Nothing, 110, 400, 60)
+        Lbl(P4, "文章后链接数", 190, 400) : Put(P4, NumericUpDown25, Nothing, 290, 400, 60)
+        Put(P4, CheckBox25, "标题混入拼音", 10, 430, 0) : Put(P4, CheckBox26, "内容混入拼音", 150, 430, 0)
 
         '计划与备注
         Put(P5, CheckBox20, "启用任务计划", 10, 10, 0)
@@ -191,7 +205,7 @@ Public Class TaskForm
         TextBox8.Multiline = True : TextBox8.ScrollBars = ScrollBars.Vertical : TextBox8.Height = 180
 
         '范围与默认值
-        For Each N As NumericUpDown In New NumericUpDown() {NumericUpDown1, NumericUpDown3, NumericUpDown4, NumericUpDown6, NumericUpDown8, NumericUpDown9, NumericUpDown10, NumericUpDown11, NumericUpDown12, NumericUpDown13, NumericUpDown14, NumericUpDown15, NumericUpDown16, NumericUpDown17, NumericUpDown20, NumericUpDown21}
+        For Each N As NumericUpDown In New NumericUpDown() {NumericUpDown1, NumericUpDown3, NumericUpDown4, NumericUpDown6, NumericUpDown8, NumericUpDown9, NumericUpDown10, NumericUpDown11, NumericUpDown12, NumericUpDown13, NumericUpDown14, NumericUpDown15, NumericUpDown16, NumericUpDown17, NumericUpDown20, NumericUpDown21, NumericUpDown22, NumericUpDown23, NumericUpDown24, NumericUpDown25}
             N.Maximum = 100000
         Next
         NumericUpDown18.Maximum = 23 : NumericUpDown19.Maximum = 59
@@ -203,12 +217,12 @@ Public Class TaskForm
         ComboBox2.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5"}) : ComboBox2.Text = "0"
         ComboBox4.Items.AddRange(New Object() {"0", "1"}) : ComboBox4.Text = "0"
 
-        TabControl1.Location = New Point(5, 5) : TabControl1.Size = New Size(550, 380)
-        Put(Me, Button1, "复制任务设置", 10, 395, 110)
-        Put(Me, Button2, "保存任务", 360, 395, 90)
-        Put(Me, Button3, "取 消", 460, 395, 90)
+        TabControl1.Location = New Point(5, 5) : TabControl1.Size = New Size(550, 490)
+        Put(Me, Button1, "复制任务设置", 10, 505, 110)
+        Put(Me, Button2, "保存任务", 360, 505, 90)
+        Put(Me, Button3, "取 消", 460, 505, 90)
         Me.Controls.Add(TabControl1)
-        Me.ClientSize = New Size(560, 430)
+        Me.ClientSize = New Size(560, 540)
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.StartPosition = FormStartPosition.CenterScreen
@@ -298,7 +312,8 @@ Public Class TaskForm
     End Function
 
     ''' <summary>
-    ''' Fills the form from a saved task (editing a listed task). Controls map as in CopyTask.
+    ''' Fills the form from a saved task (editing a listed task). Controls map as in CopyTask;
+    ''' Param65 to Param72, past TaskNotes where ReadTaskSet stops, are read as ReadTaskSet_AR reads them.
     ''' </summary>
     Friend Sub LoadTask(ByVal TaskName As String)
         On Error Resume Next
@@ -372,12 +387,22 @@ Public Class TaskForm
         NumericUpDown19.Value = TaskPlanFixMinute
         NumericUpDown20.Value = TaskPlanRndMinute
         TextBox8.Text = TaskNotes
+        Dim Params() As String = Nothing
+        ReadSet.ReadTaskSet_AR(TaskName, Params)
+        CheckBox24.Checked = Params(65)
+        NumericUpDown22.Value = Params(66)
+        NumericUpDown23.Value = Params(67)
+        TextBox12.Text = Params(68)
+        NumericUpDown24.Value = Params(69)
+        NumericUpDown25.Value = Params(70)
+        CheckBox25.Checked = Params(71)
+        CheckBox26.Checked = Params(72)
     End Sub
 
     ''' <summary>
     ''' Saves Tasks\TextBox1.xml: element TaskSet with the 73 fields in ReadTaskSet_AR's order, each
-    ''' control mapped as CopyTask maps it back. Param65 to Param72 have no control here and are
-    ''' written with empty values (False, 0, "").
+    ''' control mapped as CopyTask maps it back; Param65 to Param72 are the link wheel links and
+    ''' pinyin settings of the publishing tab.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If Trim(TextBox1.Text) = "" Then
@@ -455,14 +480,14 @@ Public Class TaskForm
             W.WriteElementString("TaskPlanFixMinute", CInt(NumericUpDown19.Value))
             W.WriteElementString("TaskPlanRndMinute", CInt(NumericUpDown20.Value))
             W.WriteElementString("TaskNotes", TextBox8.Text)
-            W.WriteElementString("Param65", False)
-            W.WriteElementString("Param66", 0)
-            W.WriteElementString("Param67", 0)
-            W.WriteElementString("Param68", "")
-            W.WriteElementString("Param69", 0)
-            W.WriteElementString("Param70", 0)
-            W.WriteElementString("Param71", False)
-            W.WriteElementString("Param72", False)
+            W.WriteElementString("Param65", CheckBox24.Checked)
+            W.WriteElementString("Param66", CInt(NumericUpDown22.Value))
+            W.WriteElementString("Param67", CInt(NumericUpDown23.Value))
+            W.WriteElementString("Param68", TextBox12.Text)
+            W.WriteElementString("Param69", CInt(NumericUpDown24.Value))
+            W.WriteElementString("Param70", CInt(NumericUpDown25.Value))
+            W.WriteElementString("Param71", CheckBox25.Checked)
+            W.WriteElementString("Param72", CheckBox26.Checked)
             W.WriteEndElement()
             W.WriteEndDocument()
             W.Close()

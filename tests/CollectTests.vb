@@ -7,8 +7,8 @@ Public Class CollectTests
     Private Shared ReadOnly Root As String = My.Application.Info.DirectoryPath
 
     ''' <summary>
-    ''' Two list pages, three articles (the first one in two pages), a link the must-not text
-    ''' "AD_" rejects and navigation links the must text "ART/" rejects. Paths are answered
+    ''' Two list pages, three articles (the first one in two pages, the second longer than the
+    ''' third), a link the must-not text "ad_" rejects and navigation links the must text "art/" rejects. Paths are answered
     ''' whatever their case, as an IIS site does: block-mode links come out upper-cased.
     ''' </summary>
     Private Class Site
@@ -28,7 +28,7 @@ Public Class CollectTests
                 "<li><a href=""http://127.0.0.1:" & Port & "/art/a2.htm"">二</a></li></ul></body></html>"
             Pages("/art/a1.htm") = Article("文章一", "第一页" & Text & Text, "<a href=""./a1_2.htm"">2</a>")
             Pages("/art/a1_2.htm") = Article("文章一", "第二页" & Text & Text, "")
-            Pages("/art/a2.htm") = Article("文章二", "文章二" & Text & Text, "")
+            Pages("/art/a2.htm") = Article("文章二", "文章二" & Text & Text & Text, "")
             Pages("/art/a3.htm") = "<html><body><h1>文章三</h1><div id=""content"">文章三" & Text & Text & "</div></body></html>"
             Pages("/art/ad_promo.htm") = Article("广告", "广告" & Text & Text, "")
             Listener.Prefixes.Add("http://127.0.0.1:" & Port & "/")
@@ -102,14 +102,14 @@ Public Class CollectTests
         End If
     End Sub
 
-    ''' <summary>Fills the rule editor: block mode, must "ART/", must not "AD_", tags Title and Content, paging.</summary>
+    ''' <summary>Fills the rule editor: block mode, must "art/", must not "ad_" (typed in lower case), tags Title and Content, paging.</summary>
     Private Shared Sub FillRule(ByVal f As SpiderRules, ByVal Name As String, ByVal s As Site)
         f.TextBox1.Text = Name
         f.TextBox2.Text = s.Url("/list_[!page].htm")
         f.TextBox3.Text = "1" : f.TextBox4.Text = "2" : f.TextBox5.Text = "1"
         f.ComboBox1.SelectedIndex = 2
         f.RadioButton2.Checked = True
-        f.TextBox8.Text = "ART/" : f.TextBox9.Text = "AD_"
+        f.TextBox8.Text = "art/" : f.TextBox9.Text = "ad_"
         f.TextBox14.Text = "<div class=""pages"">" : f.TextBox15.Text = "</div>"
         f.TextBox16.Text = "href=""" : f.TextBox18.Text = """" : f.TextBox17.Text = "<br>"
         For Each Tag As String() In {New String() {"Title", "<h1>", "</h1>"}, New String() {"Content", "<div id=""content"">", "</div>"}}
@@ -143,7 +143,7 @@ Public Class CollectTests
         ReadSet.ReadSpiderRulesSet(Name, ListUrl, StartPN, EndPN, Space, CharIdx, Direct, HrefType, Must, MustNot, a, b, c, d, HttpType, Post, Cookie, Exist, Tags, PS, PE, LS, LE, Dis, Conn)
         Assert.EndsWith("/list_[!page].htm", ListUrl)
         Assert.Equal({1, 2, 1, 2, 1, 1}, {StartPN, EndPN, Space, CharIdx, HrefType, HttpType})
-        Assert.Equal({"ART/", "AD_", "<br>", "False"}, {Must, MustNot, Conn, Dis})
+        Assert.Equal({"art/", "ad_", "<br>", "False"}, {Must, MustNot, Conn, Dis})
         Assert.Equal(2, Tags.Length)
         Assert.Equal({"Content", "<div id=""content"">", "</div>", "False"}, Split(Tags(1), "[|]").Take(4).ToArray())
         Assert.Equal("@,@", Split(Tags(1), "[|]")(10))
@@ -202,8 +202,12 @@ Public Class CollectTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub TaskCollectsArticlesIntoItsDatabase()
+    ''' <summary>
+    ''' Saves a rule (去重 as DealExist) and a collect-only task on it (one collector thread, no seed
+    ''' keywords, 文章最少字数 when MinLength > 0), runs the task Runs times and returns the stored
+    ''' rows, sorted, as "address|title|first three characters of the content".
+    ''' </summary>
+    Private Shared Function Collect(ByVal DealExist As Boolean, ByVal Runs As Integer, Optional ByVal MinLength As Integer = 0) As List(Of String)
         LoadCharSets()
         Dim Task As String = "采集任务" & Guid.NewGuid.ToString("N").Substring(0, 6)
         Using s As New Site
@@ -211,11 +215,13 @@ Public Class CollectTests
             f.Show()
             FillRule(f, Task & "规则", s)
             f.ComboBox1.SelectedIndex = 0 ' 自动识别: every page's charset is detected
+            f.CheckBox5.Checked = DealExist
             Answering(Sub() f.Button6.PerformClick())
-            ' A task as ReadTaskSet_AR reads it: collect only, one collector thread, no seed keywords.
+            ' A task as ReadTaskSet_AR reads it.
             Dim Names() As String = Split("DoCollect,DoDataInfo,SpiderName,SeedKeyWord,KeyWordType,KeyWordDepth,TitleDealType,NumOfKeyWord,PosOfKeyWord,AddCustomWords1,CustomWords1,FixWords,AddCustomWords2,CustomWords2,BrokenSentence,ReplaceWords,DelRndSentence,RndTranslate,RndArticle,NumOfSeedArticle,NumOfNewArticle,TitleInContent,TitleInContentType,TitleInContentDensity,TitleInContentNum,SeedKeyInContent,SeedKeyInContentType,SeedKeyInContentDensity,SeedKeyInContentNum,ReKeyInContent,ReKeyInContentType,ReKeyInContentDensity,ReKeyInContentNum,InsertType,FontChange,DataInfoName,SiteRootFloder,ClassId,Cookie,SiteCharsetIndex,UBB,PublicType,RndTimeStart,RndTimeEnd,RndPublicOrder,PublicRangeIndex,RndNumOfPulic,LimitNumOfPulic,MaxNumOfPublic,TdOfSpider,SpiderTime,LimitMinOfAr,MinNumOfAr,TdOfDataInfo,DataInfoTime,KeyWordBefore,KeyWordBack,DealWithEncode,DealWithEncodeIndex,DoTaskPlan,TaskPlanType,TaskPlanFixHour,TaskPlanFixMinute,TaskPlanRndMinute,TaskNotes,Param65,Param66,Param67,Param68,Param69,Param70,Param71,Param72", ",")
             Dim Values() As String = Enumerable.Repeat("0", 73).ToArray()
             Values(0) = "1" : Values(2) = Task & "规则" : Values(3) = "" : Values(49) = "1"
+            If MinLength > 0 Then Values(51) = "True" : Values(52) = CStr(MinLength)
             Directory.CreateDirectory(Path.Combine(Root, "Tasks"))
             Using w As New Xml.XmlTextWriter(Path.Combine(Root, "Tasks", Task & ".xml"), Text.Encoding.UTF8)
                 w.WriteStartElement("TaskSet")
@@ -224,28 +230,91 @@ Public Class CollectTests
                 Next
                 w.WriteEndElement()
             End Using
-            PublicData.TdStopFor = New Boolean(0) {}
-            Dim t As New MultiTdTask With {.TaskName = Task, .TaskIndexC = 0, .ObjList = New ListBox}
-            t.TdTaskMain()
+            For Run As Integer = 1 To Runs
+                PublicData.TdStopFor = New Boolean(0) {}
+                Dim t As New MultiTdTask With {.TaskName = Task, .TaskIndexC = 0, .ObjList = New ListBox}
+                t.TdTaskMain()
+            Next
         End Using
 
         Dim cn As New ADODB.Connection
         cn.Open("Data Source=" & Path.Combine(Root, "Data", Task, "Data.mdb"))
         Dim rs As New ADODB.Recordset
         rs.Open("Select * from [PubData] where [pState]= False order by PubData.RelateKeyLen desc", cn, 3, 3)
-        Dim Rows As New List(Of String)
+        Collect = New List(Of String)
         Do While Not rs.EOF
-            Rows.Add(rs.Fields(DBTabConte_Url).Value & "|" & rs.Fields("Title").Value & "|" & Left(rs.Fields("Content").Value, 3))
+            Collect.Add(rs.Fields(DBTabConte_Url).Value & "|" & rs.Fields("Title").Value & "|" & Left(rs.Fields("Content").Value, 3))
             rs.MoveNext()
         Loop
         cn.Close()
         File.Delete(Path.Combine(Root, "SpiderRules", Task & "规则.xml"))
         File.Delete(Path.Combine(Root, "Tasks", Task & ".xml"))
         Directory.Delete(Path.Combine(Root, "Data", Task), True)
-        Rows.Sort()
+        Collect.Sort()
+    End Function
+
+    <Fact>
+    Public Sub TaskCollectsArticlesIntoItsDatabase()
+        Dim Rows As List(Of String) = Collect(False, 1)
         Assert.Equal(3, Rows.Count)
         Assert.Matches("/ART/A1\.HTM\|文章一<br>文章一<br>\|第一页", Rows(0))
         Assert.Matches("/ART/A2\.HTM\|文章二<br>\|文章二", Rows(1))
         Assert.Matches("/ART/A3\.HTM\|文章三<br>\|文章三", Rows(2))
+    End Sub
+
+    ' With 去重 the collector records each stored page in Historyinfo, so a second run stores none again.
+    <Fact>
+    Public Sub SecondRunWithDealExistStoresNothingNew()
+        Dim Rows As List(Of String) = Collect(True, 2)
+        Assert.Equal(3, Rows.Count)
+        Assert.Equal(3, Rows.Distinct().Count())
+    End Sub
+
+    ' 文章最少字数 150: the two-page article (214 characters) and the second (157) are stored, the third (107) is not.
+    <Fact>
+    Public Sub MinimumLengthSkipsShortArticle()
+        Dim Rows As List(Of String) = Collect(False, 1, 150)
+        Assert.Equal(2, Rows.Count)
+        Assert.Matches("/ART/A1\.HTM", Rows(0))
+        Assert.Matches("/ART/A2\.HTM", Rows(1))
+    End Sub
+
+    ' 停止全部任务 while the collector waits between articles (采集间隔 2 s): the task ends, shows
+    ' 已停止, and 启动全部任务 starts it again.
+    <Fact>
+    Public Sub StopDuringCollectionEndsAndStartsAgain()
+        LoadCharSets()
+        Dim Task As String = "停止任务"
+        If Directory.Exists(Path.Combine(Root, "Tasks")) Then Directory.Delete(Path.Combine(Root, "Tasks"), True)
+        Dim m As MainForm = My.Forms.MainForm
+        Using s As New Site
+            Dim f As SpiderRules = My.Forms.SpiderRules
+            f.Show()
+            FillRule(f, Task & "规则", s)
+            Answering(Sub() f.Button6.PerformClick())
+            Dim t As New TaskForm
+            t.TextBox1.Text = Task : t.ComboBox1.Text = Task & "规则" : t.CheckBox17.Checked = False : t.NumericUpDown15.Value = 2
+            t.Show()
+            t.Button2.PerformClick()
+            m.ListBox1.Items.Clear()
+            m.启动全部任务ToolStripMenuItem.PerformClick()
+            Dim First As Threading.Thread = PublicData.TdTask(0)
+            Dim Until As Date = Now.AddSeconds(20)
+            Do Until Now > Until OrElse m.ListBox1.Items.Cast(Of String).Any(Function(l) l.Contains("开始处理"))
+                Application.DoEvents() : Threading.Thread.Sleep(50)
+            Loop
+            m.停止全部任务ToolStripMenuItem.PerformClick()
+            Assert.True(First.Join(15000))
+            m.ShowTaskStates()
+            Assert.Equal("已停止", m.ListView1.Items(0).Text)
+            m.启动全部任务ToolStripMenuItem.PerformClick()
+            Assert.NotSame(First, PublicData.TdTask(0))
+            Assert.Equal("运行中", m.ListView1.Items(0).Text)
+            m.停止全部任务ToolStripMenuItem.PerformClick()
+            Assert.True(PublicData.TdTask(0).Join(15000))
+        End Using
+        File.Delete(Path.Combine(Root, "SpiderRules", Task & "规则.xml"))
+        Directory.Delete(Path.Combine(Root, "Tasks"), True)
+        Directory.Delete(Path.Combine(Root, "Data", Task), True)
     End Sub
 End Class

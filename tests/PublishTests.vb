@@ -135,8 +135,12 @@ Public Class PublishTests
         Next
         x.WriteEndElement()
         x.Close()
-        Made.Add(Path.Combine(AppDir, "Tasks", TaskName & ".xml"))
+        AddRows(rows)
+    End Sub
 
+    ' Data\<name>\Data.mdb from Resource1.ModelData holding the given rows, unpublished.
+    Private Sub AddRows(ByVal rows As String()())
+        Made.Add(Path.Combine(AppDir, "Tasks", TaskName & ".xml"))
         Dim dataDir As String = Path.Combine(AppDir, "Data", TaskName)
         Directory.CreateDirectory(dataDir)
         Made.Add(dataDir)
@@ -270,6 +274,42 @@ Public Class PublishTests
             Assert.False(PublicData.IsRegister)
             Assert.Equal(8, h.Posts.Count)
             Assert.Equal(8, Published().FindAll(Function(p) p).Count)
+        End Using
+    End Sub
+
+    ' A task saved in TaskForm with link wheel links (blacklist "bad") and title/content pinyin on:
+    ' the publisher inserts links from LLUrlTable and mixes pinyin in.
+    <Fact>
+    Public Sub TaskFormLinksAndPinyinReachThePost()
+        Using h As New FormHandler
+            SaveModule(ModuleName, "t=[!title]&c=[!content]")
+            Dim con As New ADODB.Connection
+            con.Open("Data Source=" & Path.Combine(AppDir, "database", "ProductsDb.mdb"))
+            con.Execute("DELETE FROM LLUrlTable")
+            For Each w As String In {"<a href=""http://one/"">link</a>", "<a href=""http://two/"">link</a>", "<a href=""http://bad/"">link</a>"}
+                con.Execute("INSERT INTO LLUrlTable (Web, Rnd, LastTiming) VALUES ('" & w & "', 0, 0)")
+            Next
+            con.Close()
+            LLRelete.RefeshLLUrl()
+            Dim f As New TaskForm
+            f.TextBox1.Text = TaskName : f.CheckBox22.Checked = False : f.ComboBox3.Text = ModuleName
+            f.TextBox5.Text = h.Url : f.ComboBox5.Text = CStr(Utf8Index())
+            f.CheckBox24.Checked = True : f.NumericUpDown22.Value = 1 : f.NumericUpDown23.Value = 1 : f.TextBox12.Text = "bad"
+            f.NumericUpDown24.Value = 1 : f.NumericUpDown25.Value = 1 : f.CheckBox25.Checked = True : f.CheckBox26.Checked = True
+            f.Show()
+            f.Button2.PerformClick()
+            ' Long and without punctuation, so that the pieces ContentRndPY_Detail picks at random are nearly all Chinese.
+            Dim Article As String = String.Concat(Enumerable.Repeat("春天来了花园里的花都开了孩子们在草地上快乐地奔跑", 100))
+            AddRows({New String() {"美丽的花园", Article, "", "", ""}})
+            RunTask()
+            Dim p As Dictionary(Of String, String) = Fields(h.Posts.Single)
+            Dim Han As New Text.RegularExpressions.Regex("[\u4e00-\u9fa5]")
+            Assert.Matches("[A-Za-z]", p("t"))
+            Assert.True(Han.Matches(p("t")).Count < 5)
+            Assert.Matches("^<a href=""http://(one|two)/"">.*</a>$", p("c"))
+            Assert.Equal(3, Text.RegularExpressions.Regex.Matches(p("c"), "http://(one|two)/").Count)
+            Assert.DoesNotContain("bad", p("c"))
+            Assert.True(Han.Matches(p("c")).Count < Han.Matches(Article).Count)
         End Using
     End Sub
 

@@ -13,8 +13,8 @@ Public Class TaskTests
         "2", "31", "32", "2", "3", "模块乙", "/bbs/", "37", "sid=38", "2",
         "2", "3", "42", "43", "True", "3", "46", "True", "48", "49",
         "50", "True", "52", "53", "54", "<b>", "</b>", "True", "1", "True",
-        "2", "21", "45", "63", "备注", "False", "0", "0", "", "0",
-        "0", "False", "False"}
+        "2", "21", "45", "63", "备注", "True", "2", "4", "黑|灰", "1",
+        "3", "True", "False"}
 
     Private Shared Sub Fill(ByVal f As TaskForm, ByVal Name As String)
         f.TextBox1.Text = Name
@@ -37,6 +37,8 @@ Public Class TaskTests
         f.TextBox10.Text = "<b>" : f.TextBox11.Text = "</b>" : f.CheckBox23.Checked = True : f.ComboBox6.Text = "1"
         f.CheckBox20.Checked = True : f.RadioButton17.Checked = True
         f.NumericUpDown18.Value = 21 : f.NumericUpDown19.Value = 45 : f.NumericUpDown20.Value = 63 : f.TextBox8.Text = "备注"
+        f.CheckBox24.Checked = True : f.NumericUpDown22.Value = 2 : f.NumericUpDown23.Value = 4 : f.TextBox12.Text = "黑|灰"
+        f.NumericUpDown24.Value = 1 : f.NumericUpDown25.Value = 3 : f.CheckBox25.Checked = True
     End Sub
 
     ''' <summary>Saves through TaskForm's own 保存任务 button (which closes the form).</summary>
@@ -102,7 +104,8 @@ Public Class TaskTests
         Assert.True(c.IsDisposed)
         t.TextBox1.Text = "任务丙"
         Save(t)
-        Assert.Equal(Expected, ReadBack("任务丙"))
+        ' CopyTask maps fields 0 to 64; the link wheel and pinyin fields keep the form's defaults.
+        Assert.Equal(Expected.Take(65).Concat({"False", "0", "0", "", "0", "0", "False", "False"}), ReadBack("任务丙"))
     End Sub
 
     <Fact>
@@ -157,14 +160,21 @@ Public Class TaskTests
         Assert.Equal(0, Coll.CollStartedPos)
     End Sub
 
+    ' The list sits on a tab not shown yet, so it has no handle: a task thread's line still goes
+    ' through the UI thread (the writer waits until the window's messages are handled).
     <Fact>
     Public Sub ListBox2ShowWritesFromAnyThread()
         Dim f As New Form
+        Dim Tabs As New TabControl
         Dim List As New ListBox
-        f.Controls.Add(List)
+        Tabs.TabPages.Add("一") : Tabs.TabPages.Add("二")
+        Tabs.TabPages(1).Controls.Add(List)
+        f.Controls.Add(Tabs)
         f.Show()
+        Application.DoEvents()
         Dim Writer As New Thread(Sub() Commen.ListBox2Show("line from a task thread", List))
         Writer.Start()
+        Assert.False(Writer.Join(500))
         Pump(5000, Function() Not Writer.IsAlive)
         Assert.Equal({"line from a task thread"}, List.Items.Cast(Of String)())
         f.Dispose()

@@ -187,6 +187,12 @@ Namespace ADODB
             If NewRow IsNot Nothing Then NewRow(n) = v Else Dirty(n) = v
         End Sub
 
+        Public ReadOnly Property ActiveConnection As Connection
+            Get
+                Return Conn
+            End Get
+        End Property
+
         Public ReadOnly Property Fields As Fields
             Get
                 Return New Fields(Me)
