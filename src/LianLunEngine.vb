@@ -186,9 +186,9 @@ ThreadAliveFinish:
                 ' {自身地址} becomes the link and {标题内容} the title.
                 NowUrl = NowUrl.Replace("{自身地址}", LLToTal_Url.Items(k - 1))
                 NowUrl = NowUrl.Replace("{标题内容}", ReceiveName)
-                ' Single quotes are doubled so the link can sit in the SQL literal; a link already
-                ' in the table is not inserted again.
-                Crs2.Open("Select * From 关键词列表 where " & DBTabConKey_Url & "='" & CStr(LLToTal_Url.Items(k - 1)).Replace("'", "''") & "'", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                ' Single quotes are doubled so the entry can sit in the SQL literal; an entry already
+                ' in the table (the formatted NowUrl it stores) is not inserted again.
+                Crs2.Open("Select * From 关键词列表 where " & DBTabConKey_Url & "='" & NowUrl.Replace("'", "''") & "'", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
                 If Crs2.RecordCount = 0 Then
 

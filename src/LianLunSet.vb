@@ -4,6 +4,7 @@ Imports System.Xml
 ''' Link wheel settings: one ListView1 row a site, with the six columns AddLianLun fills. Saved to
 ''' System\LianLun.xml as ReadSet.ReadLianLunSet reads it: rows joined by "[||]", columns by "[|]",
 ''' and each rule's two halves (shown "start|end") joined by "〖关键〗" as the engine splits them.
+''' ListView2 lists the clients (highpower rows) that AddUrlM adds and edits.
 ''' </summary>
 Public Class LianLunSet
     Inherits System.Windows.Forms.Form
@@ -16,6 +17,8 @@ Public Class LianLunSet
     Friend WithEvents Button5 As New System.Windows.Forms.Button
     Friend WithEvents Button6 As New System.Windows.Forms.Button
     Friend WithEvents Button7 As New System.Windows.Forms.Button
+    Friend WithEvents ListView2 As New System.Windows.Forms.ListView
+    Friend WithEvents Button8 As New System.Windows.Forms.Button
 
     Public Sub New()
         InitializeComponent()
@@ -43,14 +46,35 @@ Public Class LianLunSet
             Me.Controls.Add(buttons(i))
         Next
         Me.Controls.Add(Me.ListView1)
-        Me.ClientSize = New System.Drawing.Size(680, 352)
+        Me.ListView2.Location = New System.Drawing.Point(8, 351)
+        Me.ListView2.Size = New System.Drawing.Size(664, 150)
+        Me.ListView2.View = View.Details
+        Me.ListView2.FullRowSelect = True
+        Me.ListView2.GridLines = True
+        Me.ListView2.HideSelection = False
+        Me.ListView2.Columns.Add("ID", 50)
+        Me.ListView2.Columns.Add("Url", 390)
+        Me.ListView2.Columns.Add("time", 150)
+        Me.ListView2.Columns.Add("times", 60)
+        Me.Controls.Add(Me.ListView2)
+        Me.Button8.Text = "修改客户"
+        Me.Button8.Location = New System.Drawing.Point(8, 509)
+        Me.Button8.Size = New System.Drawing.Size(88, 25)
+        Me.Controls.Add(Me.Button8)
+        Me.ClientSize = New System.Drawing.Size(680, 542)
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.StartPosition = FormStartPosition.CenterParent
         Me.Text = "链轮配置"
     End Sub
 
+    ''' <summary>Shows the rows of System\LianLun.xml and the clients.</summary>
     Private Sub LianLunSet_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        ReadLianLunSet()
+        ListView1.Items.Clear()
+        For n As Integer = 1 To LLUrl.Count
+            ListView1.Items.Add(New ListViewItem(New String() {LLUrl(n), Replace(LLHerfRules(n), "〖关键〗", "|"), Replace(LLTitleRules(n), "〖关键〗", "|"), LLUrlFormat(n), LLDays(n), LLBlackList(n)}))
+        Next
         Button7_Click(sender, e)
     End Sub
 
@@ -145,12 +169,30 @@ Public Class LianLunSet
         w.Close()
     End Sub
 
-    ''' <summary>Reloads the rows from System\LianLun.xml (AddUrlM presses it after a save).</summary>
+    ''' <summary>Reloads the client list from highpower (AddUrlM presses it after a save).</summary>
     Private Sub Button7_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button7.Click
-        ReadLianLunSet()
-        ListView1.Items.Clear()
-        For n As Integer = 1 To LLUrl.Count
-            ListView1.Items.Add(New ListViewItem(New String() {LLUrl(n), Replace(LLHerfRules(n), "〖关键〗", "|"), Replace(LLTitleRules(n), "〖关键〗", "|"), LLUrlFormat(n), LLDays(n), LLBlackList(n)}))
-        Next
+        Dim con As New ADODB.Connection
+        Dim rs As New ADODB.Recordset
+        con.CursorLocation = ADODB.CursorLocationEnum.adUseClient
+        con.Open(PublicData.cnusr & My.Application.Info.DirectoryPath & PublicData.database)
+        rs.Open("select * from highpower order by ID", con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        ListView2.Items.Clear()
+        While Not rs.EOF
+            ListView2.Items.Add(New ListViewItem(New String() {Convert.ToString(rs.Fields("ID").Value), Convert.ToString(rs.Fields("Url").Value), Convert.ToString(rs.Fields("time").Value), Convert.ToString(rs.Fields("times").Value)}))
+            rs.MoveNext()
+        End While
+        rs.Close() : con.Close()
+    End Sub
+
+    ''' <summary>Opens AddUrlM in its edit mode (ID in TextBox2, Button1 修改) on the selected client.</summary>
+    Private Sub Button8_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button8.Click, ListView2.DoubleClick
+        If ListView2.SelectedItems.Count = 0 Then Exit Sub
+        Dim it As ListViewItem = ListView2.SelectedItems(0)
+        AddUrlM.TextBox1.Text = it.SubItems(1).Text
+        AddUrlM.NumericUpDown1.Value = Val(it.SubItems(3).Text)
+        AddUrlM.TextBox2.Text = it.SubItems(0).Text
+        AddUrlM.Button1.Text = "修改"
+        AddUrlM.ShowInTaskbar = False
+        AddUrlM.ShowDialog()
     End Sub
 End Class

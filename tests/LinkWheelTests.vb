@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Net
 Imports System.Threading
 
@@ -5,7 +6,7 @@ Public Class LinkWheelTests
     Private Shared ReadOnly AppDir As String = My.Application.Info.DirectoryPath
 
     ' Saves rows through LianLunSet's own save button, reads them back through ReadSet, and
-    ' reloads the list with Button7.
+    ' shows them again in a newly opened LianLunSet.
     <Fact>
     Public Sub SettingsSaveAndReadBack()
         Dim f As New LianLunSet
@@ -23,8 +24,9 @@ Public Class LinkWheelTests
             Assert.Equal("<a href=""{自身地址}"">{标题内容}</a>", PublicData.LLUrlFormat(2))
             Assert.Equal("7", PublicData.LLDays(2))
             Assert.Equal("ad-bad", PublicData.LLBlackList(1))
-            f.ListView1.Items.Clear()
-            f.Button7.PerformClick()
+            f.Close()
+            f = New LianLunSet
+            f.Show()
             Assert.Equal(2, f.ListView1.Items.Count)
             Assert.Equal("<li>|</li>", f.ListView1.Items(1).SubItems(1).Text)
         Finally
@@ -33,7 +35,8 @@ Public Class LinkWheelTests
     End Sub
 
     ' The engine fetches two listing pages, keeps the links its rule finds minus the blacklist,
-    ' and its workers add each page's title to 关键词列表; LLStop ends it.
+    ' and its workers add each page's title to 关键词列表; LLStop ends it. Started again, it adds
+    ' none of them twice.
     <Fact>
     Public Sub EngineAddsLinksMinusBlacklist()
         Dim port As Integer = 18000 + New Random().Next(1000)
@@ -50,32 +53,90 @@ Public Class LinkWheelTests
         Dim con As New ADODB.Connection
         con.Open("Data Source=" & Path.Combine(AppDir, "database", DataBaseName))
         con.Execute("DELETE FROM 关键词列表")
-        Dim engine As New LianLunEngine
-        PublicData.LLStop = False
-        Dim td As New Thread(AddressOf engine.TdLLMain)
-        td.Start()
-        Dim rows As New List(Of String)
-        Dim deadline As Date = Now.AddSeconds(60)
-        While rows.Count < 3 And Now < deadline
-            Thread.Sleep(500)
-            rows.Clear()
-            Dim rs As New ADODB.Recordset
-            rs.Open("select * from 关键词列表", con)
-            While Not rs.EOF
-                rows.Add(rs.Fields("来路关键词").Value & "|" & rs.Fields("删除天数").Value)
-                rs.MoveNext()
+        For round As Integer = 1 To 2
+            Dim log As New ListBox
+            Dim engine As New LianLunEngine With {.ObjList = log}
+            PublicData.LLStop = False
+            Dim td As New Thread(AddressOf engine.TdLLMain)
+            td.Start()
+            Dim deadline As Date = Now.AddSeconds(60)
+            While Not (log.Items.Count > 0 AndAlso CStr(log.Items(log.Items.Count - 1)).Contains("本次入库完毕")) And Now < deadline
+                Thread.Sleep(300)
             End While
-        End While
-        PublicData.LLStop = True
-        td.Join(10000)
+            PublicData.LLStop = True
+            td.Join(10000)
+            Assert.False(td.IsAlive)
+        Next
         listener.Stop()
+        Dim rows As New List(Of String)
+        Dim rs As New ADODB.Recordset
+        rs.Open("select * from 关键词列表", con)
+        While Not rs.EOF
+            rows.Add(rs.Fields("来路关键词").Value & "|" & rs.Fields("删除天数").Value)
+            rs.MoveNext()
+        End While
         con.Close()
         rows.Sort()
         Assert.Equal(New String() {
             "<a href=""http://127.0.0.1:" & port & "/p1/"">Page p1</a>|30",
             "<a href=""http://127.0.0.1:" & port & "/p2/"">Page p2</a>|30",
             "<a href=""http://127.0.0.1:" & port & "/q1/"">Page q1</a>|30"}, rows.ToArray())
-        Assert.False(td.IsAlive)
+    End Sub
+
+    ' LianLunSet opens AddUrlM to add two clients and to edit one; its client list then shows
+    ' both, the edited one under its ID, and a site added but not saved is still listed.
+    <Fact>
+    Public Sub ClientsAddedAndEditedFromSettings()
+        Dim con As New ADODB.Connection
+        con.Open("Data Source=" & Path.Combine(AppDir, "database", DataBaseName))
+        con.Execute("DELETE FROM highpower")
+        con.Close()
+        Dim f As LianLunSet = My.Forms.LianLunSet
+        Try
+            f.Show()
+            f.ListView1.Items.Add(New ListViewItem(New String() {"http://127.0.0.1:1/new.txt#n", "<a>|</a>", "<b>|</b>", "{自身地址}", "5", ""}))
+            Client(f.Button4, "http://a.example/", 40)
+            Client(f.Button4, "http://b.example/", 20)
+            Dim id As String = f.ListView2.Items(1).Text
+            f.ListView2.Items(1).Selected = True
+            Client(f.Button8, "http://b2.example/")
+            Dim rows As New List(Of String)
+            For Each it As ListViewItem In f.ListView2.Items
+                rows.Add(it.SubItems(1).Text & "|" & it.SubItems(3).Text)
+            Next
+            Assert.Equal(New String() {"http://a.example/|40", "http://b2.example/|20"}, rows.ToArray())
+            Assert.Equal(id, f.ListView2.Items(1).Text)
+            Assert.Equal("http://127.0.0.1:1/new.txt#n", f.ListView1.Items(f.ListView1.Items.Count - 1).Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ' Presses b, which opens AddUrlM as a dialog; sets its URL (and times unless -1), presses its
+    ' Button1 and closes the message box that follows. The press is posted so that the timer is
+    ' free to tick while the message box is up.
+    Private Shared Sub Client(ByVal b As Button, ByVal url As String, Optional ByVal times As Integer = -1)
+        Dim pressed As Boolean = False
+        Dim deadline As Date = Now.AddSeconds(30)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If d.GetType().Name = "MessageBoxForm" Then
+                                       d.Close()
+                                   ElseIf TypeOf d Is AddUrlM AndAlso d.Visible AndAlso Not pressed Then
+                                       pressed = True
+                                       Dim a As AddUrlM = CType(d, AddUrlM)
+                                       a.TextBox1.Text = url
+                                       If times >= 0 Then a.NumericUpDown1.Value = times
+                                       a.BeginInvoke(New MethodInvoker(AddressOf a.Button1.PerformClick))
+                                   ElseIf d.Modal And Now > deadline Then
+                                       d.DialogResult = DialogResult.Cancel
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        b.PerformClick()
+        t.Stop() : t.Dispose()
     End Sub
 
     ' list1 links p1, p2 and a blacklisted ad1; list2 links q1 and p1 again. Every other path is
