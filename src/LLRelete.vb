@@ -80,7 +80,7 @@ Module LLRelete
         Dim ExtraUrls As String() = GetLLUrlByNum(ExtraLinesNum, BlackList)
         '插入关键字
         For i = 0 To UBound(ExtraUrls)
-            ExtraUrls(i) = ExtraUrls(i).Replace(">link", InsertKeyWord.GetKeyWord(KWIn, "", "", False, 0))
+            ExtraUrls(i) = ExtraUrls(i).Replace(">link", ">" & InsertKeyWord.GetKeyWord(KWIn, "", "", False, 0))
         Next
         '--------处理第一步插入关键字-----------
         LongIn = Len(StrIn) - 1

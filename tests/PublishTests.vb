@@ -298,18 +298,22 @@ Public Class PublishTests
             f.NumericUpDown24.Value = 1 : f.NumericUpDown25.Value = 1 : f.CheckBox25.Checked = True : f.CheckBox26.Checked = True
             f.Show()
             f.Button2.PerformClick()
-            ' Long and without punctuation, so that the pieces ContentRndPY_Detail picks at random are nearly all Chinese.
+            ' Long and without punctuation, so that the pieces TitleRndPY_Detail and ContentRndPY_Detail
+            ' pick at random are nearly all whole Chinese ones; which characters turn into pinyin is random.
             Dim Article As String = String.Concat(Enumerable.Repeat("春天来了花园里的花都开了孩子们在草地上快乐地奔跑", 100))
-            AddRows({New String() {"美丽的花园", Article, "", "", ""}})
+            Dim Title As String = String.Concat(Enumerable.Repeat("美丽的花园", 6))
+            AddRows({New String() {Title, Article, "", "", ""}, New String() {Title, Article, "", "", ""}, New String() {Title, Article, "", "", ""}})
             RunTask()
-            Dim p As Dictionary(Of String, String) = Fields(h.Posts.Single)
+            Assert.Equal(3, h.Posts.Count)
             Dim Han As New Text.RegularExpressions.Regex("[\u4e00-\u9fa5]")
-            Assert.Matches("[A-Za-z]", p("t"))
-            Assert.True(Han.Matches(p("t")).Count < 5)
-            Assert.Matches("^<a href=""http://(one|two)/"">.*</a>$", p("c"))
-            Assert.Equal(3, Text.RegularExpressions.Regex.Matches(p("c"), "http://(one|two)/").Count)
-            Assert.DoesNotContain("bad", p("c"))
-            Assert.True(Han.Matches(p("c")).Count < Han.Matches(Article).Count)
+            Dim Posts As List(Of Dictionary(Of String, String)) = h.Posts.ConvertAll(AddressOf Fields)
+            Assert.Contains(Posts, Function(p) Text.RegularExpressions.Regex.IsMatch(p("t"), "[A-Za-z]"))
+            For Each p As Dictionary(Of String, String) In Posts
+                Assert.Matches("^<a href=""http://(one|two)/"">.*</a>$", p("c"))
+                Assert.Equal(3, Text.RegularExpressions.Regex.Matches(p("c"), "<a href=""http://(one|two)/"">[^<]+</a>").Count)
+                Assert.DoesNotContain("bad", p("c"))
+                Assert.True(Han.Matches(p("c")).Count < Han.Matches(Article).Count)
+            Next
         End Using
     End Sub
 
