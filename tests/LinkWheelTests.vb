@@ -113,30 +113,42 @@ Public Class LinkWheelTests
     End Sub
 
     ' Presses b, which opens AddUrlM as a dialog; sets its URL (and times unless -1), presses its
-    ' Button1 and closes the message box that follows. The press is posted so that the timer is
-    ' free to tick while the message box is up.
+    ' Button1 and closes the message box that follows. A background thread posts the check to the
+    ' settings form every 100 ms (a posted check that gets lost is followed by the next one), and
+    ' the press is posted too, so that checks still run while the message box is up.
     Private Shared Sub Client(ByVal b As Button, ByVal url As String, Optional ByVal times As Integer = -1)
-        Dim pressed As Boolean = False
+        Dim pressed As Boolean = False, done As Boolean = False
         Dim deadline As Date = Now.AddSeconds(30)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If d.GetType().Name = "MessageBoxForm" Then
-                                       d.Close()
-                                   ElseIf TypeOf d Is AddUrlM AndAlso d.Visible AndAlso Not pressed Then
-                                       pressed = True
-                                       Dim a As AddUrlM = CType(d, AddUrlM)
-                                       a.TextBox1.Text = url
-                                       If times >= 0 Then a.NumericUpDown1.Value = times
-                                       a.BeginInvoke(New MethodInvoker(AddressOf a.Button1.PerformClick))
-                                   ElseIf d.Modal And Now > deadline Then
-                                       d.DialogResult = DialogResult.Cancel
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+        Dim check As MethodInvoker = Sub()
+                                         For Each d As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                             If d.GetType().Name = "MessageBoxForm" Then
+                                                 d.Close()
+                                             ElseIf TypeOf d Is AddUrlM AndAlso d.Visible AndAlso Not pressed Then
+                                                 pressed = True
+                                                 Dim a As AddUrlM = CType(d, AddUrlM)
+                                                 a.TextBox1.Text = url
+                                                 If times >= 0 Then a.NumericUpDown1.Value = times
+                                                 a.BeginInvoke(New MethodInvoker(AddressOf a.Button1.PerformClick))
+                                             ElseIf d.Modal And Now > deadline Then
+                                                 d.DialogResult = DialogResult.Cancel
+                                             End If
+                                         Next
+                                     End Sub
+        Dim owner As Form = b.FindForm()
+        Dim poster As New Thread(Sub()
+                                     Do Until done
+                                         Thread.Sleep(100)
+                                         Try
+                                             owner.BeginInvoke(check)
+                                         Catch
+                                         End Try
+                                     Loop
+                                 End Sub)
+        poster.IsBackground = True
+        poster.Start()
         b.PerformClick()
-        t.Stop() : t.Dispose()
+        done = True
+        poster.Join()
     End Sub
 
     ' list1 links p1, p2 and a blacklisted ad1; list2 links q1 and p1 again. Every other path is
