@@ -203,33 +203,32 @@ Public Class CollectTests
     End Sub
 
     ''' <summary>
-    ''' Saves a rule (去重 as DealExist) and a collect-only task on it (one collector thread, no seed
-    ''' keywords, 文章最少字数 when MinLength > 0), runs the task Runs times and returns the stored
-    ''' rows, sorted, as "address|title|first three characters of the content".
+    ''' Saves a rule on s (去重 as DealExist, every page's charset detected) and, through TaskForm, a
+    ''' collect-only task on it (文章最少字数 when MinLength > 0, 采集间隔 Interval seconds).
+    ''' </summary>
+    Private Shared Sub SaveRuleAndTask(ByVal Task As String, ByVal s As Site, ByVal DealExist As Boolean, Optional ByVal MinLength As Integer = 0, Optional ByVal Interval As Integer = 0)
+        Dim f As SpiderRules = My.Forms.SpiderRules
+        f.Show()
+        FillRule(f, Task & "规则", s)
+        f.ComboBox1.SelectedIndex = 0 ' 自动识别
+        f.CheckBox5.Checked = DealExist
+        Answering(Sub() f.Button6.PerformClick())
+        Dim t As New TaskForm
+        t.TextBox1.Text = Task : t.ComboBox1.Text = Task & "规则" : t.CheckBox17.Checked = False : t.NumericUpDown15.Value = Interval
+        If MinLength > 0 Then t.CheckBox19.Checked = True : t.NumericUpDown14.Value = MinLength
+        t.Show()
+        t.Button2.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Runs a task made by SaveRuleAndTask Runs times and returns the stored rows, sorted, as
+    ''' "address|title|first three characters of the content".
     ''' </summary>
     Private Shared Function Collect(ByVal DealExist As Boolean, ByVal Runs As Integer, Optional ByVal MinLength As Integer = 0) As List(Of String)
         LoadCharSets()
         Dim Task As String = "采集任务" & Guid.NewGuid.ToString("N").Substring(0, 6)
         Using s As New Site
-            Dim f As SpiderRules = My.Forms.SpiderRules
-            f.Show()
-            FillRule(f, Task & "规则", s)
-            f.ComboBox1.SelectedIndex = 0 ' 自动识别: every page's charset is detected
-            f.CheckBox5.Checked = DealExist
-            Answering(Sub() f.Button6.PerformClick())
-            ' A task as ReadTaskSet_AR reads it.
-            Dim Names() As String = Split("DoCollect,DoDataInfo,SpiderName,SeedKeyWord,KeyWordType,KeyWordDepth,TitleDealType,NumOfKeyWord,PosOfKeyWord,AddCustomWords1,CustomWords1,FixWords,AddCustomWords2,CustomWords2,BrokenSentence,ReplaceWords,DelRndSentence,RndTranslate,RndArticle,NumOfSeedArticle,NumOfNewArticle,TitleInContent,TitleInContentType,TitleInContentDensity,TitleInContentNum,SeedKeyInContent,SeedKeyInContentType,SeedKeyInContentDensity,SeedKeyInContentNum,ReKeyInContent,ReKeyInContentType,ReKeyInContentDensity,ReKeyInContentNum,InsertType,FontChange,DataInfoName,SiteRootFloder,ClassId,Cookie,SiteCharsetIndex,UBB,PublicType,RndTimeStart,RndTimeEnd,RndPublicOrder,PublicRangeIndex,RndNumOfPulic,LimitNumOfPulic,MaxNumOfPublic,TdOfSpider,SpiderTime,LimitMinOfAr,MinNumOfAr,TdOfDataInfo,DataInfoTime,KeyWordBefore,KeyWordBack,DealWithEncode,DealWithEncodeIndex,DoTaskPlan,TaskPlanType,TaskPlanFixHour,TaskPlanFixMinute,TaskPlanRndMinute,TaskNotes,Param65,Param66,Param67,Param68,Param69,Param70,Param71,Param72", ",")
-            Dim Values() As String = Enumerable.Repeat("0", 73).ToArray()
-            Values(0) = "1" : Values(2) = Task & "规则" : Values(3) = "" : Values(49) = "1"
-            If MinLength > 0 Then Values(51) = "True" : Values(52) = CStr(MinLength)
-            Directory.CreateDirectory(Path.Combine(Root, "Tasks"))
-            Using w As New Xml.XmlTextWriter(Path.Combine(Root, "Tasks", Task & ".xml"), Text.Encoding.UTF8)
-                w.WriteStartElement("TaskSet")
-                For i As Integer = 0 To 72
-                    w.WriteElementString(Names(i), Values(i))
-                Next
-                w.WriteEndElement()
-            End Using
+            SaveRuleAndTask(Task, s, DealExist, MinLength)
             For Run As Integer = 1 To Runs
                 PublicData.TdStopFor = New Boolean(0) {}
                 Dim t As New MultiTdTask With {.TaskName = Task, .TaskIndexC = 0, .ObjList = New ListBox}
@@ -288,14 +287,7 @@ Public Class CollectTests
         If Directory.Exists(Path.Combine(Root, "Tasks")) Then Directory.Delete(Path.Combine(Root, "Tasks"), True)
         Dim m As MainForm = My.Forms.MainForm
         Using s As New Site
-            Dim f As SpiderRules = My.Forms.SpiderRules
-            f.Show()
-            FillRule(f, Task & "规则", s)
-            Answering(Sub() f.Button6.PerformClick())
-            Dim t As New TaskForm
-            t.TextBox1.Text = Task : t.ComboBox1.Text = Task & "规则" : t.CheckBox17.Checked = False : t.NumericUpDown15.Value = 2
-            t.Show()
-            t.Button2.PerformClick()
+            SaveRuleAndTask(Task, s, False, Interval:=2)
             m.ListBox1.Items.Clear()
             m.启动全部任务ToolStripMenuItem.PerformClick()
             Dim First As Threading.Thread = PublicData.TdTask(0)
