@@ -180,7 +180,7 @@ Public Class AddLianLun
         For i As Integer = 0 To UBound(rss)
             If Me.ListBox1.FindStringExact(rss(i)) = -1 Then
                 tzz = True
-                Dim strCont() As String = Split(Me.TextBox7.Text, "|", -1, CompareMethod.Binary)
+                Dim strCont() As String = Split(Me.TextBox7.Text, "-", -1, CompareMethod.Binary)
                 If strCont Is Nothing Then
                     Me.ListBox1.Items.Add(rss(i))
                 Else

@@ -69,7 +69,7 @@ Module HzToPyMain
                     jiantmp = Int(2 * Rnd() + 1)
                     Tmp3 = arrTmp(c(i))
                     ' Keeps the first 1 or 2 characters and converts the next two.
-                    arrTmp(c(i)) = LSet(Tmp3, jiantmp) & HZToPY.HZConvert(Mid(Tmp3, jiantmp + 1, 2))
+                    arrTmp(c(i)) = Left(Tmp3, jiantmp) & HZToPY.HZConvert(Mid(Tmp3, jiantmp + 1, 2))
                 Case 3
                     arrTmp(c(i)) = HZToPY.HZConvert(arrTmp(c(i)))
             End Select

@@ -39,6 +39,8 @@ Public Class LianLunEngine
                     ' A rule is "start〖关键〗end": part 0 marks where a link begins and part 1 where
                     ' it ends.
                     NewUrlArr = GetHrefByRules(Split(LLHerfRules(i), "〖关键〗")(0), Split(LLHerfRules(i), "〖关键〗")(1), Url, LLUrl(i), True)
+                    ' A page without links (or not answering) adds nothing to any of the four lists.
+                    If NewUrlArr Is Nothing Then Continue For
                     For j = 0 To UBound(NewUrlArr)
                         If LLStop Then Exit Sub
                         ' A link already queued is skipped, so a link found on two pages keeps the

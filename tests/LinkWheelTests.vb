@@ -34,9 +34,9 @@ Public Class LinkWheelTests
         End Try
     End Sub
 
-    ' The engine fetches two listing pages, keeps the links its rule finds minus the blacklist,
-    ' and its workers add each page's title to 关键词列表; LLStop ends it. Started again, it adds
-    ' none of them twice.
+    ' The engine fetches three listing pages, the first without links, keeps the links its rule
+    ' finds minus the blacklist, and its workers add each page's title to 关键词列表 in its own
+    ' site's format and days; LLStop ends it. Started again, it adds none of them twice.
     <Fact>
     Public Sub EngineAddsLinksMinusBlacklist()
         Dim port As Integer = 18000 + New Random().Next(1000)
@@ -48,6 +48,7 @@ Public Class LinkWheelTests
         server.Start()
         Dim fmt As String = "<a href=""{自身地址}"">{标题内容}</a>"
         File.WriteAllText(Path.Combine(AppDir, "System", "LianLun.xml"), "<LianLun><LLSetStr>" & Global.System.Security.SecurityElement.Escape(
+            "http://127.0.0.1:" & port & "/empty.txt#e[|]href=""〖关键〗""[|]<title>〖关键〗</title>[|]FEW {自身地址}[|]5[|] [||]" &
             "http://127.0.0.1:" & port & "/list1.txt#a[|]href=""〖关键〗""[|]<title>〖关键〗</title>[|]" & fmt & "[|]30[|]ad-[||]" &
             "http://127.0.0.1:" & port & "/list2.txt#b[|]href=""〖关键〗""[|]<title>〖关键〗</title>[|]" & fmt & "[|]30[|] ") & "</LLSetStr></LianLun>")
         Dim con As New ADODB.Connection

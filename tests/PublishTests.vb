@@ -317,6 +317,15 @@ Public Class PublishTests
         End Using
     End Sub
 
+    ' TitleRndPY_Detail changes only what it turns into pinyin: text without Chinese comes back
+    ' as it went in, every time.
+    <Fact>
+    Public Sub TitlePinyinAddsNothingElse()
+        For i As Integer = 1 To 200
+            Assert.Equal("ABCDEFG", HzToPyMain.TitleRndPY_Detail("ABCDEFG"))
+        Next
+    End Sub
+
     <Fact>
     Public Sub FailedPostLeavesRowUnpublished()
         SaveModule(ModuleName, "t=[!title]")
