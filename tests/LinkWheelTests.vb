@@ -68,6 +68,13 @@ Public Class LinkWheelTests
             td.Join(10000)
             Assert.False(td.IsAlive)
         Next
+        ' 测试链接 in AddLianLun drops the same links as the engine.
+        Dim a As New AddLianLun
+        a.Show()
+        a.TextBox1.Text = "http://127.0.0.1:" & port & "/list1.txt#a" : a.TextBox2.Text = "href=""" : a.TextBox3.Text = """" : a.TextBox7.Text = "ad-"
+        Assert.Equal(1, MainWindowTests.ClickClosingBoxes(a.Button2))
+        Assert.Equal(New String() {"http://127.0.0.1:" & port & "/p1/", "http://127.0.0.1:" & port & "/p2/"}, a.ListBox1.Items.Cast(Of String)().ToArray())
+        a.Close()
         listener.Stop()
         Dim rows As New List(Of String)
         Dim rs As New ADODB.Recordset

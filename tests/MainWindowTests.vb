@@ -9,7 +9,7 @@ Public Class MainWindowTests
     End Function
 
     ''' <summary>Clicks b and closes every message box it opens; returns how many there were.</summary>
-    Private Shared Function ClickClosingBoxes(b As Button) As Integer
+    Friend Shared Function ClickClosingBoxes(b As Button) As Integer
         Dim n As Integer = 0
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
