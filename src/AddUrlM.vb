@@ -176,6 +176,7 @@ Public Class AddUrlM
             End If
         End If
 
+        On Error GoTo DbError
         Dim myconn As New ADODB.Connection
         Dim myrst As New ADODB.Recordset
         myconn.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -201,6 +202,7 @@ Public Class AddUrlM
             myrst.Fields("times").Value = NumericUpDown1.Value : myrst.Update()
         End If
         myrst.Close() : myconn.Close() : myrst = Nothing : myconn = Nothing
+        On Error Resume Next
 
         MsgBox(Button1.Text & "客户信息成功！", MsgBoxStyle.Information)
 
@@ -209,6 +211,9 @@ Public Class AddUrlM
         lngPri2 = LianLunSet.Button7.Handle
         PublicData.SendMessage(lngPri2.ToInt32, PublicData.WM_KEYUP, 32, 0)
         Me.Close()
+        Exit Sub
+DbError:
+        MsgBox(Button1.Text & "客户信息失败！" & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 End Class
