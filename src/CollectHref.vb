@@ -205,6 +205,7 @@ Module CollectHref
                 Dim i As Integer
                 For i = 1 To UBound(StartStrIndex)
                     StartPoint = InStr(StartPoint + StartStrIndex(i - 1).Length, StrTotal, StartStrIndex(i))
+                    If StartPoint = 0 Then Exit For
                 Next
             End If
 
@@ -228,6 +229,7 @@ Module CollectHref
                 Dim i As Integer
                 For i = 1 To UBound(StartStrIndex)
                     StartPoint = InStr(StartPoint + StartStrIndex(i - 1).Length, StrTotal, StartStrIndex(i))
+                    If StartPoint = 0 Then Exit For
                 Next
             End If
 
@@ -251,6 +253,7 @@ Module CollectHref
                 Dim i As Integer
                 For i = 1 To UBound(EndStrIndex)
                     EndPoint = InStr(EndPoint + EndStrIndex(i - 1).Length, StrTotal, EndStrIndex(i))
+                    If EndPoint = 0 Then Exit For
                 Next
             End If
 
