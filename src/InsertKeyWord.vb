@@ -99,14 +99,9 @@ Module InsertKeyWord
         Dim oIndexTimer As Integer
         ' Longer prefixes are replaced first, so a shorter prefix cannot split a longer match; the
         ' number written in front lets the restore loop put back exactly that many characters.
-        For i = 10 To 2 Step -1
-            Strin = Replace(Strin, Mid("ヮやでよんぬォャヶヵゥャンヶヵ", 1, CInt(i)), CStr(i) & "⌒ヮやでよんぬォャヶヵゥャンヶャ⌒")
-            Strin = Replace(Strin, Mid("リィャヮゲャィソャゥバぉんヴバ", 1, CInt(i)), CStr(i) & "⌒リィャヮゲャィソャゥバぉんヴメ⌒")
-            Strin = Replace(Strin, Mid("ィゲてっぬんヶへてぬよヮてぬッへでォリえ", 1, CInt(i)), CStr(i) & "◎ィゲてっぬんヶへてぬよヮてぬッへでォリわ◎")
-            Strin = Replace(Strin, Mid("ヴェソャゥこッえリっよガぬィゲてッへミ", 1, CInt(i)), CStr(i) & "ヶヴェソャゥこッえリっよガぬィゲてッ③ミ")
-            Strin = Replace(Strin, Mid("ヶりぬッうゃぉへんぬヶへてぬよヮてぬッへゴ", 1, CInt(i)), CStr(i) & "ヶりぬッうゃぉへんぬヶへてぬよヮてぬッへア")
-            Strin = Replace(Strin, Mid("サャラへぬんンゃィでへてリォガノぃゎォリつで", 1, CInt(i)), CStr(i) & "サャラへぬんンゃィでへてリォガノぃゎゅリ§つで")
-        Next
+        Strin = ProtectPrefixes(Strin, _
+            New String() {"ヮやでよんぬォャヶヵゥャンヶヵ", "リィャヮゲャィソャゥバぉんヴバ", "ィゲてっぬんヶへてぬよヮてぬッへでォリえ", "ヴェソャゥこッえリっよガぬィゲてッへミ", "ヶりぬッうゃぉへんぬヶへてぬよヮてぬッへゴ", "サャラへぬんンゃィでへてリォガノぃゎォリつで"}, _
+            New String() {"⌒ヮやでよんぬォャヶヵゥャンヶャ⌒", "⌒リィャヮゲャィソャゥバぉんヴメ⌒", "◎ィゲてっぬんヶへてぬよヮてぬッへでォリわ◎", "ヶヴェソャゥこッえリっよガぬィゲてッ③ミ", "ヶりぬッうゃぉへんぬヶへてぬよヮてぬッへア", "サャラへぬんンゃィでへてリォガノぃゎゅリ§つで"})
         Application.DoEvents()
         Dim j As Long
         comResults = Regex.Matches(Strin, "<[^>]*>", RegexOptions.IgnoreCase)
@@ -125,7 +120,7 @@ Module InsertKeyWord
             If Microsoft.VisualBasic.DateAndTime.Timer - oIndexTimer > 20 Then Exit For
             ' Each tag is swapped for a numbered placeholder so the tag text stays untouched while
             ' keywords are added; IndexArr keeps the original text under the same number.
-            Strin = Replace(Strin, comMatch.Value, "<$$00000$$" & Format(i, "0000000000"))
+            Strin = Replace(Strin, comMatch.Value, "<$$00000$$" & Format(i, "0000000000"), 1, 1)
             IndexArr(i) = comMatch.Value
             i = i + 1
             Application.DoEvents()
@@ -151,8 +146,7 @@ Module InsertKeyWord
             Keyorgin = (UBound(KeyNumArr) + 1)
         End If
         If Keyorgin <= 0 Then
-            ContentSEO_Dot = ContentSEO(Strin, KeyWords, Type, Density, KeyNum, KeyWordBefore, KeyWordBack, IfDealWithEncode, DealWithEncodeIndex)
-            Exit Function
+            GoTo 1003
         End If
         If Keyorgin = 0 Then GoTo 1003
         For i = 0 To Keyorgin - 1
@@ -193,9 +187,9 @@ Module InsertKeyWord
         KeyArr = Split(KwIn, "|")
         KeyLen = UBound(KeyArr)
         Randomize()
-        ' Assigning the Double to an Integer rounds it, so with four keywords Rnd * 3 yields 0 to
-        ' 3 and the first and last keywords each have half the chance of the middle ones.
-        i = KeyLen * Rnd()
+        ' Int truncates the scaled value, so with four keywords Int(4 * Rnd) yields 0 to 3 and
+        ' every keyword has the same chance.
+        i = Int((KeyLen + 1) * Rnd())
         '这是处理非登录状态
         If PublicData.IsRegister = False Then
             If IfDealWithEncode = False Then
@@ -214,6 +208,33 @@ Module InsertKeyWord
             GetKeyWord = KeyWordBefore.Replace("{关键词}", System.Web.HttpUtility.UrlEncode(KeyArr(i), Text.Encoding.GetEncoding(GetSiteCharset(DealWithEncodeIndex)))) _
                  & KeyArr(i) & KeyWordBack.Replace("{关键词}", System.Web.HttpUtility.UrlEncode(KeyArr(i), Text.Encoding.GetEncoding(GetSiteCharset(DealWithEncodeIndex))))
         End If
+    End Function
+
+    Private Function ProtectPrefixes(ByVal Strin As String, ByVal Seqs As String(), ByVal Marks As String()) As String
+        Dim Result As New System.Text.StringBuilder
+        Dim p As Integer = 1
+        Dim n As Integer
+        Dim k As Integer
+        Dim Found As Boolean
+        Do While p <= Len(Strin)
+            Found = False
+            For n = 10 To 2 Step -1
+                For k = 0 To Seqs.Length - 1
+                    If Mid(Strin, p, n) = Mid(Seqs(k), 1, n) Then
+                        Result.Append(CStr(n) & Marks(k))
+                        p = p + n
+                        Found = True
+                        Exit For
+                    End If
+                Next
+                If Found Then Exit For
+            Next
+            If Not Found Then
+                Result.Append(Mid(Strin, p, 1))
+                p = p + 1
+            End If
+        Loop
+        Return Result.ToString()
     End Function
 
     ''' <summary>

@@ -39,9 +39,9 @@ Module RndSentenceDel
             ' Sleep(50) per sentence caps this loop at roughly 400 sentences in 20 seconds.
             ' Sentences not reached stay in the text as they are.
             If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
-            ' Replace swaps every copy of this sentence, so a repeated sentence keeps the first
-            ' index and later copies leave no marker of their own.
-            Strin = Replace(Strin, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn))
+            ' Only the first copy left is swapped, so each copy of a repeated sentence gets its own
+            ' index.
+            Strin = Replace(Strin, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn), 1, 1)
             NoSelected(I_I) = Matchi.Value
             I_I = I_I + 1
             Application.DoEvents()

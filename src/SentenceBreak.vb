@@ -35,9 +35,9 @@ Module SentenceBreak
         Dim asr As Integer = Microsoft.VisualBasic.DateAndTime.Timer
         For Each Matchi In Matches
             If Microsoft.VisualBasic.DateAndTime.Timer - asr > 20 Then Exit For
-            ' A repeated sentence is swapped everywhere on its first match, so later copies keep
-            ' the first index.
-            str = Replace(str, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn))
+            ' Only the first copy left is swapped, so each copy of a repeated sentence gets its own
+            ' index.
+            str = Replace(str, Matchi.Value, "" & CodeControlIn & "" & Format(I_I, CodeControlIn), 1, 1)
             NoSelected(I_I) = Matchi.Value
             I_I = I_I + 1
             Application.DoEvents()
