@@ -207,6 +207,7 @@ Public Class KeyWordCollect
 
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If TextBox1.Text = "" Then Exit Sub
         Clipboard.Clear()
         Clipboard.SetText(TextBox1.Text)
         MsgBox("已成功复制到剪贴版！", MsgBoxStyle.Information)
@@ -225,6 +226,7 @@ Public Class KeyWordCollect
     Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
         If CheckBox1.Checked = True Then
             RadioButton12.Checked = True
+            Call RadioButton12_Click(sender, e)
         End If
         ComboBox1.Enabled = CheckBox1.Checked
     End Sub
@@ -251,6 +253,7 @@ Public Class KeyWordCollect
     ''' </summary>
     Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.CheckedChanged
         RadioButton12.Checked = True
+        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
@@ -316,6 +319,7 @@ Public Class KeyWordCollect
                 ' with the same engine, and only these second-level results are written to
                 ' TextBox1. The first-level terms appear only if an engine returns them again.
                 For mm = 0 To UBound(TmpArr, 1)
+                    TmpArr2 = Nothing
                     If RadioButton7.Checked = True Then
                         TmpArr2 = GetKeyWord_M.GetBaiDuRe(TmpArr(mm))
                     ElseIf RadioButton8.Checked = True Then
@@ -363,18 +367,21 @@ Public Class KeyWordCollect
     End Sub
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         RadioButton12.Checked = True
+        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
       Handles RadioButton2.CheckedChanged
         RadioButton12.Checked = True
+        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
       Handles RadioButton3.CheckedChanged
         RadioButton12.Checked = True
+        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
