@@ -22,7 +22,7 @@ Module LJContentDeal
         End If
         Dim ReplaceName() As String = {"<[^img].[^<>]*[^tr]>", "<\/[^><]+>", _
         "class=[^><]*", " id=[a-zA-Z""" & Chr(39) & "]+[^><]*", "style=[^><]*", _
-        "script=[^><]*", "\[PaGe\]", "\[\/*[^><]+\]", "<object[\w\W]*</object>", "<!--[^><]*-->", _
+        "script=[^><]*", "\[PaGe\](?=\[PaGe\])", "\[(?!PaGe\])\/*[^><\[\]]+\]", "<object[\w\W]*</object>", "<!--[^><]*-->", _
         "<title[\w\W]*</title>", "<meta[\w\W]*>", "<select[\s\S]*<\/select>", _
         "<tbody>", "<\/tbody>", "<h3>", "<\/h3>", "<h2>", "<\/h2>", "<h4>", "<\/h4>", "<h5>", "<\/h5>", _
         "<Table[^>]*>", "<\/Table>", "<TR[^>]*>", "<\/tr>", "<td[^><]*>", ".<\/td>", _
@@ -262,7 +262,7 @@ Module LJContentDeal
             Dim Rstr As String
             Rstr = Regex.Replace(ChangeStr, "<[^><]*>|&nbsp;", "<BR>", RegexOptions.IgnoreCase)
             Dim ComeText() As String = Split(Rstr, "<BR>")
-            Dim matchesPr1 As MatchCollection = Regex.Matches(Rstr, "(<a[^>]*>.{1,150}?<\/a>)", RegexOptions.IgnoreCase)
+            Dim matchesPr1 As MatchCollection = Regex.Matches(ChangeStr, "(<a[^>]*>.{1,150}?<\/a>)", RegexOptions.IgnoreCase)
             If matchesPr1.Count > 2 Then
                 Dim mMinValue As Integer = 0
                 For i = 0 To UBound(ComeText)
