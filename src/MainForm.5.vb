@@ -24,7 +24,7 @@ Partial Public Class MainForm
         Dim dbr As New ADODB.Recordset
         checknum = 0
         Erase checkid
-        ReDim checkid(1500)
+        ReDim checkid(ListView2.Items.Count)
         For i = 0 To ListView2.Items.Count - 1
             If ListView2.Items.Item(i).Checked = True Then
                 checkid(checknum) = i
@@ -103,6 +103,7 @@ Partial Public Class MainForm
             End While
             Me.Text = SoftName & " V" & PublicData.Ver & "_"
         End If
+        On Error GoTo DbFailed
         db.CursorLocation = 3
         db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\Tasks\" & ComboBox1.Text & ".dll")
         For i = 0 To checknum - 1
@@ -114,6 +115,9 @@ Partial Public Class MainForm
         Next
         db.Close()
         Button9_Click(sender, e)
+        Exit Sub
+DbFailed:
+        MsgBox("更新失败：" & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 End Class
