@@ -95,6 +95,7 @@ Public Class MultiCollectTask
                 For i = 1 To NumOfNewArticleC
                     Dim RelateKeyQuote(RelateKeyWordC.Count - 1) As String
                     Dim TmpString As String, SuccessWr As Boolean, y As Integer
+                    Dim SeedI As Integer = (i - 1) Mod NumOfSeedArticleC
 
                     For y = 0 To RelateKeyWordC.Count - 1
                         RelateKeyQuote(y) = RelateKeyWordC(y + 1)
@@ -118,9 +119,9 @@ Public Class MultiCollectTask
                         SuccessWr = False
                     End If
 
-                    ' New article i takes its URL, keywords and tagged fields from seed i.
-                    For j = 0 To UBound(ContTagArr(i - 1))
-                        If ContArr(i - 1)(j) = "" Or ContTagArr(i - 1)(j) = "" Then
+                    ' New article i takes its URL, keywords and tagged fields from seed i, counted round the seeds.
+                    For j = 0 To UBound(ContTagArr(SeedI))
+                        If ContArr(SeedI)(j) = "" Or ContTagArr(SeedI)(j) = "" Then
                             SuccessWr = False
                             Exit For
                         End If
@@ -129,17 +130,17 @@ Public Class MultiCollectTask
                     If SuccessWr Then
 
                         ARs.AddNew()
-                        ARs.Fields(DBTabConte_Url).Value = AllUrl(Idx(i - 1))
+                        ARs.Fields(DBTabConte_Url).Value = AllUrl(Idx(SeedI))
                         ARs.Fields(DBTabConte_AddTime).Value = Now
                         ARs.Fields(DBTabConte_IsPublic).Value = False
-                        ARs.Fields(DBTabConte_Keyword).Value = SeedKeyWordC(Idx(i - 1)).ToString
+                        ARs.Fields(DBTabConte_Keyword).Value = SeedKeyWordC(Idx(SeedI)).ToString
                         ARs.Fields(DBTabConte_TagWord).Value = Join(RelateKeyQuote, "|")
-                        ARs.Fields(DBTabConte_ReleToKeyword).Value = RelateKeyWordC(Idx(i - 1)).ToString
+                        ARs.Fields(DBTabConte_ReleToKeyword).Value = RelateKeyWordC(Idx(SeedI)).ToString
 
-                        For j = 0 To UBound(ContTagArr(i - 1))
+                        For j = 0 To UBound(ContTagArr(SeedI))
                             ' Fields other than OrignalWord go to the column named by their tag.
-                            If ContArr(i - 1)(j) <> "" And ContArr(i - 1)(j) <> OrignalWord And ContTagArr(i - 1)(j) <> "" Then
-                                ARs.Fields(ContArr(i - 1)(j)).Value = ContTagArr(i - 1)(j)
+                            If ContArr(SeedI)(j) <> "" And ContArr(SeedI)(j) <> OrignalWord And ContTagArr(SeedI)(j) <> "" Then
+                                ARs.Fields(ContArr(SeedI)(j)).Value = ContTagArr(SeedI)(j)
                             End If
                         Next
                         ARs.Fields("自动内容").Value = TmpString
