@@ -93,7 +93,7 @@ Module NewGetAllPage
         For i = 0 To UBound(cntHtmlLen)
             If cntRnt(i) > 0.5 And cntHtmlLen(i) > 500 Then
                 rntBuf = rntBuf + cntSrc(i)
-            ElseIf cntRnt(i) > 0.5 And cntHtmlLen(i) < 500 Then
+            ElseIf cntRnt(i) > 0.5 And cntHtmlLen(i) <= 500 Then
                 ' 列可靠性不大于500时
                 '' 看看附近的行是否可靠
                 If i > 1 And i < UBound(cntHtmlLen) Then
@@ -151,8 +151,11 @@ Module NewGetAllPage
         ' Uses fixed file number 1, so it fails if that number is already open. Output mode
         ' overwrites an existing file.
         FileOpen(1, Path, OpenMode.Output)
-        Print(1, str)
-        FileClose(1)
+        Try
+            Print(1, str)
+        Finally
+            FileClose(1)
+        End Try
     End Sub
     Public Function tohtml(ByVal s As String) As String
 
