@@ -298,7 +298,9 @@ Partial Public Class SpiderRules
                 WLL = MsgBox("已经存在同名的模块，是否要覆盖原来模块？", vbQuestion + vbYesNo)
                 If WLL = vbYes Then
 
+                    Err.Clear()
                     SaveMoudle()
+                    If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
 
                     MsgBox("已经覆盖原文件！", MsgBoxStyle.Information)
                     Me.Close()
@@ -309,7 +311,9 @@ Partial Public Class SpiderRules
 
                 End If
             Else
+                Err.Clear()
                 SaveMoudle()
+                If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
 
                 MsgBox("已经保存到根目录！", MsgBoxStyle.Information)
                 Me.Close()
@@ -319,7 +323,9 @@ Partial Public Class SpiderRules
 
         ElseIf Button6.Text = "修改" Then
 
+            Err.Clear()
             SaveMoudle()
+            If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Critical) : Exit Sub
 
             MsgBox("原文件已经修改！", MsgBoxStyle.Information)
             Me.Close()

@@ -17,9 +17,9 @@ Partial Public Class SpiderRules
     Private Sub SaveMoudle()
         ' Saving under a name that already exists overwrites that rule file, because the file is
         ' named after TextBox1.
-        On Error Resume Next
         IO.Directory.CreateDirectory(My.Application.Info.DirectoryPath & "\SpiderRules")
         Dim xmldoc As New XmlTextWriter(My.Application.Info.DirectoryPath & "\SpiderRules\" & TextBox1.Text & ".xml", Nothing)
+        On Error Resume Next
         xmldoc.WriteStartDocument()
         xmldoc.Formatting = Formatting.Indented
         xmldoc.WriteStartElement("SpiderRuleSet")
