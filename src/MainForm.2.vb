@@ -119,8 +119,9 @@ Partial Public Class MainForm
         Application.DoEvents()
         LoadFrm.ProgressBar1.Value = 5
         LoadFrm.Label1.Text = "正在加载系统关键字库..."
+        Err.Clear()
         FileOpen(1, My.Application.Info.DirectoryPath & "\自律对话字符集.txt", OpenMode.Input)
-        Do While Not EOF(1)
+        Do While Err.Number = 0 AndAlso Not EOF(1)
             tmpstr = LineInput(1)
             If tmpstr <> "" Then
                 CharSet.Add(tmpstr)

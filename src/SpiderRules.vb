@@ -67,8 +67,9 @@ Partial Class SpiderRules
         Dim buff As String = ""
         ' File number 1 is hard-coded; FileClose() with no arguments closes every file opened with
         ' FileOpen.
+        Err.Clear()
         FileOpen(1, My.Application.Info.DirectoryPath & "\CharSet.txt", OpenMode.Input)
-        Do While Not EOF(1)
+        Do While Err.Number = 0 AndAlso Not EOF(1)
             buff = LineInput(1)
             ' Blank lines are skipped, so combo indices count only non-empty lines of the file.
             If buff <> "" Then
