@@ -38,6 +38,8 @@ Partial Module TYCReplace
             ReDim TYNewArtical(0)
             TYNewArtical(0) = NoRecordText
             ReadTYDataBase = 2
+            Rs.Close()
+            Cn.Close()
             Exit Function
         End If
         Rs.MoveFirst()
