@@ -53,14 +53,18 @@ Public Class WebGetClass
                 requestStream.Close()
 
                 Dim httpresponse As HttpWebResponse = httprequest.GetResponse()
-                ' charset must be a name Encoding.GetEncoding accepts; otherwise it throws and the
-                ' result becomes "Error".
-                Dim streamreader As StreamReader = New StreamReader(httpresponse.GetResponseStream(), System.Text.Encoding.GetEncoding(charset))
-                Dim html As String = streamreader.ReadToEnd()
-                httprequest.Abort()
-                streamreader.Dispose()
-                streamreader.Close()
-                httpresponse.Close()
+                Dim html As String
+                Try
+                    ' charset must be a name Encoding.GetEncoding accepts; otherwise it throws and the
+                    ' result becomes "Error".
+                    Dim streamreader As StreamReader = New StreamReader(httpresponse.GetResponseStream(), System.Text.Encoding.GetEncoding(charset))
+                    html = streamreader.ReadToEnd()
+                    httprequest.Abort()
+                    streamreader.Dispose()
+                    streamreader.Close()
+                Finally
+                    httpresponse.Close()
+                End Try
                 GetTextBack = html
                 Exit Sub
             Else
@@ -73,6 +77,7 @@ Public Class WebGetClass
                 httprequest.Headers.Add("Accept-Language", "zh-cn,zh")
                 httprequest.ContentType = "application/x-www-form-urlencoded"
                 httprequest.Headers.Add("Accept-Encoding", "gzip, deflate")
+                httprequest.AutomaticDecompression = DecompressionMethods.GZip Or DecompressionMethods.Deflate
                 If InStr(Url, "yi.qq.com") <> 0 Then
                     httprequest.UserAgent = "Microsoft-ATL-Native/9.00"
                 Else
@@ -86,13 +91,17 @@ Public Class WebGetClass
                 Dim res As HttpWebResponse = httprequest.GetResponse()
                 Dim html As String
                 Dim httpresponse As HttpWebResponse = httprequest.GetResponse()
-                Dim streamreader As StreamReader = New StreamReader(httpresponse.GetResponseStream(), System.Text.Encoding.GetEncoding(charset))
-                html = streamreader.ReadToEnd()
+                Try
+                    Dim streamreader As StreamReader = New StreamReader(httpresponse.GetResponseStream(), System.Text.Encoding.GetEncoding(charset))
+                    html = streamreader.ReadToEnd()
 
-                httprequest.Abort()
-                streamreader.Dispose()
-                streamreader.Close()
-                httpresponse.Close()
+                    httprequest.Abort()
+                    streamreader.Dispose()
+                    streamreader.Close()
+                Finally
+                    httpresponse.Close()
+                    res.Close()
+                End Try
                 GetTextBack = html
 
             End If
