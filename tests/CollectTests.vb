@@ -8,7 +8,7 @@ Public Class CollectTests
 
     ''' <summary>
     ''' Two list pages, three articles (the first one in two pages, the second longer than the
-    ''' third), a link the must-not text "ad_" rejects and navigation links the must text "art/" rejects. Paths are answered
+    ''' third), gzip-compressed where the request allows it, a link the must-not text "ad_" rejects and navigation links the must text "art/" rejects. Paths are answered
     ''' whatever their case, as an IIS site does: block-mode links come out upper-cased.
     ''' </summary>
     Private Class Site
@@ -50,6 +50,15 @@ Public Class CollectTests
                 c.Response.StatusCode = If(Page Is Nothing, 404, 200)
                 c.Response.ContentType = "text/html; charset=utf-8"
                 Dim Body() As Byte = Text.Encoding.UTF8.GetBytes(If(Page, "not found"))
+                ' Compressed where the request allows it, as most sites answer.
+                If InStr(c.Request.Headers("Accept-Encoding"), "gzip") > 0 Then
+                    Dim Packed As New MemoryStream
+                    Using z As New Compression.GZipStream(Packed, Compression.CompressionMode.Compress)
+                        z.Write(Body, 0, Body.Length)
+                    End Using
+                    Body = Packed.ToArray()
+                    c.Response.AddHeader("Content-Encoding", "gzip")
+                End If
                 c.Response.OutputStream.Write(Body, 0, Body.Length)
                 c.Response.Close()
             Catch
@@ -200,6 +209,13 @@ Public Class CollectTests
             CollectContent.CollSaveData_Ar(s.Url("/art/a3.htm"), Tags, "<div class=""pages"">", "</div>", "href=""", """", "<br>", "", 2, Nothing, False, Names, Data)
             Assert.Equal("文章三<br>", Data(0))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub MarkerPieceMissingAfterLaterMatchEndsTheSearch()
+        ' After the second "[" no "(" follows, while a "{" stands before both (the search used to
+        ' go back to that "{" and never end).
+        Assert.Equal({"http://127.0.0.1/a1.htm"}, CollectHref.GetHrefByRules("[+(+{", "}", "{x}[({http://127.0.0.1/a1.htm}[", "http://127.0.0.1/", True))
     End Sub
 
     ''' <summary>

@@ -262,6 +262,36 @@ Public Class PublishTests
     End Sub
 
     <Fact>
+    Public Sub KeywordsAtTagsGoToOneTagEachAndTagsComeBack()
+        Using h As New FormHandler
+            SaveModule(ModuleName, "c=[!content]")
+            ' By tag: a count of 0 changes nothing, a count of 2 fills two of the six tags, though
+            ' each tag's text stands three times.
+            MakeTask(New Dictionary(Of String, String) From {{"SiteRootFloder", h.Url}, {"InsertType", "2"},
+                     {"SeedKeyInContent", "True"}, {"SeedKeyInContentType", "2"}, {"SeedKeyInContentNum", "0"},
+                     {"ReKeyInContent", "True"}, {"ReKeyInContentType", "2"}, {"ReKeyInContentNum", "2"}},
+                     {New String() {"标题", "<p>甲</p><p>乙</p><p>丙</p>", "种子", "相关", ""}})
+            RunTask()
+            Dim c As String = Fields(h.Posts.Single)("c")
+            Assert.Equal("<p>甲</p><p>乙</p><p>丙</p>", c.Replace("{关键词}", ""))
+            Assert.Equal(2 * "{关键词}".Length, c.Length - c.Replace("{关键词}", "").Length)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShuffleKeepsEachCopyOfARepeatedSentence()
+        Using h As New FormHandler
+            SaveModule(ModuleName, "c=[!content]")
+            MakeTask(New Dictionary(Of String, String) From {{"SiteRootFloder", h.Url}, {"BrokenSentence", "True"}},
+                     {New String() {"标题", "甲。乙。甲。丙。丁。戊。", "种子", "相关", ""}})
+            RunTask()
+            Dim Sentences() As String = Fields(h.Posts.Single)("c").Split({"。"}, StringSplitOptions.RemoveEmptyEntries)
+            Array.Sort(Sentences, StringComparer.Ordinal)
+            Assert.Equal({"丁", "丙", "乙", "戊", "甲", "甲"}, Sentences)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnregisteredPublishesOnlyTheFirstEight()
         Using h As New FormHandler
             SaveModule(ModuleName, "t=[!title]")
