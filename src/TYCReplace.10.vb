@@ -11,14 +11,14 @@ Partial Module TYCReplace
         Dim flag_out As Boolean
         flag_out = False
 
-        Dim PY_Char As String
+        Dim PYInitial As String
         ' Only the second character picks the list, so the word must be filed under the initial of
         ' that character or it is never found.
-        PY_Char = GetPY_Word(Mid(StrIn, 2, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
 
         ' Every letter branch below repeats this search on its own list. A change to the matching
         ' rule has to be made in each branch and in the final Else.
-        If PY_Char = "A" Then '首字母等于元字查找字符
+        If PYInitial = "A" Then '首字母等于元字查找字符
             Dim i As Integer
             ' Collection indexes start at 1. An empty list skips the loop and the result stays
             ' False. The list must be assigned before the call, since reading Count of an
@@ -36,7 +36,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "B" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "B" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_B.Count
                 If (Split(Word_2_G_B(i), "[|||d0t]")(0) = StrIn) Then
@@ -45,7 +45,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "C" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "C" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_C.Count
                 If (Split(Word_2_G_C(i), "[|||d0t]")(0) = StrIn) Then
@@ -54,7 +54,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "D" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "D" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_D.Count
                 If (Split(Word_2_G_D(i), "[|||d0t]")(0) = StrIn) Then
@@ -63,7 +63,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "E" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "E" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_E.Count
                 If (Split(Word_2_G_E(i), "[|||d0t]")(0) = StrIn) Then
@@ -72,7 +72,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "F" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "F" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_F.Count
                 If (Split(Word_2_G_F(i), "[|||d0t]")(0) = StrIn) Then
@@ -81,7 +81,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "G" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "G" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_G.Count
                 If (Split(Word_2_G_G(i), "[|||d0t]")(0) = StrIn) Then
@@ -90,7 +90,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "H" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "H" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_H.Count
                 If (Split(Word_2_G_H(i), "[|||d0t]")(0) = StrIn) Then
@@ -99,7 +99,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "I" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "I" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_I.Count
                 If (Split(Word_2_G_I(i), "[|||d0t]")(0) = StrIn) Then
@@ -108,7 +108,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "J" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "J" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_J.Count
                 If (Split(Word_2_G_J(i), "[|||d0t]")(0) = StrIn) Then
@@ -117,7 +117,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "K" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "K" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_K.Count
                 If (Split(Word_2_G_K(i), "[|||d0t]")(0) = StrIn) Then
@@ -126,7 +126,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "L" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "L" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_L.Count
                 If (Split(Word_2_G_L(i), "[|||d0t]")(0) = StrIn) Then
@@ -135,7 +135,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "M" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "M" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_M.Count
                 If (Split(Word_2_G_M(i), "[|||d0t]")(0) = StrIn) Then
@@ -144,7 +144,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "N" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "N" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_N.Count
                 If (Split(Word_2_G_N(i), "[|||d0t]")(0) = StrIn) Then
@@ -153,7 +153,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "O" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "O" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_O.Count
                 If (Split(Word_2_G_O(i), "[|||d0t]")(0) = StrIn) Then
@@ -162,7 +162,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "P" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "P" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_P.Count
                 If (Split(Word_2_G_P(i), "[|||d0t]")(0) = StrIn) Then
@@ -171,7 +171,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "Q" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "Q" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_Q.Count
                 If (Split(Word_2_G_Q(i), "[|||d0t]")(0) = StrIn) Then
@@ -180,7 +180,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "R" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "R" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_R.Count
                 If (Split(Word_2_G_R(i), "[|||d0t]")(0) = StrIn) Then
@@ -189,7 +189,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "S" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "S" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_S.Count
                 If (Split(Word_2_G_S(i), "[|||d0t]")(0) = StrIn) Then
@@ -198,7 +198,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "T" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "T" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_T.Count
                 If (Split(Word_2_G_T(i), "[|||d0t]")(0) = StrIn) Then
@@ -207,7 +207,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "W" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "W" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_W.Count
                 If (Split(Word_2_G_W(i), "[|||d0t]")(0) = StrIn) Then
@@ -216,7 +216,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "X" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "X" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_X.Count
                 If (Split(Word_2_G_X(i), "[|||d0t]")(0) = StrIn) Then
@@ -225,7 +225,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "Y" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "Y" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_Y.Count
                 If (Split(Word_2_G_Y(i), "[|||d0t]")(0) = StrIn) Then
@@ -234,7 +234,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Char = "Z" Then '首字母等于元字查找字符
+        ElseIf PYInitial = "Z" Then '首字母等于元字查找字符
             Dim i As Integer
             For i = 1 To Word_2_G_Z.Count
                 If (Split(Word_2_G_Z(i), "[|||d0t]")(0) = StrIn) Then

@@ -19,11 +19,11 @@ Partial Module TYCReplace
         ' Mid counts from 1, so this takes only the second character. For a three-character phrase
         ' that is the middle one, and the first character plays no part in choosing the list. For
         ' an input of zero or one characters, Mid returns an empty string.
-        Dim strAsc As String = CStr(GetPY_Word(Mid(StrIn, 2, 1)))
+        Dim PYInitial As String = GetPY_Word(Mid(StrIn, 2, 1))
         ' Each branch compares against one fixed key and uses the list of the same letter. Adding
         ' a list needs both a new module variable and a new branch here. The branches are tested
         ' in order, so the first equal key decides.
-        If strAsc = EncryptedStrings.Decrypt(130680) Then
+        If PYInitial = EncryptedStrings.Decrypt(130680) Then
             ' Collection items are numbered from 1, so the loop runs 1 to Count. For a list of 3
             ' entries it tries i = 1, 2, 3. An empty list skips the loop and leaves the result
             ' False. The list must already be created, since Count is read on it.
@@ -40,7 +40,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130698) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130698) Then
             ' The branches below repeat the same scan as the first one, each against its own list.
             For i = 1 To Word_2_H_B.Count
                 If Split(CStr(Word_2_H_B.Item(i)), EncryptedStrings.Decrypt(130704))(0) = StrIn Then
@@ -49,7 +49,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130716) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130716) Then
             For i = 1 To Word_2_H_C.Count
                 If Split(CStr(Word_2_H_C.Item(i)), EncryptedStrings.Decrypt(130722))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -57,7 +57,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130734) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130734) Then
             For i = 1 To Word_2_H_D.Count
                 If Split(CStr(Word_2_H_D.Item(i)), EncryptedStrings.Decrypt(130740))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -65,7 +65,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130752) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130752) Then
             For i = 1 To Word_2_H_E.Count
                 If Split(CStr(Word_2_H_E.Item(i)), EncryptedStrings.Decrypt(130758))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -73,7 +73,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130770) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130770) Then
             For i = 1 To Word_2_H_F.Count
                 If Split(CStr(Word_2_H_F.Item(i)), EncryptedStrings.Decrypt(130776))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -81,7 +81,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130788) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130788) Then
             For i = 1 To Word_2_H_G.Count
                 If Split(CStr(Word_2_H_G.Item(i)), EncryptedStrings.Decrypt(130794))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -89,7 +89,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130806) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130806) Then
             For i = 1 To Word_2_H_H.Count
                 If Split(CStr(Word_2_H_H.Item(i)), EncryptedStrings.Decrypt(130812))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -97,7 +97,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130824) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130824) Then
             For i = 1 To Word_2_H_I.Count
                 If Split(CStr(Word_2_H_I.Item(i)), EncryptedStrings.Decrypt(130830))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -105,7 +105,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130842) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130842) Then
             For i = 1 To Word_2_H_J.Count
                 If Split(CStr(Word_2_H_J.Item(i)), EncryptedStrings.Decrypt(130848))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -113,7 +113,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130860) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130860) Then
             For i = 1 To Word_2_H_K.Count
                 If Split(CStr(Word_2_H_K.Item(i)), EncryptedStrings.Decrypt(130866))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -121,7 +121,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130878) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130878) Then
             For i = 1 To Word_2_H_L.Count
                 If Split(CStr(Word_2_H_L.Item(i)), EncryptedStrings.Decrypt(130884))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -129,7 +129,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130896) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130896) Then
             For i = 1 To Word_2_H_M.Count
                 If Split(CStr(Word_2_H_M.Item(i)), EncryptedStrings.Decrypt(130902))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -137,7 +137,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130914) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130914) Then
             For i = 1 To Word_2_H_N.Count
                 If Split(CStr(Word_2_H_N.Item(i)), EncryptedStrings.Decrypt(130920))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -145,7 +145,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130932) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130932) Then
             For i = 1 To Word_2_H_O.Count
                 If Split(CStr(Word_2_H_O.Item(i)), EncryptedStrings.Decrypt(130938))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -153,7 +153,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130950) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130950) Then
             For i = 1 To Word_2_H_P.Count
                 If Split(CStr(Word_2_H_P.Item(i)), EncryptedStrings.Decrypt(130956))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -161,7 +161,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130968) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130968) Then
             For i = 1 To Word_2_H_Q.Count
                 If Split(CStr(Word_2_H_Q.Item(i)), EncryptedStrings.Decrypt(130974))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -169,7 +169,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(130986) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(130986) Then
             For i = 1 To Word_2_H_R.Count
                 If Split(CStr(Word_2_H_R.Item(i)), EncryptedStrings.Decrypt(130992))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -177,7 +177,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131004) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131004) Then
             For i = 1 To Word_2_H_S.Count
                 If Split(CStr(Word_2_H_S.Item(i)), EncryptedStrings.Decrypt(131010))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -185,7 +185,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131022) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131022) Then
             For i = 1 To Word_2_H_T.Count
                 If Split(CStr(Word_2_H_T.Item(i)), EncryptedStrings.Decrypt(131028))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -193,7 +193,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131040) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131040) Then
             For i = 1 To Word_2_H_W.Count
                 If Split(CStr(Word_2_H_W.Item(i)), EncryptedStrings.Decrypt(131046))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -201,7 +201,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131058) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131058) Then
             For i = 1 To Word_2_H_X.Count
                 If Split(CStr(Word_2_H_X.Item(i)), EncryptedStrings.Decrypt(131064))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -209,7 +209,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131076) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131076) Then
             For i = 1 To Word_2_H_Y.Count
                 If Split(CStr(Word_2_H_Y.Item(i)), EncryptedStrings.Decrypt(131082))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -217,7 +217,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strAsc = EncryptedStrings.Decrypt(131094) Then
+        ElseIf PYInitial = EncryptedStrings.Decrypt(131094) Then
             For i = 1 To Word_2_H_Z.Count
                 If Split(CStr(Word_2_H_Z.Item(i)), EncryptedStrings.Decrypt(131100))(0) = StrIn Then
                     CheckWords_2_H = True
@@ -226,7 +226,7 @@ Partial Module TYCReplace
                 End If
             Next
         Else
-            ' Every value of strAsc that none of the branches above matches falls through to this
+            ' Every value of PYInitial that none of the branches above matches falls through to this
             ' list. An entry is only found if it is stored in the list its second character leads
             ' to.
             For i = 1 To Word_2_H_0.Count

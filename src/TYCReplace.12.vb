@@ -37,13 +37,13 @@ Dim an As Integer
 Dim ao As Integer
 Dim ap As Integer
 Dim aq As Integer
-Dim as_ As String
+Dim PYInitial As String
 
 CheckWords_2_I = False
 ' The bucket is keyed on the second character, not the first. Mid returns an empty string when
 ' StrIn is shorter than two characters.
-as_ = GetPY_Word(Mid(StrIn, 2, 1))
-Select Case as_
+PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+Select Case PYInitial
 '------------------------
 Case "A"
 For k = 1 To Word_2_I_A.Count

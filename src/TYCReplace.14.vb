@@ -25,15 +25,15 @@ Partial Module TYCReplace
         Dim [iF], iG, iH, iI, iJ As Integer
         Dim iK, iL, iM, [iN], iP As Integer
         Dim iQ, iR, iT, iW, iX, iY, I0 As Integer
-        Dim Sheet1Name As String
+        Dim PYInitial As String
         ' A miss, or an empty table, leaves this False because no branch sets it otherwise.
         CheckWords_2_K = False
         ' Only the second character picks the table, so all words sharing that character are
         ' searched in the same Collection, and no other table is tried if the word is absent.
-        Sheet1Name = GetPY_Word(Mid(StrIn, 2, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
         ' Each branch compares the key with its own decoded text. The first branch that matches
         ' decides the table, so no two keys may decode to the same text.
-        If Sheet1Name = EncodedText.Decode(132012) Then
+        If PYInitial = EncodedText.Decode(132012) Then
             ' Collection indexes start at 1, so the loop runs 1 to Count. An empty table skips the
             ' loop.
             For iA = 1 To Word_2_K_A.Count
@@ -50,7 +50,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132030) Then
+        ElseIf PYInitial = EncodedText.Decode(132030) Then
             For iB = 1 To Word_2_K_B.Count
                 If Split(Word_2_K_B(iB), EncodedText.Decode(132036))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -58,7 +58,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132048) Then
+        ElseIf PYInitial = EncodedText.Decode(132048) Then
             For iC = 1 To Word_2_K_C.Count
                 If Split(Word_2_K_C(iC), EncodedText.Decode(132054))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -66,7 +66,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132066) Then
+        ElseIf PYInitial = EncodedText.Decode(132066) Then
             For iD = 1 To Word_2_K_D.Count
                 If Split(Word_2_K_D(iD), EncodedText.Decode(132072))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -74,7 +74,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132084) Then
+        ElseIf PYInitial = EncodedText.Decode(132084) Then
             For iE = 1 To Word_2_K_E.Count
                 If Split(Word_2_K_E(iE), EncodedText.Decode(132090))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132102) Then
+        ElseIf PYInitial = EncodedText.Decode(132102) Then
             For [iF] = 1 To Word_2_K_F.Count
                 If Split(Word_2_K_F([iF]), EncodedText.Decode(132108))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -90,7 +90,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132120) Then
+        ElseIf PYInitial = EncodedText.Decode(132120) Then
             For iG = 1 To Word_2_K_G.Count
                 If Split(Word_2_K_G(iG), EncodedText.Decode(132126))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -98,7 +98,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132138) Then
+        ElseIf PYInitial = EncodedText.Decode(132138) Then
             For iH = 1 To Word_2_K_H.Count
                 If Split(Word_2_K_H(iH), EncodedText.Decode(132144))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -106,7 +106,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132156) Then
+        ElseIf PYInitial = EncodedText.Decode(132156) Then
             For iI = 1 To Word_2_K_I.Count
                 If Split(Word_2_K_I(iI), EncodedText.Decode(132162))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -114,7 +114,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132174) Then
+        ElseIf PYInitial = EncodedText.Decode(132174) Then
             For iJ = 1 To Word_2_K_J.Count
                 If Split(Word_2_K_J(iJ), EncodedText.Decode(132180))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -122,7 +122,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132192) Then
+        ElseIf PYInitial = EncodedText.Decode(132192) Then
             For iK = 1 To Word_2_K_K.Count
                 If Split(Word_2_K_K(iK), EncodedText.Decode(132198))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -130,7 +130,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132210) Then
+        ElseIf PYInitial = EncodedText.Decode(132210) Then
             For iL = 1 To Word_2_K_L.Count
                 If Split(Word_2_K_L(iL), EncodedText.Decode(132216))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -138,7 +138,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132228) Then
+        ElseIf PYInitial = EncodedText.Decode(132228) Then
             For iM = 1 To Word_2_K_M.Count
                 If Split(Word_2_K_M(iM), EncodedText.Decode(132234))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -146,7 +146,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132246) Then
+        ElseIf PYInitial = EncodedText.Decode(132246) Then
             For [iN] = 1 To Word_2_K_N.Count
                 If Split(Word_2_K_N([iN]), EncodedText.Decode(132252))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132264) Then
+        ElseIf PYInitial = EncodedText.Decode(132264) Then
             For iO = 1 To Word_2_K_O.Count
                 If Split(Word_2_K_O(iO), EncodedText.Decode(132270))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -162,7 +162,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132282) Then
+        ElseIf PYInitial = EncodedText.Decode(132282) Then
             For iP = 1 To Word_2_K_P.Count
                 If Split(Word_2_K_P(iP), EncodedText.Decode(132288))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -170,7 +170,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132300) Then
+        ElseIf PYInitial = EncodedText.Decode(132300) Then
             For iQ = 1 To Word_2_K_Q.Count
                 If Split(Word_2_K_Q(iQ), EncodedText.Decode(132306))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -178,7 +178,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132318) Then
+        ElseIf PYInitial = EncodedText.Decode(132318) Then
             For iR = 1 To Word_2_K_R.Count
                 If Split(Word_2_K_R(iR), EncodedText.Decode(132324))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -186,7 +186,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132336) Then
+        ElseIf PYInitial = EncodedText.Decode(132336) Then
             For [iS] = 1 To Word_2_K_S.Count
                 If Split(Word_2_K_S([iS]), EncodedText.Decode(132342))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -194,7 +194,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132354) Then
+        ElseIf PYInitial = EncodedText.Decode(132354) Then
             For iT = 1 To Word_2_K_T.Count
                 If Split(Word_2_K_T(iT), EncodedText.Decode(132360))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -202,7 +202,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132372) Then
+        ElseIf PYInitial = EncodedText.Decode(132372) Then
             For iW = 1 To Word_2_K_W.Count
                 If Split(Word_2_K_W(iW), EncodedText.Decode(132378))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -210,7 +210,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132390) Then
+        ElseIf PYInitial = EncodedText.Decode(132390) Then
             For iX = 1 To Word_2_K_X.Count
                 If Split(Word_2_K_X(iX), EncodedText.Decode(132396))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -218,7 +218,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132408) Then
+        ElseIf PYInitial = EncodedText.Decode(132408) Then
             For iY = 1 To Word_2_K_Y.Count
                 If Split(Word_2_K_Y(iY), EncodedText.Decode(132414))(0) = StrIn Then
                     CheckWords_2_K = True
@@ -226,7 +226,7 @@ Partial Module TYCReplace
                     Exit Function
                 End If
             Next
-        ElseIf Sheet1Name = EncodedText.Decode(132426) Then
+        ElseIf PYInitial = EncodedText.Decode(132426) Then
             For iZ = 1 To Word_2_K_Z.Count
                 If Split(Word_2_K_Z(iZ), EncodedText.Decode(132432))(0) = StrIn Then
                     CheckWords_2_K = True

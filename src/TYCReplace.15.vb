@@ -7,13 +7,13 @@ Partial Module TYCReplace
 	Function CheckWords_2_L(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
 		Dim IsChecked As Boolean
 		Dim i As Integer
-		Dim PYFirstWord As String
+		Dim PYInitial As String
 		
 		' Mid is 1-based, so this takes the second character. For input shorter than two
 		' characters Mid returns an empty string instead of throwing, and that empty string is
 		' passed on to GetPY_Word.
-		PYFirstWord = GetPY_Word(Mid(CStr(StrIn), 2, 1))
-		If PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132456) Then '按字典顺序排序，分类进行判断
+		PYInitial = GetPY_Word(Mid(CStr(StrIn), 2, 1))
+		If PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132456) Then '按字典顺序排序，分类进行判断
 			' Collection indexes start at 1, so the loop runs from 1 to Count. An empty list skips
 			' the loop and the result stays False. The list must not be Nothing, or reading Count
 			' throws NullReferenceException.
@@ -33,7 +33,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132474) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132474) Then 
 			For i = 1 To Word_2_L_B.Count
 				If Split(CStr(Word_2_L_B.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132480))(0) = StrIn Then 
 					IsChecked = True
@@ -41,7 +41,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132492) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132492) Then 
 			For i = 1 To Word_2_L_C.Count
 				If Split(CStr(Word_2_L_C.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132498))(0) = StrIn Then 
 					IsChecked = True
@@ -49,7 +49,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132510) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132510) Then 
 			For i = 1 To Word_2_L_D.Count
 				If Split(CStr(Word_2_L_D.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132516))(0) = StrIn Then 
 					IsChecked = True
@@ -57,7 +57,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132528) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132528) Then 
 			For i = 1 To Word_2_L_E.Count
 				If Split(CStr(Word_2_L_E.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132534))(0) = StrIn Then 
 					IsChecked = True
@@ -65,7 +65,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132546) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132546) Then 
 			For i = 1 To Word_2_L_F.Count
 				If Split(CStr(Word_2_L_F.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132552))(0) = StrIn Then 
 					IsChecked = True
@@ -73,7 +73,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132564) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132564) Then 
 			For i = 1 To Word_2_L_G.Count
 				If Split(CStr(Word_2_L_G.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132570))(0) = StrIn Then 
 					IsChecked = True
@@ -81,7 +81,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132582) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132582) Then 
 			For i = 1 To Word_2_L_H.Count
 				If Split(CStr(Word_2_L_H.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132588))(0) = StrIn Then 
 					IsChecked = True
@@ -89,7 +89,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132600) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132600) Then 
 			For i = 1 To Word_2_L_I.Count
 				If Split(CStr(Word_2_L_I.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132606))(0) = StrIn Then 
 					IsChecked = True
@@ -97,7 +97,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132618) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132618) Then 
 			For i = 1 To Word_2_L_J.Count
 				If Split(CStr(Word_2_L_J.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132624))(0) = StrIn Then 
 					IsChecked = True
@@ -105,7 +105,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132636) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132636) Then 
 			For i = 1 To Word_2_L_K.Count
 				If Split(CStr(Word_2_L_K.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132642))(0) = StrIn Then 
 					IsChecked = True
@@ -113,7 +113,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132654) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132654) Then 
 			For i = 1 To Word_2_L_L.Count
 				If Split(CStr(Word_2_L_L.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132660))(0) = StrIn Then 
 					IsChecked = True
@@ -121,7 +121,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132672) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132672) Then 
 			For i = 1 To Word_2_L_M.Count
 				If Split(CStr(Word_2_L_M.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132678))(0) = StrIn Then 
 					IsChecked = True
@@ -129,7 +129,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132690) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132690) Then 
 			For i = 1 To Word_2_L_N.Count
 				If Split(CStr(Word_2_L_N.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132696))(0) = StrIn Then 
 					IsChecked = True
@@ -137,7 +137,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132708) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132708) Then 
 			For i = 1 To Word_2_L_O.Count
 				If Split(CStr(Word_2_L_O.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132714))(0) = StrIn Then 
 					IsChecked = True
@@ -145,7 +145,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132726) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132726) Then 
 			For i = 1 To Word_2_L_P.Count
 				If Split(CStr(Word_2_L_P.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132732))(0) = StrIn Then 
 					IsChecked = True
@@ -153,7 +153,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132744) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132744) Then 
 			For i = 1 To Word_2_L_Q.Count
 				If Split(CStr(Word_2_L_Q.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132750))(0) = StrIn Then 
 					IsChecked = True
@@ -161,7 +161,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132762) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132762) Then 
 			For i = 1 To Word_2_L_R.Count
 				If Split(CStr(Word_2_L_R.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132768))(0) = StrIn Then 
 					IsChecked = True
@@ -169,7 +169,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132780) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132780) Then 
 			For i = 1 To Word_2_L_S.Count
 				If Split(CStr(Word_2_L_S.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132786))(0) = StrIn Then 
 					IsChecked = True
@@ -177,7 +177,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132798) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132798) Then 
 			For i = 1 To Word_2_L_T.Count
 				If Split(CStr(Word_2_L_T.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132804))(0) = StrIn Then 
 					IsChecked = True
@@ -185,7 +185,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132816) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132816) Then 
 			For i = 1 To Word_2_L_W.Count
 				If Split(CStr(Word_2_L_W.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132822))(0) = StrIn Then 
 					IsChecked = True
@@ -193,7 +193,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132834) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132834) Then 
 			For i = 1 To Word_2_L_X.Count
 				If Split(CStr(Word_2_L_X.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132840))(0) = StrIn Then 
 					IsChecked = True
@@ -201,7 +201,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132852) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132852) Then 
 			For i = 1 To Word_2_L_Y.Count
 				If Split(CStr(Word_2_L_Y.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132858))(0) = StrIn Then 
 					IsChecked = True
@@ -209,7 +209,7 @@ Partial Module TYCReplace
 					Exit For
 				End If
 			Next 
-		ElseIf PYFirstWord = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132870) Then 
+		ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132870) Then 
 			For i = 1 To Word_2_L_Z.Count
 				If Split(CStr(Word_2_L_Z.Item(i)), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(132876))(0) = StrIn Then 
 					IsChecked = True

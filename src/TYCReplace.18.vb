@@ -10,11 +10,11 @@ Partial Module TYCReplace
         Dim Checked As Boolean
         Checked = False
         Dim x1, x2, x3, x4, x5, x6, x7, x8, x9, x10, x11, x12, x13, x14, x15, x16, x17, x18, x19, x20, x21, x22, x23, x24, x25 As Integer
-        Dim Str_Temp As String
+        Dim PYInitial As String
         ' Only the second character decides the list. For example, a phrase whose second character
         ' has the initial "B" is looked up in Word_2_O_B and nowhere else.
-        Str_Temp = GetPY_Word(Mid(StrIn, 2, 1))
-        Select Case Str_Temp
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+        Select Case PYInitial
             Case "A"
                 For x1 = 1 To Word_2_O_A.Count
                     ' Collections are 1-based, hence 1 To Count. The scan is linear and stops at

@@ -33,14 +33,14 @@ Partial Module TYCReplace
         Dim t As Integer
         Dim v As Integer
 
-        Dim strS As String
+        Dim PYInitial As String
 
         ' Starts as a miss; only a matching key below turns this to True.
         CheckWords_2_P = False
         ' Only the second character picks the table. For StrIn "xy" this passes "y", so an entry
         ' keyed "xy" has to be filed in the table for the code of "y", or it is never found.
-        strS = GetPY_Word(Mid(StrIn, 2, 1))
-        If strS = "A" Then
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+        If PYInitial = "A" Then
             ' Each branch below repeats this search on its own table. Collection items are
             ' 1-based, so the loop runs from 1 to Count, and an empty table means a miss.
             For j = 1 To Word_2_P_A.Count
@@ -57,7 +57,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "B" Then
+        ElseIf PYInitial = "B" Then
             For K = 1 To Word_2_P_B.Count
                 If Split(Word_2_P_B.Item(K), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -65,7 +65,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "C" Then
+        ElseIf PYInitial = "C" Then
             For L = 1 To Word_2_P_C.Count
                 If Split(Word_2_P_C.Item(L), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -73,7 +73,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "D" Then
+        ElseIf PYInitial = "D" Then
             For A = 1 To Word_2_P_D.Count
                 If Split(Word_2_P_D.Item(A), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -81,7 +81,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "E" Then
+        ElseIf PYInitial = "E" Then
             For B = 1 To Word_2_P_E.Count
                 If Split(Word_2_P_E.Item(B), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -89,7 +89,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "F" Then
+        ElseIf PYInitial = "F" Then
             For C = 1 To Word_2_P_F.Count
                 If Split(Word_2_P_F.Item(C), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -97,7 +97,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "G" Then
+        ElseIf PYInitial = "G" Then
             For d = 1 To Word_2_P_G.Count
                 If Split(Word_2_P_G.Item(d), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -105,7 +105,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "H" Then
+        ElseIf PYInitial = "H" Then
             For e = 1 To Word_2_P_H.Count
                 If Split(Word_2_P_H.Item(e), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -113,7 +113,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "I" Then
+        ElseIf PYInitial = "I" Then
             For f = 1 To Word_2_P_I.Count
                 If Split(Word_2_P_I.Item(f), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -121,7 +121,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "J" Then
+        ElseIf PYInitial = "J" Then
             For G = 1 To Word_2_P_J.Count
                 If Split(Word_2_P_J.Item(G), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -129,7 +129,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "K" Then
+        ElseIf PYInitial = "K" Then
             For h = 1 To Word_2_P_K.Count
                 If Split(Word_2_P_K.Item(h), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -137,7 +137,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "L" Then
+        ElseIf PYInitial = "L" Then
             For ii = 1 To Word_2_P_L.Count
                 If Split(Word_2_P_L.Item(ii), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -145,7 +145,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "M" Then
+        ElseIf PYInitial = "M" Then
             For kk = 1 To Word_2_P_M.Count
                 If Split(Word_2_P_M.Item(kk), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -153,7 +153,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "N" Then
+        ElseIf PYInitial = "N" Then
             For m = 1 To Word_2_P_N.Count
                 If Split(Word_2_P_N.Item(m), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -161,7 +161,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "O" Then
+        ElseIf PYInitial = "O" Then
             For o = 1 To Word_2_P_O.Count
                 If Split(Word_2_P_O.Item(o), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -169,7 +169,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "P" Then
+        ElseIf PYInitial = "P" Then
             For n = 1 To Word_2_P_P.Count
                 If Split(Word_2_P_P.Item(n), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -177,7 +177,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "Q" Then
+        ElseIf PYInitial = "Q" Then
             For p = 1 To Word_2_P_Q.Count
                 If Split(Word_2_P_Q.Item(p), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -185,7 +185,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "R" Then
+        ElseIf PYInitial = "R" Then
             For q = 1 To Word_2_P_R.Count
                 If Split(Word_2_P_R.Item(q), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -193,7 +193,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "S" Then
+        ElseIf PYInitial = "S" Then
             For r = 1 To Word_2_P_S.Count
                 If Split(Word_2_P_S.Item(r), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -201,7 +201,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "T" Then
+        ElseIf PYInitial = "T" Then
             For s = 1 To Word_2_P_T.Count
                 If Split(Word_2_P_T.Item(s), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -209,7 +209,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "W" Then
+        ElseIf PYInitial = "W" Then
             For t = 1 To Word_2_P_W.Count
                 If Split(Word_2_P_W.Item(t), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -217,7 +217,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "X" Then
+        ElseIf PYInitial = "X" Then
             For v = 1 To Word_2_P_X.Count
                 If Split(Word_2_P_X.Item(v), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -225,7 +225,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "Y" Then
+        ElseIf PYInitial = "Y" Then
             For I = 1 To Word_2_P_Y.Count
                 If Split(Word_2_P_Y.Item(I), "=")(0) = StrIn Then
                     CheckWords_2_P = True
@@ -233,7 +233,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf strS = "Z" Then
+        ElseIf PYInitial = "Z" Then
             For j = 1 To Word_2_P_Z.Count
                 If Split(Word_2_P_Z.Item(j), "=")(0) = StrIn Then
                     CheckWords_2_P = True

@@ -48,13 +48,13 @@ Public Word_2_Q_Z As Collection
 ''' </summary>
 Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
 	Dim iii As Integer
-    Dim sss As String
+    Dim PYInitial As String
 	
 	CheckWords_2_Q = False
     ' The bucket is chosen by the second character, not the first, so each table must be filled
     ' using the same rule or its entries will never be found.
-    sss = GetPY_Word(Mid(StrIn, 2, 1))
-    If sss = "A" Then
+    PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+    If PYInitial = "A" Then
 
         ' Collection indexes start at 1, so the loop runs from 1 to Count. An empty bucket skips
         ' the loop and returns False.
@@ -72,7 +72,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "B" Then
+    ElseIf PYInitial = "B" Then
 
         For iii = 1 To Word_2_Q_B.Count
             If Split(Word_2_Q_B.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -81,7 +81,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "C" Then
+    ElseIf PYInitial = "C" Then
 
         For iii = 1 To Word_2_Q_C.Count
             If Split(Word_2_Q_C.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -90,7 +90,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "D" Then
+    ElseIf PYInitial = "D" Then
 
         For iii = 1 To Word_2_Q_D.Count
             If Split(Word_2_Q_D.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -99,7 +99,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "E" Then
+    ElseIf PYInitial = "E" Then
 
         For iii = 1 To Word_2_Q_E.Count
             If Split(Word_2_Q_E.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -108,7 +108,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "F" Then
+    ElseIf PYInitial = "F" Then
 
         For iii = 1 To Word_2_Q_F.Count
             If Split(Word_2_Q_F.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -117,7 +117,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "G" Then
+    ElseIf PYInitial = "G" Then
 
         For iii = 1 To Word_2_Q_G.Count
             If Split(Word_2_Q_G.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -126,7 +126,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "H" Then
+    ElseIf PYInitial = "H" Then
 
         For iii = 1 To Word_2_Q_H.Count
             If Split(Word_2_Q_H.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -135,7 +135,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "I" Then
+    ElseIf PYInitial = "I" Then
 
         For iii = 1 To Word_2_Q_I.Count
             If Split(Word_2_Q_I.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -144,7 +144,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "J" Then
+    ElseIf PYInitial = "J" Then
 
         For iii = 1 To Word_2_Q_J.Count
             If Split(Word_2_Q_J.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -153,7 +153,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "K" Then
+    ElseIf PYInitial = "K" Then
 
         For iii = 1 To Word_2_Q_K.Count
             If Split(Word_2_Q_K.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -162,7 +162,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "L" Then
+    ElseIf PYInitial = "L" Then
 
         For iii = 1 To Word_2_Q_L.Count
             If Split(Word_2_Q_L.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -171,7 +171,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "M" Then
+    ElseIf PYInitial = "M" Then
 
         For iii = 1 To Word_2_Q_M.Count
             If Split(Word_2_Q_M.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -180,7 +180,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "N" Then
+    ElseIf PYInitial = "N" Then
 
         For iii = 1 To Word_2_Q_N.Count
             If Split(Word_2_Q_N.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -189,7 +189,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "O" Then
+    ElseIf PYInitial = "O" Then
 
         For iii = 1 To Word_2_Q_O.Count
             If Split(Word_2_Q_O.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -198,7 +198,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "P" Then
+    ElseIf PYInitial = "P" Then
 
         For iii = 1 To Word_2_Q_P.Count
             If Split(Word_2_Q_P.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -207,7 +207,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "Q" Then
+    ElseIf PYInitial = "Q" Then
 
         For iii = 1 To Word_2_Q_Q.Count
             If Split(Word_2_Q_Q.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -216,7 +216,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "R" Then
+    ElseIf PYInitial = "R" Then
 
         For iii = 1 To Word_2_Q_R.Count
             If Split(Word_2_Q_R.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -225,7 +225,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "S" Then
+    ElseIf PYInitial = "S" Then
 
         For iii = 1 To Word_2_Q_S.Count
             If Split(Word_2_Q_S.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -234,7 +234,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "T" Then
+    ElseIf PYInitial = "T" Then
 
         For iii = 1 To Word_2_Q_T.Count
             If Split(Word_2_Q_T.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -243,7 +243,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "W" Then
+    ElseIf PYInitial = "W" Then
 
         For iii = 1 To Word_2_Q_W.Count
             If Split(Word_2_Q_W.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -252,7 +252,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "X" Then
+    ElseIf PYInitial = "X" Then
 
         For iii = 1 To Word_2_Q_X.Count
             If Split(Word_2_Q_X.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -261,7 +261,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "Y" Then
+    ElseIf PYInitial = "Y" Then
 
         For iii = 1 To Word_2_Q_Y.Count
             If Split(Word_2_Q_Y.Item(iii), CHR_COMMA)(0) = StrIn Then
@@ -270,7 +270,7 @@ Public Function CheckWords_2_Q(ByVal StrIn As Object, Optional ByRef StrTo As Ob
                 Exit For
             End If
         Next
-    ElseIf sss = "Z" Then
+    ElseIf PYInitial = "Z" Then
 
         For iii = 1 To Word_2_Q_Z.Count
             If Split(Word_2_Q_Z.Item(iii), CHR_COMMA)(0) = StrIn Then

@@ -4,13 +4,13 @@ Partial Module TYCReplace
     Public Function CheckWords_2_S(ByVal StrIn, Optional ByRef StrTo = "") As Boolean
         ' Returns True on the first entry whose key equals StrIn. StrTo is written only on a
         ' match, so on a miss it keeps whatever the caller passed in.
-        Dim xing As String, i As Integer
+        Dim PYInitial As String, i As Integer
         Dim FindIt As Boolean
         FindIt = False
         ' Only the second character picks the list, so a word is found only if it was stored under
         ' the initial of its own second character.
-        xing = GetPY_Word(Mid(StrIn, 2, 1))
-        If xing = "A" Then
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+        If PYInitial = "A" Then
             ' Collection indexes start at 1, so the loop runs from 1 to Count. An empty list skips
             ' the loop and the result stays False. Every branch below repeats this pattern with
             ' its own list.
@@ -29,7 +29,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "B" Then
+        ElseIf PYInitial = "B" Then
             For i = 1 To Word_2_S_B.Count
                 If Split(Word_2_S_B(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -37,7 +37,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "C" Then
+        ElseIf PYInitial = "C" Then
             For i = 1 To Word_2_S_C.Count
                 If Split(Word_2_S_C(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -45,7 +45,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "D" Then
+        ElseIf PYInitial = "D" Then
             For i = 1 To Word_2_S_D.Count
                 If Split(Word_2_S_D(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -53,7 +53,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "E" Then
+        ElseIf PYInitial = "E" Then
             For i = 1 To Word_2_S_E.Count
                 If Split(Word_2_S_E(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -61,7 +61,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "F" Then
+        ElseIf PYInitial = "F" Then
             For i = 1 To Word_2_S_F.Count
                 If Split(Word_2_S_F(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -69,7 +69,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "G" Then
+        ElseIf PYInitial = "G" Then
             For i = 1 To Word_2_S_G.Count
                 If Split(Word_2_S_G(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -77,7 +77,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "H" Then
+        ElseIf PYInitial = "H" Then
             For i = 1 To Word_2_S_H.Count
                 If Split(Word_2_S_H(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -85,7 +85,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "I" Then
+        ElseIf PYInitial = "I" Then
             For i = 1 To Word_2_S_I.Count
                 If Split(Word_2_S_I(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -93,7 +93,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "J" Then
+        ElseIf PYInitial = "J" Then
             For i = 1 To Word_2_S_J.Count
                 If Split(Word_2_S_J(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -101,7 +101,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "K" Then
+        ElseIf PYInitial = "K" Then
             For i = 1 To Word_2_S_K.Count
                 If Split(Word_2_S_K(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -109,7 +109,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "L" Then
+        ElseIf PYInitial = "L" Then
             For i = 1 To Word_2_S_L.Count
                 If Split(Word_2_S_L(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -117,7 +117,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "M" Then
+        ElseIf PYInitial = "M" Then
             For i = 1 To Word_2_S_M.Count
                 If Split(Word_2_S_M(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -125,7 +125,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "N" Then
+        ElseIf PYInitial = "N" Then
             For i = 1 To Word_2_S_N.Count
                 If Split(Word_2_S_N(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -133,7 +133,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "O" Then
+        ElseIf PYInitial = "O" Then
             For i = 1 To Word_2_S_O.Count
                 If Split(Word_2_S_O(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -141,7 +141,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "P" Then
+        ElseIf PYInitial = "P" Then
             For i = 1 To Word_2_S_P.Count
                 If Split(Word_2_S_P(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -149,7 +149,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "Q" Then
+        ElseIf PYInitial = "Q" Then
             For i = 1 To Word_2_S_Q.Count
                 If Split(Word_2_S_Q(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -157,7 +157,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "R" Then
+        ElseIf PYInitial = "R" Then
             For i = 1 To Word_2_S_R.Count
                 If Split(Word_2_S_R(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -165,7 +165,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "S" Then
+        ElseIf PYInitial = "S" Then
             For i = 1 To Word_2_S_S.Count
                 If Split(Word_2_S_S(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -173,7 +173,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "T" Then
+        ElseIf PYInitial = "T" Then
             For i = 1 To Word_2_S_T.Count
                 If Split(Word_2_S_T(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -181,7 +181,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "W" Then
+        ElseIf PYInitial = "W" Then
             For i = 1 To Word_2_S_W.Count
                 If Split(Word_2_S_W(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -189,7 +189,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "X" Then
+        ElseIf PYInitial = "X" Then
             For i = 1 To Word_2_S_X.Count
                 If Split(Word_2_S_X(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -197,7 +197,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "Y" Then
+        ElseIf PYInitial = "Y" Then
             For i = 1 To Word_2_S_Y.Count
                 If Split(Word_2_S_Y(i), "||")(0) = StrIn Then
                     FindIt = True
@@ -205,7 +205,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf xing = "Z" Then
+        ElseIf PYInitial = "Z" Then
             For i = 1 To Word_2_S_Z.Count
                 If Split(Word_2_S_Z(i), "||")(0) = StrIn Then
                     FindIt = True

@@ -17,8 +17,8 @@ Partial Module TYCReplace
         ' Only the second character picks the bucket, so a term must be stored in the list for its
         ' second character's initial. A one-character input gives an empty string here and falls
         ' to Case Else.
-        Dim Word_2T_PY As String = LCase(GetPY_Word(Mid(StrIn, 2, 1)))
-        Select Case Word_2T_PY
+        Dim PYInitial As String = LCase(GetPY_Word(Mid(StrIn, 2, 1)))
+        Select Case PYInitial
             Case Is = "a"
                 ' Collection is 1-based, hence 1 To Count. An empty bucket skips the loop and
                 ' leaves the result False. An unassigned bucket (Nothing) fails on Count.

@@ -9,17 +9,17 @@ Partial Module TYCReplace
         ' Returns True only when StrIn is listed in the bucket picked by its second character.
         ' StrTo is written only on a hit, so on a miss it keeps whatever the caller passed in.
         Dim M As Integer
-        Dim tmp_String As String
+        Dim PYInitial As String
         ' If the function exits without a match, the caller sees False.
         CheckWords_2_X = False
         ' Mid is 1-based, so this takes the second character. For "ABC" it is "B". For a string
         ' shorter than two characters Mid returns "", and the bucket then depends on what
         ' GetPY_Word gives for "".
-        tmp_String = GetPY_Word(Mid(StrIn, 2, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
         ' Only the second character picks the bucket. An entry stored under a list that doesn't
         ' match its own second character is never found. If two Case keys yield the same string,
         ' the earlier Case wins.
-        Select Case tmp_String
+        Select Case PYInitial
             Case ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(136896)
                 ' The search is a linear scan, so its cost grows with the size of this one list.
                 ' An empty collection skips the loop and leaves the result False.

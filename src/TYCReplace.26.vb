@@ -36,7 +36,7 @@ Partial Module TYCReplace
     Public Word_2_Y_Y As Collection
     Public Word_2_Y_Z As Collection
     ''' <summary>
-    ''' This is the catch-all list. It is searched when PYWord_ matches none of the lettered
+    ''' This is the catch-all list. It is searched when PYInitial matches none of the lettered
     ''' branches, including the U and V initials, which have no list of their own.
     ''' </summary>
     Public Word_2_Y_0 As Collection
@@ -47,14 +47,14 @@ Partial Module TYCReplace
     ''' </summary>
     Public Function CheckWords_2_Y(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
         Dim Bolg_ As Boolean = False
-        Dim PYWord_ As String
+        Dim PYInitial As String
         Dim Num_ As Integer
         ' The list is picked by the second character, not the first. For a one-character StrIn,
         ' Mid yields no character, and the result of GetPY_Word decides which branch runs.
-        PYWord_ = GetPY_Word(Mid(StrIn, 2, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
         ' Branches are tested in order and only the first equal one runs, so each call searches
         ' exactly one list.
-        If PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137340) Then
+        If PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137340) Then
             ' Collection items are 1-based, hence 1 To Count. An empty list skips the loop and the
             ' result stays False.
             For Num_ = 1 To Word_2_Y_A.Count
@@ -72,7 +72,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137358) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137358) Then
             For Num_ = 1 To Word_2_Y_B.Count
                 If Split(Word_2_Y_B.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137364))(0) = StrIn Then
                     Bolg_ = True
@@ -80,7 +80,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137376) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137376) Then
             For Num_ = 1 To Word_2_Y_C.Count
                 If Split(Word_2_Y_C.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137382))(0) = StrIn Then
                     Bolg_ = True
@@ -88,7 +88,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137394) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137394) Then
             For Num_ = 1 To Word_2_Y_D.Count
                 If Split(Word_2_Y_D.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137400))(0) = StrIn Then
                     Bolg_ = True
@@ -96,7 +96,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137412) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137412) Then
             For Num_ = 1 To Word_2_Y_E.Count
                 If Split(Word_2_Y_E.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137418))(0) = StrIn Then
                     Bolg_ = True
@@ -104,7 +104,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137430) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137430) Then
             For Num_ = 1 To Word_2_Y_F.Count
                 If Split(Word_2_Y_F.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137436))(0) = StrIn Then
                     Bolg_ = True
@@ -112,7 +112,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137448) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137448) Then
             For Num_ = 1 To Word_2_Y_G.Count
                 If Split(Word_2_Y_G.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137454))(0) = StrIn Then
                     Bolg_ = True
@@ -120,7 +120,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137466) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137466) Then
             For Num_ = 1 To Word_2_Y_H.Count
                 If Split(Word_2_Y_H.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137472))(0) = StrIn Then
                     Bolg_ = True
@@ -128,7 +128,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137484) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137484) Then
             For Num_ = 1 To Word_2_Y_I.Count
                 If Split(Word_2_Y_I.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137490))(0) = StrIn Then
                     Bolg_ = True
@@ -136,7 +136,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137502) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137502) Then
             For Num_ = 1 To Word_2_Y_J.Count
                 If Split(Word_2_Y_J.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137508))(0) = StrIn Then
                     Bolg_ = True
@@ -144,7 +144,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137520) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137520) Then
             For Num_ = 1 To Word_2_Y_K.Count
                 If Split(Word_2_Y_K.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137526))(0) = StrIn Then
                     Bolg_ = True
@@ -152,7 +152,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137538) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137538) Then
             For Num_ = 1 To Word_2_Y_L.Count
                 If Split(Word_2_Y_L.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137544))(0) = StrIn Then
                     Bolg_ = True
@@ -160,7 +160,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137556) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137556) Then
             For Num_ = 1 To Word_2_Y_M.Count
                 If Split(Word_2_Y_M.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137562))(0) = StrIn Then
                     Bolg_ = True
@@ -168,7 +168,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137574) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137574) Then
             For Num_ = 1 To Word_2_Y_N.Count
                 If Split(Word_2_Y_N.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137580))(0) = StrIn Then
                     Bolg_ = True
@@ -176,7 +176,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137592) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137592) Then
             For Num_ = 1 To Word_2_Y_O.Count
                 If Split(Word_2_Y_O.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137598))(0) = StrIn Then
                     Bolg_ = True
@@ -184,7 +184,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137610) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137610) Then
             For Num_ = 1 To Word_2_Y_P.Count
                 If Split(Word_2_Y_P.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137616))(0) = StrIn Then
                     Bolg_ = True
@@ -192,7 +192,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137628) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137628) Then
             For Num_ = 1 To Word_2_Y_Q.Count
                 If Split(Word_2_Y_Q.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137634))(0) = StrIn Then
                     Bolg_ = True
@@ -200,7 +200,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137646) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137646) Then
             For Num_ = 1 To Word_2_Y_R.Count
                 If Split(Word_2_Y_R.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137652))(0) = StrIn Then
                     Bolg_ = True
@@ -208,7 +208,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137664) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137664) Then
             For Num_ = 1 To Word_2_Y_S.Count
                 If Split(Word_2_Y_S.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137670))(0) = StrIn Then
                     Bolg_ = True
@@ -216,7 +216,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137682) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137682) Then
             For Num_ = 1 To Word_2_Y_T.Count
                 If Split(Word_2_Y_T.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137688))(0) = StrIn Then
                     Bolg_ = True
@@ -224,7 +224,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137700) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137700) Then
             For Num_ = 1 To Word_2_Y_W.Count
                 If Split(Word_2_Y_W.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137706))(0) = StrIn Then
                     Bolg_ = True
@@ -232,7 +232,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137718) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137718) Then
             For Num_ = 1 To Word_2_Y_X.Count
                 If Split(Word_2_Y_X.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137724))(0) = StrIn Then
                     Bolg_ = True
@@ -240,7 +240,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137736) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137736) Then
             For Num_ = 1 To Word_2_Y_Y.Count
                 If Split(Word_2_Y_Y.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137742))(0) = StrIn Then
                     Bolg_ = True
@@ -248,7 +248,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord_ = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137754) Then
+        ElseIf PYInitial = ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137754) Then
             For Num_ = 1 To Word_2_Y_Z.Count
                 If Split(Word_2_Y_Z.Item(Num_), ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(137760))(0) = StrIn Then
                     Bolg_ = True

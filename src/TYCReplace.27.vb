@@ -7,11 +7,11 @@ Partial Module TYCReplace
         Dim FindOK As Boolean
         FindOK = False
         Dim i As Integer
-        Dim PY_Word As String
+        Dim PYInitial As String
         ' Only the second character decides which list is searched. A phrase shorter than two
         ' characters passes an empty string here.
-        PY_Word = GetPY_Word(Mid(StrIn, 2, 1))
-        If PY_Word = "A" Then
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+        If PYInitial = "A" Then
             ' The selected list must be assigned before the call, because Count on Nothing throws.
             For i = 1 To Word_2_Z_A.Count
                 ' Split uses the whole separator string as one delimiter, so "ab" & separator &
@@ -26,7 +26,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "B" Then
+        ElseIf PYInitial = "B" Then
             For i = 1 To Word_2_Z_B.Count
                 If Split(Word_2_Z_B(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -34,7 +34,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "C" Then
+        ElseIf PYInitial = "C" Then
             For i = 1 To Word_2_Z_C.Count
                 If Split(Word_2_Z_C(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -42,7 +42,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "D" Then
+        ElseIf PYInitial = "D" Then
             For i = 1 To Word_2_Z_D.Count
                 If Split(Word_2_Z_D(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -50,7 +50,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "E" Then
+        ElseIf PYInitial = "E" Then
             For i = 1 To Word_2_Z_E.Count
                 If Split(Word_2_Z_E(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -58,7 +58,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "F" Then
+        ElseIf PYInitial = "F" Then
             For i = 1 To Word_2_Z_F.Count
                 If Split(Word_2_Z_F(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -66,7 +66,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "G" Then
+        ElseIf PYInitial = "G" Then
             For i = 1 To Word_2_Z_G.Count
                 If Split(Word_2_Z_G(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -74,7 +74,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "H" Then
+        ElseIf PYInitial = "H" Then
             For i = 1 To Word_2_Z_H.Count
                 If Split(Word_2_Z_H(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "I" Then
+        ElseIf PYInitial = "I" Then
             For i = 1 To Word_2_Z_I.Count
                 If Split(Word_2_Z_I(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -90,7 +90,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "J" Then
+        ElseIf PYInitial = "J" Then
             For i = 1 To Word_2_Z_J.Count
                 If Split(Word_2_Z_J(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -98,7 +98,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "K" Then
+        ElseIf PYInitial = "K" Then
             For i = 1 To Word_2_Z_K.Count
                 If Split(Word_2_Z_K(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -106,7 +106,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "L" Then
+        ElseIf PYInitial = "L" Then
             For i = 1 To Word_2_Z_L.Count
                 If Split(Word_2_Z_L(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -114,7 +114,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "M" Then
+        ElseIf PYInitial = "M" Then
             For i = 1 To Word_2_Z_M.Count
                 If Split(Word_2_Z_M(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -122,7 +122,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "N" Then
+        ElseIf PYInitial = "N" Then
             For i = 1 To Word_2_Z_N.Count
                 If Split(Word_2_Z_N(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -130,7 +130,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "O" Then
+        ElseIf PYInitial = "O" Then
             For i = 1 To Word_2_Z_O.Count
                 If Split(Word_2_Z_O(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -138,7 +138,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "P" Then
+        ElseIf PYInitial = "P" Then
             For i = 1 To Word_2_Z_P.Count
                 If Split(Word_2_Z_P(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -146,7 +146,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "Q" Then
+        ElseIf PYInitial = "Q" Then
             For i = 1 To Word_2_Z_Q.Count
                 If Split(Word_2_Z_Q(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "R" Then
+        ElseIf PYInitial = "R" Then
             For i = 1 To Word_2_Z_R.Count
                 If Split(Word_2_Z_R(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -162,7 +162,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "S" Then
+        ElseIf PYInitial = "S" Then
             For i = 1 To Word_2_Z_S.Count
                 If Split(Word_2_Z_S(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -170,7 +170,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "T" Then
+        ElseIf PYInitial = "T" Then
             For i = 1 To Word_2_Z_T.Count
                 If Split(Word_2_Z_T(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -178,7 +178,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "W" Then
+        ElseIf PYInitial = "W" Then
             For i = 1 To Word_2_Z_W.Count
                 If Split(Word_2_Z_W(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -186,7 +186,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "X" Then
+        ElseIf PYInitial = "X" Then
             For i = 1 To Word_2_Z_X.Count
                 If Split(Word_2_Z_X(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -194,7 +194,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "Y" Then
+        ElseIf PYInitial = "Y" Then
             For i = 1 To Word_2_Z_Y.Count
                 If Split(Word_2_Z_Y(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True
@@ -202,7 +202,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf PY_Word = "Z" Then
+        ElseIf PYInitial = "Z" Then
             For i = 1 To Word_2_Z_Z.Count
                 If Split(Word_2_Z_Z(i), "㎡@HX*^&㎡")(0) = StrIn Then
                     FindOK = True

@@ -10,16 +10,16 @@ Partial Module TYCReplace
     ''' </summary>
     Public Function CheckWords_2_0(ByVal StrIn, Optional ByRef StrTo = "") As Boolean
         Dim i, addI, j, x, k, m, n, y, z, v, A, b, c, _MorePhonetic, BB, BC, iQ, iR, [iS], iT, iW, iX, iY, iZ, i0 As Integer
-        Dim Letter As String
+        Dim PYInitial As String
         ' False is set first, so every path that finds no entry returns False. StrTo is not
         ' written on those paths and keeps the caller's value, or "" when it was omitted.
         CheckWords_2_0 = False
         ' Only the second character picks the table. An entry filed under any other table is never
         ' found. When StrIn has fewer than two characters, Mid returns an empty string, and the
         ' table then depends on what GetPY_Word returns for it.
-        Letter = LCase(GetPY_Word(Mid(StrIn, 2, 1)))
-        ' The Letter tests compare the initial in lowercase.
-        If Letter = "a" Then
+        PYInitial = LCase(GetPY_Word(Mid(StrIn, 2, 1)))
+        ' The PYInitial tests compare the initial in lowercase.
+        If PYInitial = "a" Then
             ' Collection items are numbered from 1, so each loop runs 1 to Count. An empty table
             ' skips the loop and leaves the result False.
             For i = 1 To Word_2_0_A.Count
@@ -37,7 +37,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "b" Then
+        ElseIf PYInitial = "b" Then
             For addI = 1 To Word_2_0_B.Count
                 If Split(Word_2_0_B.Item(addI), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -45,7 +45,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "c" Then
+        ElseIf PYInitial = "c" Then
             For j = 1 To Word_2_0_C.Count
                 If Split(Word_2_0_C.Item(j), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -53,7 +53,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "d" Then
+        ElseIf PYInitial = "d" Then
             For k = 1 To Word_2_0_D.Count
                 If Split(Word_2_0_D.Item(k), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -61,7 +61,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "e" Then
+        ElseIf PYInitial = "e" Then
             For x = 1 To Word_2_0_E.Count
                 If Split(Word_2_0_E.Item(x), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -69,7 +69,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "f" Then
+        ElseIf PYInitial = "f" Then
             For z = 1 To Word_2_0_F.Count
                 If Split(Word_2_0_F.Item(z), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -77,7 +77,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "g" Then
+        ElseIf PYInitial = "g" Then
             For m = 1 To Word_2_0_G.Count
                 If Split(Word_2_0_G.Item(m), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -85,7 +85,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "h" Then
+        ElseIf PYInitial = "h" Then
             For n = 1 To Word_2_0_H.Count
                 If Split(Word_2_0_H.Item(n), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -93,7 +93,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "i" Then
+        ElseIf PYInitial = "i" Then
             For y = 1 To Word_2_0_I.Count
                 If Split(Word_2_0_I.Item(y), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -101,7 +101,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "j" Then
+        ElseIf PYInitial = "j" Then
             For v = 1 To Word_2_0_J.Count
                 If Split(Word_2_0_J.Item(v), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -109,7 +109,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "k" Then
+        ElseIf PYInitial = "k" Then
             For A = 1 To Word_2_0_K.Count
                 If Split(Word_2_0_K.Item(A), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -117,7 +117,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "l" Then
+        ElseIf PYInitial = "l" Then
             For b = 1 To Word_2_0_L.Count
                 If Split(Word_2_0_L.Item(b), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -125,7 +125,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "m" Then
+        ElseIf PYInitial = "m" Then
             For c = 1 To Word_2_0_M.Count
                 If Split(Word_2_0_M.Item(c), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -133,7 +133,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "n" Then
+        ElseIf PYInitial = "n" Then
             For _MorePhonetic = 1 To Word_2_0_N.Count
                 If Split(Word_2_0_N.Item(_MorePhonetic), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -141,7 +141,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "o" Then
+        ElseIf PYInitial = "o" Then
             For BB = 1 To Word_2_0_O.Count
                 If Split(Word_2_0_O.Item(BB), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -149,7 +149,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "p" Then
+        ElseIf PYInitial = "p" Then
             For BC = 1 To Word_2_0_P.Count
                 If Split(Word_2_0_P.Item(BC), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -157,7 +157,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "q" Then
+        ElseIf PYInitial = "q" Then
             For iQ = 1 To Word_2_0_Q.Count
                 If Split(Word_2_0_Q.Item(iQ), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -165,7 +165,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "r" Then
+        ElseIf PYInitial = "r" Then
             For iR = 1 To Word_2_0_R.Count
                 If Split(Word_2_0_R.Item(iR), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -173,7 +173,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "s" Then
+        ElseIf PYInitial = "s" Then
             For [iS] = 1 To Word_2_0_S.Count
                 If Split(Word_2_0_S.Item([iS]), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -181,7 +181,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "t" Then
+        ElseIf PYInitial = "t" Then
             For iT = 1 To Word_2_0_T.Count
                 If Split(Word_2_0_T.Item(iT), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -189,7 +189,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "w" Then
+        ElseIf PYInitial = "w" Then
             For iW = 1 To Word_2_0_W.Count
                 If Split(Word_2_0_W.Item(iW), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -197,7 +197,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "x" Then
+        ElseIf PYInitial = "x" Then
             For iX = 1 To Word_2_0_X.Count
                 If Split(Word_2_0_X.Item(iX), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -205,7 +205,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "y" Then
+        ElseIf PYInitial = "y" Then
             For iY = 1 To Word_2_0_Y.Count
                 If Split(Word_2_0_Y.Item(iY), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -213,7 +213,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf Letter = "z" Then
+        ElseIf PYInitial = "z" Then
             For iZ = 1 To Word_2_0_Z.Count
                 If Split(Word_2_0_Z.Item(iZ), "=")(0) = StrIn Then
                     CheckWords_2_0 = True
@@ -222,7 +222,7 @@ Partial Module TYCReplace
                 End If
             Next
         Else
-            ' There is no table for "u" or "v". Those letters and any other value of Letter all
+            ' There is no table for "u" or "v". Those letters and any other value of PYInitial all
             ' fall through to Word_2_0_0.
             For i0 = 1 To Word_2_0_0.Count
                 If Split(Word_2_0_0.Item(i0), "=")(0) = StrIn Then

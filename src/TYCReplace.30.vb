@@ -12,15 +12,15 @@ Partial Module TYCReplace
     ''' </summary>
     Public Function CheckWords_4_B(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
         Dim i, j, K, N, m, l, t, a, b, C, D, E, FF, G, H, ii, j1, K1, L1, M1, N1, O1, P1, Q1, R1 As Integer
-        Dim Strh As String
+        Dim PYInitial As String
         Dim Z1 As Boolean
         Z1 = False
         ' Mid is 1-based, so position 4 is the last character of a four-character phrase. Only
         ' that character's key chooses the table, so a phrase stored in any other table than the
         ' one its key selects is never found.
-        Strh = GetPY_Word(Mid(StrIn, 4, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
 
-        If Strh = "A" Then
+        If PYInitial = "A" Then
             For i = 1 To Word_4_B_A.Count
                 ' The phrase field must equal the whole input, and a partial match does not count.
                 ' Collection indexes start at 1 and run to Count, hence the loop bounds.
@@ -37,7 +37,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "B" Then
+        ElseIf PYInitial = "B" Then
             For j = 1 To Word_4_B_B.Count
                 If Split(Word_4_B_B.Item(j), "|")(0) = StrIn Then
                     Z1 = True
@@ -46,7 +46,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "C" Then
+        ElseIf PYInitial = "C" Then
             For K = 1 To Word_4_B_C.Count
                 If Split(Word_4_B_C.Item(K), "|")(0) = StrIn Then
                     Z1 = True
@@ -55,7 +55,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "D" Then
+        ElseIf PYInitial = "D" Then
             For N = 1 To Word_4_B_D.Count
                 If Split(Word_4_B_D.Item(N), "|")(0) = StrIn Then
                     Z1 = True
@@ -64,7 +64,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "E" Then
+        ElseIf PYInitial = "E" Then
             For m = 1 To Word_4_B_E.Count
                 If Split(Word_4_B_E.Item(m), "|")(0) = StrIn Then
                     Z1 = True
@@ -73,7 +73,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "F" Then
+        ElseIf PYInitial = "F" Then
             For l = 1 To Word_4_B_F.Count
                 If Split(Word_4_B_F.Item(l), "|")(0) = StrIn Then
                     Z1 = True
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "G" Then
+        ElseIf PYInitial = "G" Then
             For t = 1 To Word_4_B_G.Count
                 If Split(Word_4_B_G.Item(t), "|")(0) = StrIn Then
                     Z1 = True
@@ -91,7 +91,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "H" Then
+        ElseIf PYInitial = "H" Then
             For a = 1 To Word_4_B_H.Count
                 If Split(Word_4_B_H.Item(a), "|")(0) = StrIn Then
                     Z1 = True
@@ -100,7 +100,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "I" Then
+        ElseIf PYInitial = "I" Then
             For b = 1 To Word_4_B_I.Count
                 If Split(Word_4_B_I.Item(b), "|")(0) = StrIn Then
                     Z1 = True
@@ -109,7 +109,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "J" Then
+        ElseIf PYInitial = "J" Then
             For C = 1 To Word_4_B_J.Count
                 If Split(Word_4_B_J.Item(C), "|")(0) = StrIn Then
                     Z1 = True
@@ -118,7 +118,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "K" Then
+        ElseIf PYInitial = "K" Then
             For D = 1 To Word_4_B_K.Count
                 If Split(Word_4_B_K.Item(D), "|")(0) = StrIn Then
                     Z1 = True
@@ -127,7 +127,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "L" Then
+        ElseIf PYInitial = "L" Then
             For E = 1 To Word_4_B_L.Count
                 If Split(Word_4_B_L.Item(E), "|")(0) = StrIn Then
                     Z1 = True
@@ -136,7 +136,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "M" Then
+        ElseIf PYInitial = "M" Then
             For FF = 1 To Word_4_B_M.Count
                 If Split(Word_4_B_M.Item(FF), "|")(0) = StrIn Then
                     Z1 = True
@@ -145,7 +145,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "N" Then
+        ElseIf PYInitial = "N" Then
             For G = 1 To Word_4_B_N.Count
                 If Split(Word_4_B_N.Item(G), "|")(0) = StrIn Then
                     Z1 = True
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "O" Then
+        ElseIf PYInitial = "O" Then
             For H = 1 To Word_4_B_O.Count
                 If Split(Word_4_B_O.Item(H), "|")(0) = StrIn Then
                     Z1 = True
@@ -163,7 +163,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "P" Then
+        ElseIf PYInitial = "P" Then
             For ii = 1 To Word_4_B_P.Count
                 If Split(Word_4_B_P.Item(ii), "|")(0) = StrIn Then
                     Z1 = True
@@ -172,7 +172,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "Q" Then
+        ElseIf PYInitial = "Q" Then
             For j1 = 1 To Word_4_B_Q.Count
                 If Split(Word_4_B_Q.Item(j1), "|")(0) = StrIn Then
                     Z1 = True
@@ -181,7 +181,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "R" Then
+        ElseIf PYInitial = "R" Then
             For K1 = 1 To Word_4_B_R.Count
                 If Split(Word_4_B_R.Item(K1), "|")(0) = StrIn Then
                     Z1 = True
@@ -190,7 +190,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "S" Then
+        ElseIf PYInitial = "S" Then
             For L1 = 1 To Word_4_B_S.Count
                 If Split(Word_4_B_S.Item(L1), "|")(0) = StrIn Then
                     Z1 = True
@@ -199,7 +199,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "T" Then
+        ElseIf PYInitial = "T" Then
             For M1 = 1 To Word_4_B_T.Count
                 If Split(Word_4_B_T.Item(M1), "|")(0) = StrIn Then
                     Z1 = True
@@ -208,7 +208,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "W" Then
+        ElseIf PYInitial = "W" Then
             For N1 = 1 To Word_4_B_W.Count
                 If Split(Word_4_B_W.Item(N1), "|")(0) = StrIn Then
                     Z1 = True
@@ -217,7 +217,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "X" Then
+        ElseIf PYInitial = "X" Then
             For O1 = 1 To Word_4_B_X.Count
                 If Split(Word_4_B_X.Item(O1), "|")(0) = StrIn Then
                     Z1 = True
@@ -226,7 +226,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "Y" Then
+        ElseIf PYInitial = "Y" Then
             For P1 = 1 To Word_4_B_Y.Count
                 If Split(Word_4_B_Y.Item(P1), "|")(0) = StrIn Then
                     Z1 = True
@@ -235,7 +235,7 @@ Partial Module TYCReplace
                 End If
             Next
 
-        ElseIf Strh = "Z" Then
+        ElseIf PYInitial = "Z" Then
             For Q1 = 1 To Word_4_B_Z.Count
                 If Split(Word_4_B_Z.Item(Q1), "|")(0) = StrIn Then
                     Z1 = True

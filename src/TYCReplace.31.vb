@@ -13,12 +13,12 @@ Partial Module TYCReplace
         Dim i As Integer
         Dim Clct As Collection
         Dim Flag_v As Boolean
-        Dim B As String
+        Dim PYInitial As String
         Flag_v = False
         ' Only the fourth character picks the group, so an entry filed under another initial is
         ' never found.
-        B = GetPY_Word(Mid(StrIn, 4, 1))
-        Select Case B
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
+        Select Case PYInitial
             Case ("A")
                 Clct = Word_4_C_A
             Case ("B")

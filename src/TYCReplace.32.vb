@@ -12,7 +12,7 @@ Partial Module TYCReplace
     ''' declared type, so with Option Strict Off it is an Object and the comparisons are late-bound.
     ''' </summary>
     Public Function CheckWords_4_D(ByVal StrIn, Optional ByRef StrTo = "") As Boolean
-        Dim PY_First As String
+        Dim PYInitial As String
         Dim k As Integer
         Dim S As Integer, C As Integer, B As Integer, A As Integer, Y As Integer
         Dim Z As Integer
@@ -25,11 +25,11 @@ Partial Module TYCReplace
         ' Mid is one-based, so this takes the fourth character. For input shorter than four
         ' characters Mid returns an empty string, and that empty string is what GetPY_Word
         ' receives.
-        PY_First = GetPY_Word(Mid(StrIn, 4, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
         ' Cases are tested top to bottom and the first equal value wins. Any value not listed
         ' here, including whatever GetPY_Word returns for an empty or unrecognised character,
         ' falls through to Case Else.
-        Select Case PY_First
+        Select Case PYInitial
             Case StringDecoder.Strings.Decode(140004)
                 ' Collection indexes run from 1 to Count. A table with Count 0 skips the loop and
                 ' the result stays False.

@@ -9,8 +9,8 @@ Partial Module TYCReplace
         ' Only the fourth character picks the list, so an entry filed under another initial is
         ' never found. A phrase shorter than four characters makes Mid hand GetPY_Word an empty
         ' string.
-        Dim Pyy As String = GetPY_Word(Mid(StrIn, 4, 1))
-        Select Case Pyy
+        Dim PYInitial As String = GetPY_Word(Mid(StrIn, 4, 1))
+        Select Case PYInitial
             Case "A"
                 ' Collection items are 1-based, so the loop runs from 1 to Count; an empty list
                 ' skips the loop and leaves Flag False.

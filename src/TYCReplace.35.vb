@@ -11,9 +11,9 @@ Partial Module TYCReplace
         ' The list is chosen by the fourth character alone, so words that differ earlier but share
         ' that character are searched in the same list. Mid yields no character for input shorter
         ' than four, and the chain below still picks exactly one list.
-        Dim PYWord As String = GetPY_Word(Mid(CStr(StrIn), 4, 1))
+        Dim PYInitial As String = GetPY_Word(Mid(CStr(StrIn), 4, 1))
         ' ElseIf stops at the first branch that holds, so one call searches at most one list.
-        If PYWord = "" Then
+        If PYInitial = "" Then
             ' Collection indexes start at 1, hence 1 To Count; an empty list skips the loop and
             ' leaves Found False.
             For iA = 1 To Word_4_G_A.Count
@@ -27,7 +27,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iB = 1 To Word_4_G_B.Count
                 If Split(CStr(Word_4_G_B(iB)), "")(0) = StrIn Then
                     Found = True
@@ -35,7 +35,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iC = 1 To Word_4_G_C.Count
                 If Split(CStr(Word_4_G_C(iC)), "")(0) = StrIn Then
                     Found = True
@@ -43,7 +43,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iD = 1 To Word_4_G_D.Count
                 If Split(CStr(Word_4_G_D(iD)), "")(0) = StrIn Then
                     Found = True
@@ -51,7 +51,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iE = 1 To Word_4_G_E.Count
                 If Split(CStr(Word_4_G_E(iE)), "")(0) = StrIn Then
                     Found = True
@@ -59,7 +59,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For [iF] = 1 To Word_4_G_F.Count
                 If Split(CStr(Word_4_G_F([iF])), "")(0) = StrIn Then
                     Found = True
@@ -67,7 +67,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iG = 1 To Word_4_G_G.Count
                 If Split(CStr(Word_4_G_G(iG)), "")(0) = StrIn Then
                     Found = True
@@ -75,7 +75,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iH = 1 To Word_4_G_H.Count
                 If Split(CStr(Word_4_G_H(iH)), "")(0) = StrIn Then
                     Found = True
@@ -83,7 +83,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iI = 1 To Word_4_G_I.Count
                 If Split(CStr(Word_4_G_I(iI)), "")(0) = StrIn Then
                     Found = True
@@ -91,7 +91,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iJ = 1 To Word_4_G_J.Count
                 If Split(CStr(Word_4_G_J(iJ)), "")(0) = StrIn Then
                     Found = True
@@ -99,7 +99,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iK = 1 To Word_4_G_K.Count
                 If Split(CStr(Word_4_G_K(iK)), "")(0) = StrIn Then
                     Found = True
@@ -107,7 +107,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iL = 1 To Word_4_G_L.Count
                 If Split(CStr(Word_4_G_L(iL)), "")(0) = StrIn Then
                     Found = True
@@ -115,7 +115,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iM = 1 To Word_4_G_M.Count
                 If Split(CStr(Word_4_G_M(iM)), "")(0) = StrIn Then
                     Found = True
@@ -123,7 +123,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For [iN] = 1 To Word_4_G_N.Count
                 If Split(CStr(Word_4_G_N([iN])), "")(0) = StrIn Then
                     Found = True
@@ -131,7 +131,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iO = 1 To Word_4_G_O.Count
                 If Split(CStr(Word_4_G_O(iO)), "")(0) = StrIn Then
                     Found = True
@@ -139,7 +139,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iP = 1 To Word_4_G_P.Count
                 If Split(CStr(Word_4_G_P(iP)), "")(0) = StrIn Then
                     Found = True
@@ -147,7 +147,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iQ = 1 To Word_4_G_Q.Count
                 If Split(CStr(Word_4_G_Q(iQ)), "")(0) = StrIn Then
                     Found = True
@@ -155,7 +155,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iR = 1 To Word_4_G_R.Count
                 If Split(CStr(Word_4_G_R(iR)), "")(0) = StrIn Then
                     Found = True
@@ -163,7 +163,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For [iS] = 1 To Word_4_G_S.Count
                 If Split(CStr(Word_4_G_S([iS])), "")(0) = StrIn Then
                     Found = True
@@ -171,7 +171,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iT = 1 To Word_4_G_T.Count
                 If Split(CStr(Word_4_G_T(iT)), "")(0) = StrIn Then
                     Found = True
@@ -179,7 +179,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iW = 1 To Word_4_G_W.Count
                 If Split(CStr(Word_4_G_W(iW)), "")(0) = StrIn Then
                     Found = True
@@ -187,7 +187,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iX = 1 To Word_4_G_X.Count
                 If Split(CStr(Word_4_G_X(iX)), "")(0) = StrIn Then
                     Found = True
@@ -195,7 +195,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iY = 1 To Word_4_G_Y.Count
                 If Split(CStr(Word_4_G_Y(iY)), "")(0) = StrIn Then
                     Found = True
@@ -203,7 +203,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PYWord = "" Then
+        ElseIf PYInitial = "" Then
             For iZ = 1 To Word_4_G_Z.Count
                 If Split(CStr(Word_4_G_Z(iZ)), "")(0) = StrIn Then
                     Found = True

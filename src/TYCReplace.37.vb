@@ -8,11 +8,11 @@ Partial Module TYCReplace
     Public Function CheckWords_4_I(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
         ' Starts as a miss, so an empty bucket or no matching entry returns False.
         CheckWords_4_I = False
-        Dim TStr4 As String
+        Dim PYInitial As String
         ' Only the fourth character picks the bucket, so an entry filed under the wrong initial is
         ' never found even if its phrase matches exactly.
-        TStr4 = GetPY_Word(Mid(StrIn, 4, 1))
-        If TStr4 = "A" Then
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
+        If PYInitial = "A" Then
             Dim TempA As Integer
             ' Collection is 1-based, so the loop runs 1 To Count. When Count is 0 the body never
             ' runs.
@@ -31,7 +31,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "B" Then
+        ElseIf PYInitial = "B" Then
             Dim TempB As Integer
             For TempB = 1 To Word_4_I_B.Count
                 If Split(Word_4_I_B(TempB), "	")(0) = StrIn Then
@@ -40,7 +40,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "C" Then
+        ElseIf PYInitial = "C" Then
             Dim TempC As Integer
             For TempC = 1 To Word_4_I_C.Count
                 If Split(Word_4_I_C(TempC), "	")(0) = StrIn Then
@@ -49,7 +49,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "D" Then
+        ElseIf PYInitial = "D" Then
             Dim TempD As Integer
             For TempD = 1 To Word_4_I_D.Count
                 If Split(Word_4_I_D(TempD), "	")(0) = StrIn Then
@@ -58,7 +58,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "E" Then
+        ElseIf PYInitial = "E" Then
             Dim TempE As Integer
             For TempE = 1 To Word_4_I_E.Count
                 If Split(Word_4_I_E(TempE), "	")(0) = StrIn Then
@@ -67,7 +67,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "F" Then
+        ElseIf PYInitial = "F" Then
             Dim TempF As Integer
             For TempF = 1 To Word_4_I_F.Count
                 If Split(Word_4_I_F(TempF), "	")(0) = StrIn Then
@@ -76,7 +76,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "G" Then
+        ElseIf PYInitial = "G" Then
             Dim TempG As Integer
             For TempG = 1 To Word_4_I_G.Count
                 If Split(Word_4_I_G(TempG), "	")(0) = StrIn Then
@@ -85,7 +85,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "H" Then
+        ElseIf PYInitial = "H" Then
             Dim TempH As Integer
             For TempH = 1 To Word_4_I_H.Count
                 If Split(Word_4_I_H(TempH), "	")(0) = StrIn Then
@@ -94,7 +94,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "I" Then
+        ElseIf PYInitial = "I" Then
             Dim TempI As Integer
             For TempI = 1 To Word_4_I_I.Count
                 If Split(Word_4_I_I(TempI), "	")(0) = StrIn Then
@@ -103,7 +103,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "J" Then
+        ElseIf PYInitial = "J" Then
             Dim TempJ As Integer
             For TempJ = 1 To Word_4_I_J.Count
                 If Split(Word_4_I_J(TempJ), "	")(0) = StrIn Then
@@ -112,7 +112,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "K" Then
+        ElseIf PYInitial = "K" Then
             Dim TempK As Integer
             For TempK = 1 To Word_4_I_K.Count
                 If Split(Word_4_I_K(TempK), "	")(0) = StrIn Then
@@ -121,7 +121,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "L" Then
+        ElseIf PYInitial = "L" Then
             Dim TempL As Integer
             For TempL = 1 To Word_4_I_L.Count
                 If Split(Word_4_I_L(TempL), "	")(0) = StrIn Then
@@ -130,7 +130,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "M" Then
+        ElseIf PYInitial = "M" Then
             Dim TempM As Integer
             For TempM = 1 To Word_4_I_M.Count
                 If Split(Word_4_I_M(TempM), "	")(0) = StrIn Then
@@ -139,7 +139,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "N" Then
+        ElseIf PYInitial = "N" Then
             Dim TempN As Integer
             For TempN = 1 To Word_4_I_N.Count
                 If Split(Word_4_I_N(TempN), "	")(0) = StrIn Then
@@ -148,7 +148,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "O" Then
+        ElseIf PYInitial = "O" Then
             Dim TempO As Integer
             For TempO = 1 To Word_4_I_O.Count
                 If Split(Word_4_I_O(TempO), "	")(0) = StrIn Then
@@ -157,7 +157,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "P" Then
+        ElseIf PYInitial = "P" Then
             Dim TempP As Integer
             For TempP = 1 To Word_4_I_P.Count
                 If Split(Word_4_I_P(TempP), "	")(0) = StrIn Then
@@ -166,7 +166,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "Q" Then
+        ElseIf PYInitial = "Q" Then
             Dim TempQ As Integer
             For TempQ = 1 To Word_4_I_Q.Count
                 If Split(Word_4_I_Q(TempQ), "	")(0) = StrIn Then
@@ -175,7 +175,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "R" Then
+        ElseIf PYInitial = "R" Then
             Dim TempR As Integer
             For TempR = 1 To Word_4_I_R.Count
                 If Split(Word_4_I_R(TempR), "	")(0) = StrIn Then
@@ -184,7 +184,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "S" Then
+        ElseIf PYInitial = "S" Then
             Dim TempS As Integer
             For TempS = 1 To Word_4_I_S.Count
                 If Split(Word_4_I_S(TempS), "	")(0) = StrIn Then
@@ -193,7 +193,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "T" Then
+        ElseIf PYInitial = "T" Then
             Dim TempT As Integer
             For TempT = 1 To Word_4_I_T.Count
                 If Split(Word_4_I_T(TempT), "	")(0) = StrIn Then
@@ -202,7 +202,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "W" Then
+        ElseIf PYInitial = "W" Then
             Dim TempW As Integer
             For TempW = 1 To Word_4_I_W.Count
                 If Split(Word_4_I_W(TempW), "	")(0) = StrIn Then
@@ -211,7 +211,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "X" Then
+        ElseIf PYInitial = "X" Then
             Dim TempX As Integer
             For TempX = 1 To Word_4_I_X.Count
                 If Split(Word_4_I_X(TempX), "	")(0) = StrIn Then
@@ -220,7 +220,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "Y" Then
+        ElseIf PYInitial = "Y" Then
             Dim TempY As Integer
             For TempY = 1 To Word_4_I_Y.Count
                 If Split(Word_4_I_Y(TempY), "	")(0) = StrIn Then
@@ -229,7 +229,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf TStr4 = "Z" Then
+        ElseIf PYInitial = "Z" Then
             Dim TempZ As Integer
             For TempZ = 1 To Word_4_I_Z.Count
                 If Split(Word_4_I_Z(TempZ), "	")(0) = StrIn Then

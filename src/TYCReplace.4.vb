@@ -15,10 +15,10 @@ Partial Module TYCReplace
         Dim I, J, K, L, M, N, O, P, Q, R, S, T, U, V, W, X, Y, TempVar As Integer
         ' Only the second character picks the bucket, never the first. A one-character StrIn gives
         ' an empty Mid result, and its bucket then depends on what GetPY_Word returns for that.
-        Dim MyABC As String = GetPY_Word(Mid(StrIn, 2, 1))
+        Dim PYInitial As String = GetPY_Word(Mid(StrIn, 2, 1))
         ' The bucket for the chosen letter must already be created before the call, because Count
         ' is read on it directly.
-        Select Case MyABC
+        Select Case PYInitial
             Case "A"
                 ' Collection items are 1-based, so the loop runs from 1 to Count inclusive.
                 For I = 1 To Word_2_A_A.Count

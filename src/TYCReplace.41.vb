@@ -10,11 +10,11 @@ Partial Module TYCReplace
         ' Only a match inside a loop sets True. Every other path, including a miss in the chosen
         ' list, returns False.
         CheckWords_4_M = False
-        Dim strPY As String
+        Dim PYInitial As String
         ' Mid is 1-based, so this takes the fourth character; for "ABCD" it passes "D". A string
         ' shorter than four characters makes Mid return "" rather than throw.
-        strPY = GetPY_Word(Mid(CStr(StrIn), 4, 1))
-        Select Case strPY
+        PYInitial = GetPY_Word(Mid(CStr(StrIn), 4, 1))
+        Select Case PYInitial
             Case gConstant.___9
                 ' Collection indexes start at 1, so the loop runs from 1 to Count. An empty list
                 ' skips the loop and leaves the result False. The search is a linear scan, so its

@@ -7,12 +7,12 @@ Partial Module TYCReplace
     ''' </summary>
     Public Function CheckWords_4_O(ByVal StrIn, Optional ByRef StrTo = "") As Boolean
         Dim a As Boolean = False
-        Dim i As Integer, PYref As String
+        Dim i As Integer, PYInitial As String
         '读取拼音第一个字母
-        PYref = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
+        PYInitial = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
         ' Cases are lowercase letters, and any other value from GetPY_Word falls to Case Else. Mid
         ' yields an empty string when StrIn has fewer than four characters.
-        Select Case PYref
+        Select Case PYInitial
             Case "a"
                 ' Collection indexes start at 1, so the loop runs from 1 to Count. An empty bucket
                 ' skips the loop and the function returns False.

@@ -12,13 +12,13 @@ Partial Module TYCReplace
     ''' </summary>
     Public Function CheckWords_4_P(StrIn, Optional ByRef StrTo = "") As Boolean
         Dim A As Boolean = False
-        Dim PY As String
+        Dim PYInitial As String
         ' Only the fourth character chooses the list, so a phrase must be stored under the initial
         ' of its fourth character or it is never found. If StrIn has fewer than four characters,
         ' Mid returns an empty string, and that goes to the Else branch unless GetPY_Word maps it
         ' to a letter.
-        PY = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
-        If PY = "a" Then
+        PYInitial = LCase(GetPY_Word(Mid(StrIn, 4, 1)))
+        If PYInitial = "a" Then
             Dim h As Integer
             ' VB Collection indexes start at 1, hence 1 To Count. An empty list runs no iterations
             ' and the result stays False. The list must be created before this call, since reading
@@ -37,7 +37,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "b" Then
+        ElseIf PYInitial = "b" Then
             Dim h As Integer
             For h = 1 To Word_4_P_B.Count
                 If Split(Word_4_P_B.Item(h), "|")(0) = StrIn Then
@@ -46,7 +46,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "c" Then
+        ElseIf PYInitial = "c" Then
             Dim h As Integer
             For h = 1 To Word_4_P_C.Count
                 If Split(Word_4_P_C.Item(h), "|")(0) = StrIn Then
@@ -55,7 +55,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "d" Then
+        ElseIf PYInitial = "d" Then
             Dim h As Integer
             For h = 1 To Word_4_P_D.Count
                 If Split(Word_4_P_D.Item(h), "|")(0) = StrIn Then
@@ -64,7 +64,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "e" Then
+        ElseIf PYInitial = "e" Then
             Dim h As Integer
             For h = 1 To Word_4_P_E.Count
                 If Split(Word_4_P_E.Item(h), "|")(0) = StrIn Then
@@ -73,7 +73,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "f" Then
+        ElseIf PYInitial = "f" Then
             Dim h As Integer
             For h = 1 To Word_4_P_F.Count
                 If Split(Word_4_P_F.Item(h), "|")(0) = StrIn Then
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "g" Then
+        ElseIf PYInitial = "g" Then
             Dim h As Integer
             For h = 1 To Word_4_P_G.Count
                 If Split(Word_4_P_G.Item(h), "|")(0) = StrIn Then
@@ -91,7 +91,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "h" Then
+        ElseIf PYInitial = "h" Then
             Dim h As Integer
             For h = 1 To Word_4_P_H.Count
                 If Split(Word_4_P_H.Item(h), "|")(0) = StrIn Then
@@ -100,7 +100,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "i" Then
+        ElseIf PYInitial = "i" Then
             Dim h As Integer
             For h = 1 To Word_4_P_I.Count
                 If Split(Word_4_P_I.Item(h), "|")(0) = StrIn Then
@@ -109,7 +109,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "j" Then
+        ElseIf PYInitial = "j" Then
             Dim h As Integer
             For h = 1 To Word_4_P_J.Count
                 If Split(Word_4_P_J.Item(h), "|")(0) = StrIn Then
@@ -118,7 +118,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "k" Then
+        ElseIf PYInitial = "k" Then
             Dim h As Integer
             For h = 1 To Word_4_P_K.Count
                 If Split(Word_4_P_K.Item(h), "|")(0) = StrIn Then
@@ -127,7 +127,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "l" Then
+        ElseIf PYInitial = "l" Then
             Dim h As Integer
             For h = 1 To Word_4_P_L.Count
                 If Split(Word_4_P_L.Item(h), "|")(0) = StrIn Then
@@ -136,7 +136,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "m" Then
+        ElseIf PYInitial = "m" Then
             Dim h As Integer
             For h = 1 To Word_4_P_M.Count
                 If Split(Word_4_P_M.Item(h), "|")(0) = StrIn Then
@@ -145,7 +145,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "n" Then
+        ElseIf PYInitial = "n" Then
             Dim h As Integer
             For h = 1 To Word_4_P_N.Count
                 If Split(Word_4_P_N.Item(h), "|")(0) = StrIn Then
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "o" Then
+        ElseIf PYInitial = "o" Then
             Dim h As Integer
             For h = 1 To Word_4_P_O.Count
                 If Split(Word_4_P_O.Item(h), "|")(0) = StrIn Then
@@ -163,7 +163,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "p" Then
+        ElseIf PYInitial = "p" Then
             Dim h As Integer
             For h = 1 To Word_4_P_P.Count
                 If Split(Word_4_P_P.Item(h), "|")(0) = StrIn Then
@@ -172,7 +172,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "q" Then
+        ElseIf PYInitial = "q" Then
             Dim h As Integer
             For h = 1 To Word_4_P_Q.Count
                 If Split(Word_4_P_Q.Item(h), "|")(0) = StrIn Then
@@ -181,7 +181,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "r" Then
+        ElseIf PYInitial = "r" Then
             Dim h As Integer
             For h = 1 To Word_4_P_R.Count
                 If Split(Word_4_P_R.Item(h), "|")(0) = StrIn Then
@@ -190,7 +190,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "s" Then
+        ElseIf PYInitial = "s" Then
             Dim h As Integer
             For h = 1 To Word_4_P_S.Count
                 If Split(Word_4_P_S.Item(h), "|")(0) = StrIn Then
@@ -199,7 +199,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "t" Then
+        ElseIf PYInitial = "t" Then
             Dim h As Integer
             For h = 1 To Word_4_P_T.Count
                 If Split(Word_4_P_T.Item(h), "|")(0) = StrIn Then
@@ -208,7 +208,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "w" Then
+        ElseIf PYInitial = "w" Then
             Dim h As Integer
             For h = 1 To Word_4_P_W.Count
                 If Split(Word_4_P_W.Item(h), "|")(0) = StrIn Then
@@ -217,7 +217,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "x" Then
+        ElseIf PYInitial = "x" Then
             Dim h As Integer
             For h = 1 To Word_4_P_X.Count
                 If Split(Word_4_P_X.Item(h), "|")(0) = StrIn Then
@@ -226,7 +226,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "y" Then
+        ElseIf PYInitial = "y" Then
             Dim h As Integer
             For h = 1 To Word_4_P_Y.Count
                 If Split(Word_4_P_Y.Item(h), "|")(0) = StrIn Then
@@ -235,7 +235,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "z" Then
+        ElseIf PYInitial = "z" Then
             Dim h As Integer
             For h = 1 To Word_4_P_Z.Count
                 If Split(Word_4_P_Z.Item(h), "|")(0) = StrIn Then

@@ -6,7 +6,7 @@ Partial Module TYCReplace
     ''' match. With no match it returns False and leaves StrTo as the caller passed it.
     ''' </summary>
     Public Function CheckWords_4_Q(ByVal StrIn, Optional ByRef StrTo = "") As Boolean
-        Dim Word_PY As String
+        Dim PYInitial As String
         Dim Word_1_A, Word_1_B, Word_1_C, Word_1_D, Word_1_E, Word_1_F, Word_1_G, Word_1_H, Word_1_I, Word_1_J, Word_1_K As Integer
         Dim Word_1_L, Word_1_M, Word_1_N, Word_1_O, Word_1_P, Word_1_Q, Word_1_R, Word_1_S, Word_1_T, Word_1_W, Word_1_X As Integer
         Dim Word_1_Y, Word_1_Z, Word_1_E1 As Integer
@@ -14,9 +14,9 @@ Partial Module TYCReplace
         ' Only the fourth character picks the group, so a phrase must be stored in the list for
         ' its fourth character's initial or it will never be found. A phrase shorter than four
         ' characters gives Mid an empty string here.
-        Word_PY = GetPY_Word(Mid(StrIn, 4, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
 
-        Select Case Word_PY
+        Select Case PYInitial
             Case "A"
                 ' Collection indexes start at 1, so the loop runs 1 To Count. An empty list runs
                 ' no passes and the result stays False.

@@ -8,15 +8,15 @@ Partial Module TYCReplace
     ''' call. A list that is still Nothing throws on .Count as soon as its branch is taken.
     ''' </summary>
     Function CheckWords_4_R(ByVal StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
-        Dim S As String, I As Integer
+        Dim PYInitial As String, I As Integer
         ' A miss, or an empty list, falls through with this False.
         CheckWords_4_R = False
         ' Mid is 1-based, so this is the fourth character. A shorter StrIn yields an empty string
         ' here, and whatever GetPY_Word returns for it picks the list.
-        S = GetPY_Word(Mid(StrIn, 4, 1))
+        PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
         ' The key must match the returned value exactly, so a lowercase letter or a longer string
         ' lands in Case Else.
-        Select Case S
+        Select Case PYInitial
             Case "A"
                 ' Collection indexes run from 1 to Count. An empty list skips the loop.
                 For I = 1 To Word_4_R_A.Count

@@ -9,10 +9,10 @@ Partial Module TYCReplace
         Dim Found As Boolean = False
         ' Mid returns "" when the text is shorter than four characters, so short words still get a
         ' lookup value and reach one of the branches below.
-        Dim PY As String = GetPY_Word(Mid(CStr(StrIn), 4, 1))
+        Dim PYInitial As String = GetPY_Word(Mid(CStr(StrIn), 4, 1))
         ' Branches are tested top to bottom and only the first true condition runs, so at most one
         ' list is searched per call; their order decides which list wins when conditions overlap.
-        If PY = "" Then
+        If PYInitial = "" Then
             ' A VB Collection is indexed from 1, so the loop runs 1 to Count; an empty list skips
             ' the loop and the result stays False. A list still Nothing throws on Count.
             For i As Integer = 1 To Word_4_Y_A.Count
@@ -26,7 +26,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_B.Count
                 If Split(CStr(Word_4_Y_B(i)), "")(0) = StrIn Then
                     Found = True
@@ -34,7 +34,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_C.Count
                 If Split(CStr(Word_4_Y_C(i)), "")(0) = StrIn Then
                     Found = True
@@ -42,7 +42,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_D.Count
                 If Split(CStr(Word_4_Y_D(i)), "")(0) = StrIn Then
                     Found = True
@@ -50,7 +50,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_E.Count
                 If Split(CStr(Word_4_Y_E(i)), "")(0) = StrIn Then
                     Found = True
@@ -58,7 +58,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_F.Count
                 If Split(CStr(Word_4_Y_F(i)), "")(0) = StrIn Then
                     Found = True
@@ -66,7 +66,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_G.Count
                 If Split(CStr(Word_4_Y_G(i)), "")(0) = StrIn Then
                     Found = True
@@ -74,7 +74,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_H.Count
                 If Split(CStr(Word_4_Y_H(i)), "")(0) = StrIn Then
                     Found = True
@@ -82,7 +82,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_I.Count
                 If Split(CStr(Word_4_Y_I(i)), "")(0) = StrIn Then
                     Found = True
@@ -90,7 +90,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_J.Count
                 If Split(CStr(Word_4_Y_J(i)), "")(0) = StrIn Then
                     Found = True
@@ -98,7 +98,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_K.Count
                 If Split(CStr(Word_4_Y_K(i)), "")(0) = StrIn Then
                     Found = True
@@ -106,7 +106,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_L.Count
                 If Split(CStr(Word_4_Y_L(i)), "")(0) = StrIn Then
                     Found = True
@@ -114,7 +114,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_M.Count
                 If Split(CStr(Word_4_Y_M(i)), "")(0) = StrIn Then
                     Found = True
@@ -122,7 +122,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_N.Count
                 If Split(CStr(Word_4_Y_N(i)), "")(0) = StrIn Then
                     Found = True
@@ -130,7 +130,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_O.Count
                 If Split(CStr(Word_4_Y_O(i)), "")(0) = StrIn Then
                     Found = True
@@ -138,7 +138,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_P.Count
                 If Split(CStr(Word_4_Y_P(i)), "")(0) = StrIn Then
                     Found = True
@@ -146,7 +146,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_Q.Count
                 If Split(CStr(Word_4_Y_Q(i)), "")(0) = StrIn Then
                     Found = True
@@ -154,7 +154,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_R.Count
                 If Split(CStr(Word_4_Y_R(i)), "")(0) = StrIn Then
                     Found = True
@@ -162,7 +162,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_S.Count
                 If Split(CStr(Word_4_Y_S(i)), "")(0) = StrIn Then
                     Found = True
@@ -170,7 +170,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_T.Count
                 If Split(CStr(Word_4_Y_T(i)), "")(0) = StrIn Then
                     Found = True
@@ -178,7 +178,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_W.Count
                 If Split(CStr(Word_4_Y_W(i)), "")(0) = StrIn Then
                     Found = True
@@ -186,7 +186,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_X.Count
                 If Split(CStr(Word_4_Y_X(i)), "")(0) = StrIn Then
                     Found = True
@@ -194,7 +194,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_Y.Count
                 If Split(CStr(Word_4_Y_Y(i)), "")(0) = StrIn Then
                     Found = True
@@ -202,7 +202,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf PY = "" Then
+        ElseIf PYInitial = "" Then
             For i As Integer = 1 To Word_4_Y_Z.Count
                 If Split(CStr(Word_4_Y_Z(i)), "")(0) = StrIn Then
                     Found = True

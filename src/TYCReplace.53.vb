@@ -13,15 +13,15 @@ Partial Module TYCReplace
 		'依次数组测试，看该句子是不是在集合中。
 		'先判断是什么首拼字母的数组
 		
-		Dim PY As String
+		Dim PYInitial As String
 		Dim I1, I2, I3, I4, I14, I19, I26, I27, I28, I29, I30, I31, I32, I33, I34, I35, I36, I37, I38 As Integer
 		Dim I39, I40, I41, I42, I43, I49 As Integer
 		' Only the fourth character picks the list. For "abcd" that is "d". The first three
 		' characters matter only in the exact comparison below.
-		PY = GetPY_Word(Mid(StrIn, 4, 1))
-		' Select Case runs only the first Case whose value equals PY, so just one list is searched
+		PYInitial = GetPY_Word(Mid(StrIn, 4, 1))
+		' Select Case runs only the first Case whose value equals PYInitial, so just one list is searched
 		' per call.
-		Select Case PY
+		Select Case PYInitial
 			Case ECo8dAxFuP8Y8VDWW5.g.Ygi2Fh0hm(149328)
 				' Collection items are numbered from 1, so the loop runs 1 To Count. When Count is
 				' 0 the body never runs.
@@ -224,7 +224,7 @@ Partial Module TYCReplace
 						Exit For
 					End If
 				Next 
-			' Any PY value not matched by a Case above is searched in Word_4_0_0, so phrases whose
+			' Any PYInitial value not matched by a Case above is searched in Word_4_0_0, so phrases whose
 			' fourth character gets no listed key must be stored there.
 			Case Else
 				For I49 = 1 To Word_4_0_0.Count

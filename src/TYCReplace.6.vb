@@ -32,14 +32,14 @@ Partial Module TYCReplace
         Dim i_Z As Integer
         Dim i_0 As Integer
 
-        Dim FirstWord As String
+        Dim PYInitial As String
         ' Mid is 1-based, so this takes the second character, not the first. For input shorter
         ' than two characters, Mid returns an empty string instead of throwing.
-        FirstWord = GetPY_Word(Mid(CStr(StrIn), 2, 1))
+        PYInitial = GetPY_Word(Mid(CStr(StrIn), 2, 1))
         ' Each constant selects exactly one list. The constants are checked in order and the first
         ' equal one wins, so two constants with the same value would leave the later list
         ' unreachable.
-        If FirstWord = c_Word Then
+        If PYInitial = c_Word Then
             ' A 1-based loop over Collection. An empty list skips the loop and the function
             ' returns False.
             For i_A = 1 To Word_2_C_A.Count
@@ -55,7 +55,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_2 Then
+        ElseIf PYInitial = c_Word_2 Then
             For i_B = 1 To Word_2_C_B.Count
                 If Split(CStr(Word_2_C_B(i_B)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -63,7 +63,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_3 Then
+        ElseIf PYInitial = c_Word_3 Then
             For i_C = 1 To Word_2_C_C.Count
                 If Split(CStr(Word_2_C_C(i_C)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -71,7 +71,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_4 Then
+        ElseIf PYInitial = c_Word_4 Then
             For i_D = 1 To Word_2_C_D.Count
                 If Split(CStr(Word_2_C_D(i_D)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -79,7 +79,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_5 Then
+        ElseIf PYInitial = c_Word_5 Then
             For i_E = 1 To Word_2_C_E.Count
                 If Split(CStr(Word_2_C_E(i_E)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -87,7 +87,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_6 Then
+        ElseIf PYInitial = c_Word_6 Then
             For i_F = 1 To Word_2_C_F.Count
                 If Split(CStr(Word_2_C_F(i_F)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -95,7 +95,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_7 Then
+        ElseIf PYInitial = c_Word_7 Then
             For i_G = 1 To Word_2_C_G.Count
                 If Split(CStr(Word_2_C_G(i_G)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -103,7 +103,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_8 Then
+        ElseIf PYInitial = c_Word_8 Then
             For i_H = 1 To Word_2_C_H.Count
                 If Split(CStr(Word_2_C_H(i_H)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -111,7 +111,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_9 Then
+        ElseIf PYInitial = c_Word_9 Then
             For i_I = 1 To Word_2_C_I.Count
                 If Split(CStr(Word_2_C_I(i_I)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -119,7 +119,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_10 Then
+        ElseIf PYInitial = c_Word_10 Then
             For i_J = 1 To Word_2_C_J.Count
                 If Split(CStr(Word_2_C_J(i_J)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -127,7 +127,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_11 Then
+        ElseIf PYInitial = c_Word_11 Then
             For i_K = 1 To Word_2_C_K.Count
                 If Split(CStr(Word_2_C_K(i_K)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -135,7 +135,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_12 Then
+        ElseIf PYInitial = c_Word_12 Then
             For i_L = 1 To Word_2_C_L.Count
                 If Split(CStr(Word_2_C_L(i_L)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -143,7 +143,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_13 Then
+        ElseIf PYInitial = c_Word_13 Then
             For i_M = 1 To Word_2_C_M.Count
                 If Split(CStr(Word_2_C_M(i_M)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -151,7 +151,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_14 Then
+        ElseIf PYInitial = c_Word_14 Then
             For i_N = 1 To Word_2_C_N.Count
                 If Split(CStr(Word_2_C_N(i_N)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -159,7 +159,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_15 Then
+        ElseIf PYInitial = c_Word_15 Then
             For i_O = 1 To Word_2_C_O.Count
                 If Split(CStr(Word_2_C_O(i_O)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -167,7 +167,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_16 Then
+        ElseIf PYInitial = c_Word_16 Then
             For i_P = 1 To Word_2_C_P.Count
                 If Split(CStr(Word_2_C_P(i_P)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -175,7 +175,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_17 Then
+        ElseIf PYInitial = c_Word_17 Then
             For i_Q = 1 To Word_2_C_Q.Count
                 If Split(CStr(Word_2_C_Q(i_Q)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -183,7 +183,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_18 Then
+        ElseIf PYInitial = c_Word_18 Then
             For i_R = 1 To Word_2_C_R.Count
                 If Split(CStr(Word_2_C_R(i_R)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -191,7 +191,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_19 Then
+        ElseIf PYInitial = c_Word_19 Then
             For i_S = 1 To Word_2_C_S.Count
                 If Split(CStr(Word_2_C_S(i_S)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -199,7 +199,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_20 Then
+        ElseIf PYInitial = c_Word_20 Then
             For i_T = 1 To Word_2_C_T.Count
                 If Split(CStr(Word_2_C_T(i_T)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -207,7 +207,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_21 Then
+        ElseIf PYInitial = c_Word_21 Then
             For i_W = 1 To Word_2_C_W.Count
                 If Split(CStr(Word_2_C_W(i_W)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -215,7 +215,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_22 Then
+        ElseIf PYInitial = c_Word_22 Then
             For i_X = 1 To Word_2_C_X.Count
                 If Split(CStr(Word_2_C_X(i_X)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -223,7 +223,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_23 Then
+        ElseIf PYInitial = c_Word_23 Then
             For i_Y = 1 To Word_2_C_Y.Count
                 If Split(CStr(Word_2_C_Y(i_Y)), "|~")(0) = StrIn Then
                     CheckWords_2_C = True
@@ -231,7 +231,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next
-        ElseIf FirstWord = c_Word_0 Then
+        ElseIf PYInitial = c_Word_0 Then
             ' c_Word_0 selects list Z, not list 0. List 0 is reached only through the Else branch
             ' below.
             For i_Z = 1 To Word_2_C_Z.Count

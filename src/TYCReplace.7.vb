@@ -7,15 +7,15 @@ Partial Module TYCReplace
     ''' whatever value the caller passed in.
     ''' </summary>
     Function CheckWords_2_D(StrIn As Object, Optional ByRef StrTo As Object = "") As Boolean
-        Dim tmp As String
+        Dim PYInitial As String
         Dim i As Integer
         ' A miss leaves this False, including when the chosen bucket is empty and its loop never
         ' runs.
         CheckWords_2_D = False
         ' Only the second character picks the bucket, so an entry filed under another letter is
         ' never found. Mid returns an empty string when StrIn has fewer than two characters.
-        tmp = GetPY_Word(Mid(StrIn, 2, 1))
-        If tmp = "A" Then
+        PYInitial = GetPY_Word(Mid(StrIn, 2, 1))
+        If PYInitial = "A" Then
             ' Collection indexes start at 1, so the loop runs 1 To Count, not 0 To Count - 1.
             For i = 1 To Word_2_D_A.Count
                 ' The text before the first "/" must equal StrIn exactly. With the default binary
@@ -30,7 +30,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "B" Then
+        ElseIf PYInitial = "B" Then
             For i = 1 To Word_2_D_B.Count
                 If Split(Word_2_D_B(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -38,7 +38,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "C" Then
+        ElseIf PYInitial = "C" Then
             For i = 1 To Word_2_D_C.Count
                 If Split(Word_2_D_C(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -46,7 +46,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "D" Then
+        ElseIf PYInitial = "D" Then
             For i = 1 To Word_2_D_D.Count
                 If Split(Word_2_D_D(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -54,7 +54,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "E" Then
+        ElseIf PYInitial = "E" Then
             For i = 1 To Word_2_D_E.Count
                 If Split(Word_2_D_E(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -62,7 +62,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "F" Then
+        ElseIf PYInitial = "F" Then
             For i = 1 To Word_2_D_F.Count
                 If Split(Word_2_D_F(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -70,7 +70,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "G" Then
+        ElseIf PYInitial = "G" Then
             For i = 1 To Word_2_D_G.Count
                 If Split(Word_2_D_G(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -78,7 +78,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "H" Then
+        ElseIf PYInitial = "H" Then
             For i = 1 To Word_2_D_H.Count
                 If Split(Word_2_D_H(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -86,7 +86,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "I" Then
+        ElseIf PYInitial = "I" Then
             For i = 1 To Word_2_D_I.Count
                 If Split(Word_2_D_I(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -94,7 +94,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "J" Then
+        ElseIf PYInitial = "J" Then
             For i = 1 To Word_2_D_J.Count
                 If Split(Word_2_D_J(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -102,7 +102,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "K" Then
+        ElseIf PYInitial = "K" Then
             For i = 1 To Word_2_D_K.Count
                 If Split(Word_2_D_K(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -110,7 +110,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "L" Then
+        ElseIf PYInitial = "L" Then
             For i = 1 To Word_2_D_L.Count
                 If Split(Word_2_D_L(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -118,7 +118,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "M" Then
+        ElseIf PYInitial = "M" Then
             For i = 1 To Word_2_D_M.Count
                 If Split(Word_2_D_M(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -126,7 +126,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "N" Then
+        ElseIf PYInitial = "N" Then
             For i = 1 To Word_2_D_N.Count
                 If Split(Word_2_D_N(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -134,7 +134,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "O" Then
+        ElseIf PYInitial = "O" Then
             For i = 1 To Word_2_D_O.Count
                 If Split(Word_2_D_O(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -142,7 +142,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "P" Then
+        ElseIf PYInitial = "P" Then
             For i = 1 To Word_2_D_P.Count
                 If Split(Word_2_D_P(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -150,7 +150,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "Q" Then
+        ElseIf PYInitial = "Q" Then
             For i = 1 To Word_2_D_Q.Count
                 If Split(Word_2_D_Q(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -158,7 +158,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "R" Then
+        ElseIf PYInitial = "R" Then
             For i = 1 To Word_2_D_R.Count
                 If Split(Word_2_D_R(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -166,7 +166,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "S" Then
+        ElseIf PYInitial = "S" Then
             For i = 1 To Word_2_D_S.Count
                 If Split(Word_2_D_S(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -174,7 +174,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "T" Then
+        ElseIf PYInitial = "T" Then
             For i = 1 To Word_2_D_T.Count
                 If Split(Word_2_D_T(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -182,7 +182,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "W" Then
+        ElseIf PYInitial = "W" Then
             For i = 1 To Word_2_D_W.Count
                 If Split(Word_2_D_W(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -190,7 +190,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "X" Then
+        ElseIf PYInitial = "X" Then
             For i = 1 To Word_2_D_X.Count
                 If Split(Word_2_D_X(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -198,7 +198,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "Y" Then
+        ElseIf PYInitial = "Y" Then
             For i = 1 To Word_2_D_Y.Count
                 If Split(Word_2_D_Y(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
@@ -206,7 +206,7 @@ Partial Module TYCReplace
                     Exit For
                 End If
             Next i
-        ElseIf tmp = "Z" Then
+        ElseIf PYInitial = "Z" Then
             For i = 1 To Word_2_D_Z.Count
                 If Split(Word_2_D_Z(i), "/")(0) = StrIn Then
                     CheckWords_2_D = True
