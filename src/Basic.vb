@@ -121,7 +121,7 @@ B:      regexObj = Nothing
         Dim rsex As New Recordset
         Dim SqlStr$
         SqlStr = "select * from Historyinfo where urlname='" & Replace(PageUrl, "'", "''") & "'"
-        rsex.Open(SqlStr, Cdb, 1, 1)
+        rsex.Open(SqlStr, Cdb, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
         If rsex.EOF And rsex.BOF Then
             IsExist = False
         ElseIf PublicData.InvalidDays <> 0 Then

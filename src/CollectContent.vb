@@ -163,7 +163,7 @@ Module CollectContent
             Rs.Update()
             '记录采集历史，下次去重(IsExist)时查到
             Dim HistoryRs As New Recordset
-            HistoryRs.Open("select * from Historyinfo where 1=2", Rs.ActiveConnection, 3, 3)
+            HistoryRs.Open("select * from Historyinfo where 1=2", Rs.ActiveConnection, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             HistoryRs.AddNew()
             HistoryRs.Fields("urlname").Value = CollectUrl
             HistoryRs.Fields("CDate").Value = Now()

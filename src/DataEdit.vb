@@ -25,8 +25,8 @@ Public Class DataEdit
 
         Con.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         Con.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\database\" & DataBaseName & ";Persist Security Info=False")
-        ' Cursor type 3 is adOpenStatic and lock type 3 is adLockOptimistic, which allows Update.
-        Rs.Open("select * from tb2 where ID = " & Edit_Id, Con, 3, 3)
+        ' A static cursor with optimistic locking allows Update.
+        Rs.Open("select * from tb2 where ID = " & Edit_Id, Con, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
         ' List item i pairs with FliedData(i); "空行" rows are skipped and a leading "{{" is
         ' stripped to give the column name, e.g. "{{Title" becomes "Title".
@@ -43,8 +43,8 @@ Public Class DataEdit
 
         MsgBox("保存数据成功！", MsgBoxStyle.Information)
         ' WM_KEYDOWN then WM_KEYUP with the space key press Button9 on the main form.
-        Call SendMessage(My.Forms.MainForm.Button9.Handle.ToInt32, &H100, 32, 0)
-        Call SendMessage(My.Forms.MainForm.Button9.Handle.ToInt32, &H101, 32, 0)
+        Call SendMessage(My.Forms.MainForm.Button9.Handle.ToInt32, WM_KEYDOWN, 32, 0)
+        Call SendMessage(My.Forms.MainForm.Button9.Handle.ToInt32, WM_KEYUP, 32, 0)
         Me.Close()
     End Sub
 

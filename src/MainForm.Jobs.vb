@@ -13,9 +13,9 @@ Partial Public Class MainForm
         Dim db As New ADODB.Connection
         Dim dbr As New ADODB.Recordset
         Dim i, n As Integer
-        db.CursorLocation = 3
+        db.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\Tasks\" & ComboBox1.Text & ".dll")
-        dbr.Open("select * from SendEmail order by id", db, 3, 3)
+        dbr.Open("select * from SendEmail order by id", db, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         If page > Int((dbr.RecordCount + PageSize - 1) / PageSize) Then page = Int((dbr.RecordCount + PageSize - 1) / PageSize)
         If page < 1 Then page = 1
         ListView2.BeginUpdate()
@@ -56,7 +56,7 @@ Partial Public Class MainForm
         On Error Resume Next
         If ComboBox1.SelectedIndex = -1 Then Exit Sub
         Dim db As New ADODB.Connection
-        db.CursorLocation = 3
+        db.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\Tasks\" & ComboBox1.Text & ".dll")
         db.Execute("delete from SendEmail where OK=True")
         db.Close()

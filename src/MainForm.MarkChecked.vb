@@ -104,11 +104,11 @@ Partial Public Class MainForm
             Me.Text = SoftName & " V" & PublicData.Ver & "_"
         End If
         On Error GoTo DbFailed
-        db.CursorLocation = 3
+        db.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         db.Open("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\Tasks\" & ComboBox1.Text & ".dll")
         For i = 0 To checknum - 1
             Application.DoEvents()
-            dbr.Open("select * from SendEmail where id=" & CStr(CInt(PublicData.DataIds(checkid(i) + 1))), db, 3, 3)
+            dbr.Open("select * from SendEmail where id=" & CStr(CInt(PublicData.DataIds(checkid(i) + 1))), db, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             dbr.Fields("OK").Value = True
             dbr.Update()
             dbr.Close()

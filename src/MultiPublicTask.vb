@@ -52,7 +52,7 @@ Public Class MultiPublicTask
         Dim Charset As String = GetSiteCharset(SiteCharsetIndexC)
         If Charset = "All" Then Charset = GetCharSetAuto(SiteRootFloderC & PostBackC)
 
-        Rs.Open("Select * from [PubData]", ADb, 3, 3)
+        Rs.Open("Select * from [PubData]", ADb, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
         Do
             If TdStopFor(TaskIndexC) Then Exit Do

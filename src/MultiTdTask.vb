@@ -199,11 +199,11 @@ Public Class MultiTdTask
         Dim rs1 As New ADODB.Recordset
         ' A client-side cursor (3) makes RecordCount return the real row count. The cap check
         ' below relies on that count.
-        cc1.CursorLocation = 3
+        cc1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         cc1.Open("Data Source=" & My.Application.Info.DirectoryPath & "\Data\" & TaskName & "\Data.mdb" & ";provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Jet OLEDB:Database Password=" & DBPassword)
         ' Concatenating the Boolean False produces the SQL text [pstate]=False. This selects the
         ' rows not yet published.
-        rs1.Open("Select *  from [PubData] where [pstate]=" & False, cc1, 3, 3)
+        rs1.Open("Select *  from [PubData] where [pstate]=" & False, cc1, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
         Dim CountOfHave As Integer = rs1.RecordCount
         rs1.Close()
@@ -446,7 +446,7 @@ Public Class MultiTdTask
 
             Dim cc As New ADODB.Connection
             Dim rs As New ADODB.Recordset
-            cc.CursorLocation = 3
+            cc.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             cc.Open("Data Source=" & My.Application.Info.DirectoryPath & "\Data\" & TaskName & "\Data.mdb" & ";provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Jet OLEDB:Database Password=" & DBPassword)
 
             ' The table has to be checked before its fields, because CheckFieldsName works on that
@@ -461,7 +461,7 @@ Public Class MultiTdTask
             End If
             ' TablePre & "Data" is PubData, which the backlog count and the publish phase read. The
             ' recordset is opened static (3) with optimistic locking (3).
-            rs.Open("Select *  from " & TablePre & "Data", cc, 3, 3)
+            rs.Open("Select *  from " & TablePre & "Data", cc, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
 
 
             ' One slot per collector thread. A thread count of 0 gives an empty array, so no
@@ -567,20 +567,20 @@ Public Class MultiTdTask
 
             Dim DataInfo_cc1 As New ADODB.Connection
             Dim DataInfo_rs1 As New ADODB.Recordset
-            DataInfo_cc1.CursorLocation = 3
+            DataInfo_cc1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             DataInfo_cc1.Open("Data Source=" & My.Application.Info.DirectoryPath & "\Data\" & TaskName & "\Data.mdb" & ";provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Jet OLEDB:Database Password=" & DBPassword)
 
             ' Range 1 takes unpublished rows in table order. Range 2 takes the longest related
             ' keyword first. Range 3 takes a random order. Only these three values open a query.
             If PublicRangeIndex_T = 1 Then
-                DataInfo_rs1.Open("Select *  from [PubData] where [pState]= " & False, DataInfo_cc1, 3, 3)
+                DataInfo_rs1.Open("Select *  from [PubData] where [pState]= " & False, DataInfo_cc1, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             ElseIf PublicRangeIndex_T = 2 Then
-                DataInfo_rs1.Open("Select *  from [PubData] where [pState]= False  order by PubData.RelateKeyLen desc", DataInfo_cc1, 3, 3)
+                DataInfo_rs1.Open("Select *  from [PubData] where [pState]= False  order by PubData.RelateKeyLen desc", DataInfo_cc1, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             ElseIf PublicRangeIndex_T = 3 Then
                 Randomize()
                 ' The pstate term ties Rnd's argument to each row. Jet then evaluates Rnd per row
                 ' instead of once for the whole query, so the order is actually shuffled.
-                DataInfo_rs1.Open("Select * from [PubData] where [pState]= False order by rnd(" & RndNumOfPulic_T & "*iif(pstate,1,1)-" & Rnd() & ")", DataInfo_cc1, 3, 3)
+                DataInfo_rs1.Open("Select * from [PubData] where [pState]= False order by rnd(" & RndNumOfPulic_T & "*iif(pstate,1,1)-" & Rnd() & ")", DataInfo_cc1, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
             End If
 
             Dim DataInfoId_c As New Microsoft.VisualBasic.Collection

@@ -1,6 +1,6 @@
 Imports System.Linq
 
-''' <summary>Main window (issues 10 and 11): the key check, the URL list tab, the global settings.</summary>
+''' <summary>Main window: the key check, the URL list tab, the global settings.</summary>
 Public Class MainWindowTests
     Private Shared ReadOnly AppDir As String = Path.GetDirectoryName(GetType(MainForm).Assembly.Location)
 
