@@ -5,8 +5,8 @@ Partial Public Class MainForm
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
 
     ''' <summary>
-    ''' Each click appends these two preset rows again before the dialog opens, so repeated clicks
-    ''' add duplicate rows. Each array has 11 slots (0 to 10), one per column. The Boolean values
+    ''' The dialog disposes itself when it closes, so each click puts these two preset rows into a
+    ''' new, empty list. Each array has 11 slots (0 to 10), one per column. The Boolean values
     ''' are stored as the text "True" or "False".
     ''' </summary>
     Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
