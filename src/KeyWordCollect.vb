@@ -226,7 +226,6 @@ Public Class KeyWordCollect
     Private Sub CheckBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
         If CheckBox1.Checked = True Then
             RadioButton12.Checked = True
-            Call RadioButton12_Click(sender, e)
         End If
         ComboBox1.Enabled = CheckBox1.Checked
     End Sub
@@ -234,7 +233,9 @@ Public Class KeyWordCollect
     ''' The two mode buttons decide which input is editable: the typed keyword or the hot-list
     ''' choice.
     ''' </summary>
-    Private Sub RadioButton12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton12.Click
+    Private Sub RadioButton12_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton12.CheckedChanged
+        ' Keyword mode is set by a click and by the handlers that force it alike.
+        If Not RadioButton12.Checked Then Exit Sub
         ComboBox5.Enabled = False
         TextBox9.Enabled = True
     End Sub
@@ -253,7 +254,6 @@ Public Class KeyWordCollect
     ''' </summary>
     Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.CheckedChanged
         RadioButton12.Checked = True
-        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
@@ -367,21 +367,18 @@ Public Class KeyWordCollect
     End Sub
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         RadioButton12.Checked = True
-        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
     Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
       Handles RadioButton2.CheckedChanged
         RadioButton12.Checked = True
-        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
     Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
       Handles RadioButton3.CheckedChanged
         RadioButton12.Checked = True
-        Call RadioButton12_Click(sender, e)
         RadioButton13.Visible = False
         ComboBox5.Visible = False
     End Sub
