@@ -281,8 +281,10 @@ Module GetKeyWord_M
             POS2 = InStr(POS1 + 1, HtmStr, "<DIV class=list>", CompareMethod.Binary)
             If POS2 <> 0 Then
 
-                POS2 = InStr(POS2, HtmStr, "<DV class=title><H1>百度热点排行榜", CompareMethod.Binary)
+                POS2 = InStr(POS2, HtmStr, "<DIV class=title><H1>百度热点排行榜", CompareMethod.Binary)
                 POS2 = InStr(POS2, HtmStr, "<TABLE", CompareMethod.Binary)
+                ' Without the heading or the table after a list marker the search ends here.
+                If POS2 = 0 Then Exit Do
                 PosStructTMP(i_pos) = POS2
                 i_pos = i_pos + 1
                 POS1 = POS2
@@ -634,6 +636,8 @@ Module GetKeyWord_M
 
                 POS2 = InStr(POS2, HtmStr, "<li class=""list-box", CompareMethod.Binary)
                 POS2 = InStr(POS2, HtmStr, "<a", CompareMethod.Binary)
+                ' Without a list item and its link after the container the search ends here.
+                If POS2 = 0 Then Exit Do
                 PosStructTMP(i_pos) = POS2
                 i_pos = i_pos + 1
                 POS1 = POS2
@@ -793,9 +797,9 @@ Module GetKeyWord_M
         Dim FinallArray(MaxCmpLen) As String
 
         For i = 0 To MaxCmpLen
-            ' The text starts 20 characters past the match and runs up to the quote, so the length
-            ' is the gap minus 20.
-            FinallArray(i) = Mid$(HtmStr, TmpHref(i) + 20, TmpHrefEnd(i) - TmpHref(i) - 20)
+            ' The text starts right after the 31-character link marker and runs up to the quote,
+            ' so the length is the gap minus 31.
+            FinallArray(i) = Mid$(HtmStr, TmpHref(i) + 31, TmpHrefEnd(i) - TmpHref(i) - 31)
         Next
 
         Return FinallArray
@@ -905,6 +909,8 @@ Module GetKeyWord_M
                 ' right after it.
                 Pos2 = InStr(Pos2, HtmStr, "<B>", CompareMethod.Binary)
                 Pos2 = InStr(Pos2, HtmStr, ">", CompareMethod.Binary)
+                ' A link without a "<B>" after it ends the search; the words before it are kept.
+                If Pos2 = 0 Then Exit Do
                 TmpHref(SuccessCount) = Pos2
                 Pos1 = Pos2
                 SuccessCount = SuccessCount + 1
@@ -1271,19 +1277,19 @@ Module GetKeyWord_M
         Combox.Items.Add("搜索GooGle科学世界")
         HotKeyWordHref(103) = "http://www.google.com/sciencefair/"
         Combox.Items.Add("搜索GooGle个性化主页")
-        HotKeyWordHref(105) = "http://www.google.com/ig"
+        HotKeyWordHref(104) = "http://www.google.com/ig"
         Combox.Items.Add("搜索GooGle在线翻译")
-        HotKeyWordHref(106) = "http://translate.google.cn/translate_t?hl=zh-CN"
+        HotKeyWordHref(105) = "http://translate.google.cn/translate_t?hl=zh-CN"
         Combox.Items.Add("搜索GooGle在线计算器")
-        HotKeyWordHref(107) = "https://www.random.org/calculator/"
+        HotKeyWordHref(106) = "https://www.random.org/calculator/"
         Combox.Items.Add("搜索GooGle在线想法")
-        HotKeyWordHref(108) = "http://bumper-car.appspot.com/"
+        HotKeyWordHref(107) = "http://bumper-car.appspot.com/"
         Combox.Items.Add("搜索GooGle最新电影")
-        HotKeyWordHref(109) = "http://www.google.com/movies?client=aff-cs-360cn"
+        HotKeyWordHref(108) = "http://www.google.com/movies?client=aff-cs-360cn"
         Combox.Items.Add("搜索APPLE在线商店")
-        HotKeyWordHref(110) = "https://play.google.com/store/search?client=aff-cs-360cn&c=movies"
+        HotKeyWordHref(109) = "https://play.google.com/store/search?client=aff-cs-360cn&c=movies"
         Combox.Items.Add("搜索计算机商店")
-        HotKeyWordHref(111) = "http://bts.ly.bjlx.gov.cn/"
+        HotKeyWordHref(110) = "http://bts.ly.bjlx.gov.cn/"
         ' The selection starts on the placeholder entry.
         Combox.SelectedIndex = 0
     End Sub

@@ -12,14 +12,16 @@ Public Class KeywordTests
     Private Shared ReadOnly Gb As Encoding = Encoding.GetEncoding("gb2312")
 
     ''' <summary>Serves pages on 127.0.0.1 and is the default proxy while alive.</summary>
-    Private Class EngineStandIn
+    Friend Class EngineStandIn
         Implements IDisposable
         Private ReadOnly Listener As New TcpListener(IPAddress.Loopback, 0)
         Private ReadOnly OldProxy As IWebProxy = WebRequest.DefaultWebProxy
         Private ReadOnly Answer As Func(Of Uri, String)
+        Private ReadOnly Enc As Encoding
 
-        Public Sub New(answer As Func(Of Uri, String))
+        Public Sub New(answer As Func(Of Uri, String), Optional enc As Encoding = Nothing)
             Me.Answer = answer
+            Me.Enc = If(enc, Gb)
             Listener.Start()
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & CType(Listener.LocalEndpoint, IPEndPoint).Port)
             Dim t As New Thread(AddressOf Accept) With {.IsBackground = True}
@@ -36,8 +38,8 @@ Public Class KeywordTests
                             If b < 0 Then Exit Do
                             head.Append(ChrW(b))
                         Loop
-                        Dim body As Byte() = Gb.GetBytes(Answer(New Uri(head.ToString().Split(" "c)(1))))
-                        Dim reply As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/html; charset=gb2312" & vbCrLf &
+                        Dim body As Byte() = Enc.GetBytes(Answer(New Uri(head.ToString().Split(" "c)(1))))
+                        Dim reply As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/html; charset=" & Enc.WebName & vbCrLf &
                             "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
                         s.Write(reply, 0, reply.Length)
                         s.Write(body, 0, body.Length)
@@ -54,7 +56,7 @@ Public Class KeywordTests
     End Class
 
     ''' <summary>The GB2312-encoded query value named Key in the requested URL.</summary>
-    Private Shared Function Query(u As Uri, key As String) As String
+    Friend Shared Function Query(u As Uri, key As String) As String
         For Each part As String In u.Query.TrimStart("?"c).Split("&"c)
             If part.StartsWith(key & "=") Then
                 Dim raw As Byte() = Encoding.ASCII.GetBytes(part.Substring(key.Length + 1))
@@ -145,5 +147,36 @@ Public Class KeywordTests
             Assert.Empty(Collect("k", False, 0))
             Assert.Empty(Collect("k", True, 0))
         End Using
+    End Sub
+
+    ' A page that lacks what follows a marker ends the search (it used to start again from the
+    ' top and never end); the hot list reads the heading as written, and 有道's words start after
+    ' the link's query marker.
+    <Fact>
+    Public Sub ReadersEndOnPagesWithoutTheInnerMarker()
+        Dim Page As String = ""
+        Using New EngineStandIn(Function(u) Page)
+            Page = "<DIV class=list><TABLE><TR><TD>热词一</TD><TD><A href=x>看</A></TD></TR></TABLE></DIV>"
+            Assert.Empty(GetKeyWord_M.GetBaiDuHot("http://top.baidu.com/"))
+            Page = "<DIV class=list><DIV class=title><H1>百度热点排行榜</H1></DIV>" & Page.Substring(16)
+            Assert.Contains("热词一", GetKeyWord_M.GetBaiDuHot("http://top.baidu.com/").Single())
+            Page = "<div class=""hot-words-main""><p>无</p></div>"
+            Assert.Empty(GetKeyWord_M.GetSoGouHot("http://top.sogou.com/"))
+        End Using
+        Using New EngineStandIn(Function(u) Page, Encoding.UTF8)
+            Page = "搜索引擎推荐相同搜索词语<div id=""shw""><a href=""/1""><B>k甲</a> <a href=""/2"">更多</a>相关搜索</div>"
+            Assert.Equal({"k甲"}, GetKeyWord_M.GetYaHooRe("k"))
+            Page = "相关搜索 <a href=""http://www.youdao.com/search?q=k乙"">k乙</a>"
+            Assert.Equal({"k乙"}, GetKeyWord_M.GetYouDaoRe("k"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EveryGoogleHotListEntryHasItsLink()
+        Dim c As New ComboBox
+        GetKeyWord_M.GooGle_Erase(c)
+        For i As Integer = 0 To PublicData.HotKeyWordHref.Length - 1
+            Assert.Equal(i < c.Items.Count, PublicData.HotKeyWordHref(i) <> "")
+        Next
     End Sub
 End Class
