@@ -11,14 +11,14 @@ Module RndSentenceDel
         ' Longest prefix first, from 10 characters down to 2, so a shorter prefix is never swapped
         ' out of a longer one before the longer one is matched.
         For I_K = 10 To 2 Step -1
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            Strin = Replace(Strin, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
         Next
         Application.DoEvents()
 
@@ -86,14 +86,14 @@ Module RndSentenceDel
         RuleExpressionV = Nothing
         ' Undoes the prefix swap from the start, again longest first.
         For I_K = 10 To 2 Step -1
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            Strin = Replace(Strin, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            Strin = Replace(Strin, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
 
         Next
         GetDelRndSentence = Strin

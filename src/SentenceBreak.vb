@@ -10,14 +10,14 @@ Module SentenceBreak
         ' Longest prefix first, so shorter prefixes cannot break a longer one before it is
         ' swapped.
         For I_K = 10 To 2 Step -1
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
-            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "f", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
+            str = Replace(str, Mid(CodeControlInfo, 1, I_K), I_K & "〖f〗", 1)
         Next
         Application.DoEvents()
 
@@ -77,14 +77,14 @@ Module SentenceBreak
 
         ' Reverses the prefix swap, longest first, once the sentences are back in the text.
         For I_K = 10 To 2 Step -1
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
-            str = Replace(str, "" & I_K & "f", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
+            str = Replace(str, "" & I_K & "〖f〗", Mid(CodeControlIn, 1, I_K), 1, -1, CompareMethod.Binary)
 
         Next
         Pseudo_Original = str

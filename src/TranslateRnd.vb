@@ -120,8 +120,9 @@ Module TranslateRnd
         Dim orig As String
         orig = Str
 
-        ' Each run of text without < or > is shielded with a placeholder before it is sent.
-        myc = Regex.Matches(Str, "(?'word'[^<>]+)", RegexOptions.IgnoreCase)
+        ' Each tag is shielded with a placeholder before the text is sent, so only the text is
+        ' translated.
+        myc = Regex.Matches(Str, "(?'word'<[^<>]+>)", RegexOptions.IgnoreCase)
         If myc.Count <> 0 Then
             ReDim mychara(myc.Count - 1)
             lngs = 0
@@ -143,16 +144,17 @@ Module TranslateRnd
         ' and Chinese for the return trip.
         url = "http://translate.google.cn/translate_t?text=" & System.Web.HttpUtility.UrlEncode(Str, System.Text.Encoding.GetEncoding("GB2312")) & "&ie=GB2312&oe=GB2312&hl=en"
         cookies = Nothing
-        sHttpOut = WebGetModule.WebGetHttp(url, "", "", True, "", cookies, "")
+        sHttpOut = WebGetModule.WebGetHttp(url, "GB2312", "", True, "", cookies, "")
+        ' The result is the text after the 29-character result marker, up to the next tag.
         wz1 = InStr(sHttpOut, "<Div id=result_box dir=""ltr"">")
-        wz2 = InStr(wz1 + 8, sHttpOut, "<")
-        sHttpOut = Mid(sHttpOut, wz1 + 8, wz2 - wz1 - 8)
+        wz2 = InStr(wz1 + 29, sHttpOut, "<")
+        sHttpOut = Mid(sHttpOut, wz1 + 29, wz2 - wz1 - 29)
         url = "http://translate.google.cn/translate_t?text=" & System.Web.HttpUtility.UrlEncode(sHttpOut, System.Text.Encoding.GetEncoding("GB2312")) & "&ie=GB2312&oe=GB2312&hl=zh-CN"
         cookies = Nothing
-        tmp = WebGetModule.WebGetHttp(url, "", "", True, "", cookies, "")
+        tmp = WebGetModule.WebGetHttp(url, "GB2312", "", True, "", cookies, "")
         wz1 = InStr(tmp, "<Div id=result_box dir=""ltr"">")
-        wz2 = InStr(wz1 + 8, tmp, "<")
-        tmp = Mid(tmp, wz1 + 8, wz2 - wz1 - 8)
+        wz2 = InStr(wz1 + 29, tmp, "<")
+        tmp = Mid(tmp, wz1 + 29, wz2 - wz1 - 29)
         c = Replace(tmp, vbCrLf, "")
         c = Replace(c, " ", "")
         ' Spaces and line breaks are ignored in the length check. A 30-character input that comes

@@ -279,15 +279,29 @@ Public Class PublishTests
     End Sub
 
     <Fact>
-    Public Sub ShuffleKeepsEachCopyOfARepeatedSentence()
+    Public Sub ShuffleKeepsEachCopyOfARepeatedSentenceAndTheMarkup()
         Using h As New FormHandler
             SaveModule(ModuleName, "c=[!content]")
             MakeTask(New Dictionary(Of String, String) From {{"SiteRootFloder", h.Url}, {"BrokenSentence", "True"}},
-                     {New String() {"标题", "甲。乙。甲。丙。丁。戊。", "种子", "相关", ""}})
+                     {New String() {"标题", "<p style=""color:#2f4f4f"">甲。乙。甲。丙。丁。戊。</p>", "种子", "相关", ""}})
             RunTask()
-            Dim Sentences() As String = Fields(h.Posts.Single)("c").Split({"。"}, StringSplitOptions.RemoveEmptyEntries)
+            Dim c As String = Fields(h.Posts.Single)("c")
+            Assert.StartsWith("<p style=""color:#2f4f4f"">", c)
+            Assert.EndsWith("</p>", c)
+            Dim Sentences() As String = c.Substring(25, c.Length - 29).Split({"。"}, StringSplitOptions.RemoveEmptyEntries)
             Array.Sort(Sentences, StringComparer.Ordinal)
             Assert.Equal({"丁", "丙", "乙", "戊", "甲", "甲"}, Sentences)
+        End Using
+    End Sub
+
+    ' About 30% of the eight-word runs go to the translator and back: of four, one.
+    <Fact>
+    Public Sub TranslationSendsTheTextAndReadsTheResult()
+        Dim Runs As String = "one a b c d e f g。one h i j k l m n。one o p q r s t u。one v w x y z a b。"
+        Using New KeywordTests.EngineStandIn(Function(u) "<html><body><Div id=result_box dir=""ltr"">" & KeywordTests.Query(u, "text").Replace("one", "uno") & "</Div></body></html>")
+            Dim t As String = TranslateRnd.RndSentenceTran(Runs)
+            Assert.Equal(Runs, t.Replace("uno", "one"))
+            Assert.Equal(3, t.Length - t.Replace("uno", "").Length)
         End Using
     End Sub
 
