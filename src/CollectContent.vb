@@ -115,8 +115,9 @@ Module CollectContent
             Next
         End If
 
-        ' Collection items are numbered from 1, so item i + 1 fills slot i. An empty collection
-        ' gives an empty array, and Join stores "".
+        ' Collection items are numbered from 1, so item i + 1 fills slot i. An empty or missing
+        ' collection gives an empty array, and Join stores "".
+        If RelateKeyWord_1 Is Nothing Then RelateKeyWord_1 = New Collection
         ReDim KeyWordAr(RelateKeyWord_1.Count - 1)
         For i = 0 To RelateKeyWord_1.Count - 1
             KeyWordAr(i) = RelateKeyWord_1(i + 1)
@@ -424,18 +425,19 @@ Module CollectContent
                 End If
             End If
             '内容是否符合规则验证
+            ' Entries are separated by "@#@"; a match that fails a check gives "".
             If MustContentC <> "" Then
                 For IntI = 0 To UBound(Split(MustContentC, "@#@"))
-                    If InStr(StrReturn, Split(MustContentC, "@$@")(IntI)) = 0 Then
-                        Return StrReturn
+                    If InStr(StrReturn, Split(MustContentC, "@#@")(IntI)) = 0 Then
+                        Return ""
                     End If
                 Next
             End If
             '内容是否符合非规则验证
             If MustNotContentC <> "" Then
                 For IntI = 0 To UBound(Split(MustNotContentC, "@#@"))
-                    If InStr(StrReturn, Split(MustNotContentC, "@$@")(IntI)) <> 0 Then
-                        Return StrReturn
+                    If InStr(StrReturn, Split(MustNotContentC, "@#@")(IntI)) <> 0 Then
+                        Return ""
                     End If
                 Next
             End If
@@ -535,7 +537,7 @@ Module CollectContent
             If MustContentC <> "" Then
                 For IntI = 0 To UBound(Split(MustContentC, "@#@"))
 
-                    If InStr(EndPoint(IntTempStep), MustContentC) = 0 Then
+                    If InStr(EndPoint(IntTempStep), Split(MustContentC, "@#@")(IntI)) = 0 Then
                         IfMustContent = False
                         Exit For
                     End If
@@ -546,7 +548,7 @@ Module CollectContent
             If MustNotContentC <> "" Then
                 For IntI = 0 To UBound(Split(MustNotContentC, "@#@"))
 
-                    If InStr(EndPoint(IntTempStep), MustNotContentC) <> 0 Then
+                    If InStr(EndPoint(IntTempStep), Split(MustNotContentC, "@#@")(IntI)) <> 0 Then
                         IfMustNotContent = False
                         Exit For
                     End If

@@ -218,6 +218,17 @@ Public Class CollectTests
         Assert.Equal({"http://127.0.0.1/a1.htm"}, CollectHref.GetHrefByRules("[+(+{", "}", "{x}[({http://127.0.0.1/a1.htm}[", "http://127.0.0.1/", True))
     End Sub
 
+    ' 必须包含 and 不得包含 hold entries separated by "@#@", each tested on its own; a first match
+    ' (not loop mode) that fails them gives nothing.
+    <Fact>
+    Public Sub MustAndMustNotContainTestEachEntry()
+        Dim Page As String = "<p>甲乙</p><p>甲丙</p><p>丁</p>", u As String = "http://127.0.0.1/"
+        Assert.Equal("甲乙", CollectContent.GetTagsContent("<p>", "</p>", Page, u, True, False, "甲@#@乙", "丙@#@丁", False, "@,@"))
+        Assert.Equal("", CollectContent.GetTagsContent("<p>", "</p>", Page, u, True, False, "丙", "", False, "@,@"))
+        Assert.Equal("", CollectContent.GetTagsContent("<p>", "</p>", Page, u, True, False, "", "乙", False, "@,@"))
+        Assert.Equal("[甲丙]", CollectContent.GetTagsContent("<p>", "</p>", Page, u, True, True, "甲@#@丙", "乙@#@丁", False, "[@,@]"))
+    End Sub
+
     ''' <summary>
     ''' Saves a rule on s (去重 as DealExist, every page's charset detected) and, through TaskForm, a
     ''' collect-only task on it (文章最少字数 when MinLength > 0, 采集间隔 Interval seconds).

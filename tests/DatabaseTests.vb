@@ -60,10 +60,12 @@ Public Class DatabaseTests
         server.Start()
         Dim serve As New Threading.Thread(Sub()
                                               Try
-                                                  Dim ctx As HttpListenerContext = server.GetContext()
-                                                  Dim page As Byte() = Text.Encoding.UTF8.GetBytes("<html><h1>采集标题</h1></html>")
-                                                  ctx.Response.OutputStream.Write(page, 0, page.Length)
-                                                  ctx.Response.Close()
+                                                  Do
+                                                      Dim ctx As HttpListenerContext = server.GetContext()
+                                                      Dim page As Byte() = Text.Encoding.UTF8.GetBytes("<html><h1>采集标题</h1></html>")
+                                                      ctx.Response.OutputStream.Write(page, 0, page.Length)
+                                                      ctx.Response.Close()
+                                                  Loop
                                               Catch ex As HttpListenerException
                                               End Try
                                           End Sub)
@@ -94,6 +96,13 @@ Public Class DatabaseTests
             Assert.Equal("采集标题", rs.Fields("标题").Value)
             Assert.Equal(url & "a.html", rs.Fields("CollectUrl").Value)
             Assert.Equal(Today, CDate(rs.Fields("CollectDate").Value).Date)
+            rs.Close()
+            ' Without the related-keyword collection the row gets none (the rule's filter texts
+            ' used to be stored as its related keywords).
+            rs.Open("select * from PubData where 1=2", cc, 3, 3)
+            CollectContent.CollSaveData(url & "b.html", New String() {"标题[|]<h1>[|]</h1>[|]False[|][|][|]False[|]无关[|][|]False[|]@,@"}, "", "", "", "", "", "", utf8, rs, False)
+            Assert.Equal(url & "b.html", rs.Fields("CollectUrl").Value)
+            Assert.Equal("", rs.Fields("RelateKeyWord").Value & "")
             rs.Close()
         Finally
             cc.Close()
