@@ -25,7 +25,7 @@ Partial Module TYCReplace
             Case "B6E9" To "B7A1"
                 GetPY_Word = "E"
                 Exit Function
-            Case "B7A8" To "B8C0"
+            Case "B7A1" To "B8C0"
                 GetPY_Word = "F"
                 Exit Function
             Case "B8C0" To "B9FD"
@@ -70,10 +70,10 @@ Partial Module TYCReplace
             Case "CDD9" To "CEF3"
                 GetPY_Word = "W"
                 Exit Function
-            Case "CEF3" To "D188"
+            Case "CEF3" To "D1B8"
                 GetPY_Word = "X"
                 Exit Function
-            Case "D188" To "D4D0"
+            Case "D1B8" To "D4D0"
                 GetPY_Word = "Y"
                 Exit Function
             Case "D4D0" To "D7F9"

@@ -46,6 +46,12 @@ Public Class SynonymTests
         WithPairs(Sub() Assert.Equal("美利与美好", RePlaceWordsMain("美利与美好")), "美丽", "漂亮")
     End Sub
 
+    ' The initial that files and finds a word: 发 (B7A2) starts F, 学 (D1A7) and 迅 (D1B8) end X.
+    <Fact>
+    Public Sub InitialsAtTheEndsOfTheFAndXRanges()
+        Assert.Equal({"E", "F", "F", "X", "X", "Y"}, {"贰", "发", "法", "学", "迅", "压"}.Select(Function(c) GetPY_Word(c)).ToArray())
+    End Sub
+
     ' A start on the shipped, empty database drops the pairs loaded before and leaves the notice.
     <Fact>
     Public Sub EmptyDatabaseReplacesNothing()
