@@ -128,9 +128,10 @@ ThreadAliveFinish:
                     RefeshLLUrl()
                     System.Windows.Forms.Application.DoEvents()
                     ' Waits three hours (3 * 3600 s) before the next round, checking LLStop every
-                    ' 300 ms and pumping messages so the form stays responsive.
-                    Dim T As Integer = DateAndTime.Timer
-                    While (DateAndTime.Timer - T <= (3600 * 3))
+                    ' 300 ms and pumping messages so the form stays responsive. The wait is counted
+                    ' on the date and time, so it also ends when it crosses midnight.
+                    Dim T As Date = Now
+                    While (DateDiff(DateInterval.Second, T, Now) <= (3600 * 3))
                         If LLStop Then Exit While
                         System.Windows.Forms.Application.DoEvents()
                         Sleep(300)
@@ -160,11 +161,11 @@ ThreadAliveFinish:
         While (PublicedPos < LLToTal_Url.Items.Count)
 
             If LLStop Then Exit Sub
-            PublicedPos = PublicedPos + 1
-            Dim k As Integer = PublicedPos
-            ' Another worker may move the cursor between the loop test and the increment, so the
-            ' claimed position is checked again.
-            If PublicedPos > LLToTal_Url.Items.Count Then Exit Sub
+            ' Each worker claims its own position in one step, so no two workers take the same
+            ' link. Another worker may move the cursor after the loop test, so the claimed
+            ' position is checked again.
+            Dim k As Integer = Interlocked.Increment(PublicedPos)
+            If k > LLToTal_Url.Items.Count Then Exit Sub
 
             Dim CharSet As String = GetCharSetAuto(LLToTal_Url.Items(k - 1))
             Dim Surl As String = WebGetHttp(LLToTal_Url.Items(k - 1), CharSet, "GET", True, "", Nothing, "")
@@ -189,7 +190,9 @@ ThreadAliveFinish:
                 NowUrl = NowUrl.Replace("{自身地址}", LLToTal_Url.Items(k - 1))
                 NowUrl = NowUrl.Replace("{标题内容}", ReceiveName)
                 ' Single quotes are doubled so the entry can sit in the SQL literal; an entry already
-                ' in the table (the formatted NowUrl it stores) is not inserted again.
+                ' in the table (the formatted NowUrl it stores) is not inserted again. The check and
+                ' the new row are made by one worker at a time, as all share Crs, Crs2 and Cdb.
+                Monitor.Enter(Crs)
                 Crs2.Open("Select * From 关键词列表 where " & DBTabConKey_Url & "='" & NowUrl.Replace("'", "''") & "'", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
                 If Crs2.RecordCount = 0 Then
@@ -202,6 +205,7 @@ ThreadAliveFinish:
                     ListBox2Show(CStr(Now()) & "获得链接 " & ReceiveName & "，共 " & Crs.RecordCount & " 条", ObjList)
                 End If
                 Crs2.Close()
+                Monitor.Exit(Crs)
             End If
         End While
 
