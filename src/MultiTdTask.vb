@@ -128,13 +128,16 @@ Public Class MultiTdTask
             ' Any other plan type runs nothing at all.
             Select Case TaskPlanType_T
                 Case 1
+                    Dim LastStartDay As Date
                     Do
                         If TdStopFor(TaskIndexC) Then
                             Exit Sub
                         End If
                         ' This polls every 100 ms and starts the task when the clock's hour and
-                        ' minute equal the configured ones.
-                        If TaskPlanFixHour_T = Hour(Now) And TaskPlanFixMinute_T = Minute(Now) Then
+                        ' minute equal the configured ones, once a day: a run that ends within
+                        ' that minute does not start again.
+                        If TaskPlanFixHour_T = Hour(Now) And TaskPlanFixMinute_T = Minute(Now) And LastStartDay <> Today Then
+                            LastStartDay = Today
                             StartTask()
                         End If
                         Application.DoEvents()
@@ -144,16 +147,17 @@ Public Class MultiTdTask
 
                 Case 2
                     Do
-                        ' Timer is seconds since midnight. The wait length is TaskPlanRndMinute_T
-                        ' * 60 seconds, so 15 minutes means 900 seconds.
-                        Dim timeri As Integer = Microsoft.VisualBasic.DateAndTime.Timer
+                        ' The wait is counted on the date and time, so it also ends when it
+                        ' crosses midnight. Its length is TaskPlanRndMinute_T * 60 seconds, so 15
+                        ' minutes means 900 seconds.
+                        Dim timeri As Date = Now
 
                         Do
                             If TdStopFor(TaskIndexC) Then
                                 Exit Do
                             End If
 
-                            If Microsoft.VisualBasic.DateAndTime.Timer - timeri > 60 * TaskPlanRndMinute_T Then
+                            If DateDiff(DateInterval.Second, timeri, Now) > 60 * TaskPlanRndMinute_T Then
                                 Exit Do
                             End If
                             Application.DoEvents()
