@@ -143,6 +143,8 @@ Public Class CollectTests
             Assert.False(File.Exists(Path.Combine(Root, "SpiderRules", Name & ".xml")))
             f.TextBox1.Text = Name
             Assert.Contains("已经保存到根目录！", Answering(Sub() f.Button6.PerformClick()))
+            ' Closed as a user closes it, so editing below opens the editor anew, as a dialog.
+            f.Close()
         End Using
 
         Dim ListUrl As String = "", Must As String = "", MustNot As String = "", a As String = "", b As String = "", c As String = "", d As String = ""
