@@ -152,6 +152,9 @@ Public Class TaskTests
         End Try
         Assert.Equal({True, True}, PublicData.TdStopFor)
         Assert.True(PublicData.TdTask(0).Join(5000) And PublicData.TdTask(1).Join(5000))
+        ' The window was never shown, so both task threads wrote to its log directly, at once; a
+        ' later test gets a new one.
+        My.Forms.MainForm = Nothing
         ' A collector thread of a stopped task leaves before taking a URL.
         Dim Coll As New MultiCollectTask
         Coll.TaskIndexC = 1
