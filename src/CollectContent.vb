@@ -360,6 +360,7 @@ Module CollectContent
         Dim StartStrAddStr, EndStrAddStr As String
         Dim SearchStr As String
         SearchStr = TotalStr
+        Dim OrigStr As String = TotalStr
         StrReturn = ""
         ' TagsAddStr must contain "@,@". Its two parts wrap each match in loop mode only.
         StartStrAddStr = Split(TagsAddStr, "@,@")(0)
@@ -526,7 +527,9 @@ Module CollectContent
             '删除内容
             If IfDelTags Then
                 If IntStartPointTempAr(IntTempStep) <> 0 And EndPointJ(IntTempStep) <> 0 Then
-                    TotalStr = Replace(TotalStr, Mid(TotalStr, IntStartPointTempAr(IntTempStep), EndStrAr(UBound(EndStrAr)).Length + EndPointJ(IntTempStep) - IntStartPointTempAr(IntTempStep)), "")
+                    ' The positions are those of the page as it came, so each block is read from
+                    ' OrigStr: every cut before it has shortened TotalStr.
+                    TotalStr = Replace(TotalStr, Mid(OrigStr, IntStartPointTempAr(IntTempStep), EndStrAr(UBound(EndStrAr)).Length + EndPointJ(IntTempStep) - IntStartPointTempAr(IntTempStep)), "")
                 End If
             End If
 

@@ -327,8 +327,8 @@ Module GetKeyWord_M
     End Function
     ''' <summary>
     ''' Returns the related-search words from a results page. Each word runs from the '&gt;' after a
-    ''' cell marker up to the next "&lt;/a&gt;". Only 21 start positions can be stored, and no match
-    ''' returns Nothing.
+    ''' cell marker up to the next "&lt;/a&gt;". Only 21 start positions can be stored, so the search
+    ''' ends at the 21st word, as in the other readers of related words. No match returns Nothing.
     ''' </summary>
     Public Function GetBaiDuRe(ByVal KeyWordIn As String) As String()
         '返回百度相关
@@ -347,6 +347,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "<td bgcolor=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -424,6 +425,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "<a href=""/s?wd=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -492,6 +494,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "><p class=""g""><a href=""/search?q=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -559,6 +562,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             ' The marker is any "/search?q=" substring, so every such link on the page counts, not
             ' just a related-search block.
             Pos2 = InStr(Pos1 + 1, HtmStr, "/search?q=", CompareMethod.Binary)
@@ -694,6 +698,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "<a href=""/web?query=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -759,6 +764,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "http://www.youdao.com/search?q=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -830,6 +836,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             Pos2 = InStr(Pos1 + 1, HtmStr, "<a href=", CompareMethod.Binary)
             If Pos2 <> 0 Then
 
@@ -899,6 +906,7 @@ Module GetKeyWord_M
         SuccessCount = 0
         ReDim TmpHref(20)
         Do
+            If SuccessCount > UBound(TmpHref) Then Exit Do
             ' DoEvents runs on every pass, which keeps the form responsive while a long page is
             ' parsed.
             System.Windows.Forms.Application.DoEvents()

@@ -86,10 +86,13 @@ Public Class LianLunEngine
                     PublicedPos = 0
                     Dim TdLLSon(9) As Thread
                     Cdb.CursorLocation = CursorLocationEnum.adUseClient
+                    Err.Clear()
                     Cdb.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\database\" & DataBaseName, "", "")
                     ' "where 1=2" opens an empty recordset used only for appending; all workers
                     ' share it and this connection.
-                    Crs.Open("select * from " & DBTabConKey & " where 1=2", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                    If Err.Number = 0 Then Crs.Open("select * from " & DBTabConKey & " where 1=2", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                    ' A database that can't be opened could store no link: the engine says why and ends.
+                    If Err.Number <> 0 Then ListBox2Show(CStr(Now()) & "打开数据库失败：" & Err.Description, ObjList) : Cdb.Close() : Exit Sub
 
                     For i = 0 To UBound(TdLLSon)
                         Dim TdRn As Integer

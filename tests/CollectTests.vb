@@ -231,6 +231,15 @@ Public Class CollectTests
         Assert.Equal("[甲丙]", CollectContent.GetTagsContent("<p>", "</p>", Page, u, True, True, "甲@#@丙", "乙@#@丁", False, "[@,@]"))
     End Sub
 
+    ' Deleting in loop mode (an end marker of two pieces) cuts out each matched block and only
+    ' them, though each cut shortens the page.
+    <Fact>
+    Public Sub LoopModeDeletesEachMatchedBlock()
+        Dim Page As String = "<p>甲</p>一<p>乙乙</p>二<p>丙</p>三"
+        Assert.Equal("甲</乙乙</丙</", CollectContent.GetTagsContent("<p>", "</@@@p>", Page, "http://127.0.0.1/", True, True, "", "", True, "@,@"))
+        Assert.Equal("一二三", Page)
+    End Sub
+
     ''' <summary>
     ''' Saves a rule on s (去重 as DealExist, every page's charset detected) and, through TaskForm, a
     ''' collect-only task on it (文章最少字数 when MinLength > 0, 采集间隔 Interval seconds).

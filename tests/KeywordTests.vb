@@ -171,6 +171,18 @@ Public Class KeywordTests
         End Using
     End Sub
 
+    ' A results page with more related words than the 21 a reader holds gives the first 21.
+    <Fact>
+    Public Sub ReaderKeepsTheFirst21Words()
+        Dim cells As String = ""
+        For i As Integer = 1 To 25
+            cells &= "<td bgcolor=#ffffff>词" & i & "</a></td>"
+        Next
+        Using New EngineStandIn(Function(u) "<table><tr>" & cells & "</tr></table>")
+            Assert.Equal(Enumerable.Range(1, 21).Select(Function(i) "词" & i), GetKeyWord_M.GetBaiDuRe("k"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EveryGoogleHotListEntryHasItsLink()
         Dim c As New ComboBox

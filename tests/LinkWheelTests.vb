@@ -75,7 +75,6 @@ Public Class LinkWheelTests
         Assert.Equal(1, MainWindowTests.ClickClosingBoxes(a.Button2))
         Assert.Equal(New String() {"http://127.0.0.1:" & port & "/p1/", "http://127.0.0.1:" & port & "/p2/"}, a.ListBox1.Items.Cast(Of String)().ToArray())
         a.Close()
-        listener.Stop()
         Dim rows As New List(Of String)
         Dim rs As New ADODB.Recordset
         rs.Open("select * from 关键词列表", con)
@@ -89,6 +88,22 @@ Public Class LinkWheelTests
             "<a href=""http://127.0.0.1:" & port & "/p1/"">Page p1</a>|30",
             "<a href=""http://127.0.0.1:" & port & "/p2/"">Page p2</a>|30",
             "<a href=""http://127.0.0.1:" & port & "/q1/"">Page q1</a>|30"}, rows.ToArray())
+        ' Without its database the engine says so and ends by itself.
+        Dim db As String = Path.Combine(AppDir, "database", DataBaseName)
+        File.Move(db, db & ".away")
+        Try
+            Dim log As New ListBox
+            Dim engine As New LianLunEngine With {.ObjList = log}
+            PublicData.LLStop = False
+            Dim td As New Thread(AddressOf engine.TdLLMain)
+            td.Start()
+            Assert.True(td.Join(30000))
+            Assert.Contains("失败", CStr(log.Items(log.Items.Count - 1)))
+        Finally
+            PublicData.LLStop = True
+            File.Move(db & ".away", db)
+            listener.Stop()
+        End Try
     End Sub
 
     ' LianLunSet opens AddUrlM to add two clients and to edit one; its client list then shows
