@@ -91,7 +91,8 @@ Public Class LianLunEngine
                     ' "where 1=2" opens an empty recordset used only for appending; all workers
                     ' share it and this connection.
                     If Err.Number = 0 Then Crs.Open("select * from " & DBTabConKey & " where 1=2", Cdb, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-                    ' A database that can't be opened could store no link: the engine says why and ends.
+                    ' A database that can't be opened could store no link: the engine says why in the
+                    ' log and ends.
                     If Err.Number <> 0 Then ListBox2Show(CStr(Now()) & "打开数据库失败：" & Err.Description, ObjList) : Cdb.Close() : Exit Sub
 
                     For i = 0 To UBound(TdLLSon)
