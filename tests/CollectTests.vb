@@ -159,7 +159,11 @@ Public Class CollectTests
         Assert.Equal({"Content", "<div id=""content"">", "</div>", "False"}, Split(Tags(1), "[|]").Take(4).ToArray())
         Assert.Equal("@,@", Split(Tags(1), "[|]")(10))
 
-        ' Editing (TaskForm's rule list) shows the rule again in the editor.
+        ' Editing (TaskForm's rule list) shows the rule again in the editor. A main window left by
+        ' an earlier test checks for updates every 2 s and pumps messages meanwhile; closed from
+        ' the timer below inside that pumping, the editor, which disposes itself as it closes, left
+        ' its own modal loop waiting for good. That window is let go first.
+        My.Forms.MainForm = Nothing
         Dim Tf As TaskForm = My.Forms.TaskForm
         Tf.ComboBox1.Items.Add(Name)
         Dim Seen As String = ""
